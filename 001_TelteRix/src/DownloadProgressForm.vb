@@ -1,0 +1,34 @@
+Public Class DownloadProgressForm
+
+#Region "Private Member Variables"
+
+    Private ctlTNC As MainForm
+
+#End Region
+
+    Public Sub New(ByVal p As MainForm)
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        ctlTNC = p
+    End Sub
+
+    Public Sub SetProgress(ByVal percent As Int32)
+        Me.pbDownloadUpdate.Value = percent
+    End Sub
+
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        ctlTNC.CancelDownload()
+
+        Me.Close()
+    End Sub
+
+    Private Sub frmDownloadUpdate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Center the form over the main window
+        Dim ownerLocation As Point = ctlTNC.Location
+        Me.Location = New Point(ownerLocation.X + ctlTNC.Size.Width \ 2 - Me.Size.Width \ 2, _
+                                ctlTNC.Location.Y + ctlTNC.Size.Height \ 2 - Me.Size.Height \ 2)
+    End Sub
+End Class

@@ -1,0 +1,2 @@
+Partial Class calritraDataSet
+End Class
