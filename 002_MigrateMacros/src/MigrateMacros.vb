@@ -138,7 +138,7 @@ Public Class MacrosXML
         macros_ds.WriteXml(macros_XMLPath, XmlWriteMode.WriteSchema)
     End Sub
     Public Sub New(ByVal xmlPath As String)
-        macros_XMLPath = xmlPath & "\macros.xml"
+        macros_XMLPath = xmlPath & "\Macros.xml"
         macros_ds = New DataSet
         macros_dt = New DataTable
         macros_ds.ReadXml(macros_XMLPath)
@@ -161,12 +161,12 @@ Module MainModule
         For Each oProf In diProf.GetDirectories
             ' The first part ends with a backslash and the second starts with one, so the
             ' profile folder name fits between them.
-            userMacroDir = userDirDrv & oProf.Name & userDirPth & "\Calritra Express"
+            userMacroDir = userDirDrv & oProf.Name & userDirPth & "\TelteRix"
             ' Any failure in one profile, such as a missing folder, a missing file or no
             ' access, is swallowed so the remaining profiles are still processed.
             Try
                 ' No backup is made for this user, so ConvertMacros only succeeds if an
-                ' Old\macros.xml is already there.
+                ' Old\Macros.xml is already there.
                 If oProf.Name = thisUser Then
                     ConvertMacros(userMacroDir)
                 Else

@@ -83,7 +83,7 @@ namespace MigratePreferences
             Preferences NewPreferences = new Preferences(userDir);
 
             //Is there an old preferences
-            if (File.Exists(userDir + "\\Old\\preferences.xml"))
+            if (File.Exists(userDir + "\\Old\\Preferences.xml"))
             {
                 // Reading through the same class gives missing or unreadable backup values the
                 // same defaults as the new file.
@@ -131,6 +131,9 @@ namespace MigratePreferences
                 NewPreferences.PSKReporter = OldPreferences.PSKReporter;
                 NewPreferences.CheckForUpdates = OldPreferences.CheckForUpdates;
                 NewPreferences.OptionalLogFields = OldPreferences.OptionalLogFields;
+                NewPreferences.AutoIncrementSerial = OldPreferences.AutoIncrementSerial;
+                NewPreferences.TXSerialNumber = OldPreferences.TXSerialNumber;
+                NewPreferences.RXLock = OldPreferences.RXLock;
             }
             // Saves even without a backup, which rewrites the file with defaults filled in for
             // absent fields.

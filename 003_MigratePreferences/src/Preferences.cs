@@ -135,6 +135,13 @@ namespace MigratePreferences
 
             try { m_OptionalLogFields = Convert.ToBoolean(preferences_dr["OptionalLogFields"]); }
             catch { m_OptionalLogFields = false; }
+            // Added to the format later: an older file lacks them and takes TelteRix's defaults.
+            try { m_AutoIncrementSerial = Convert.ToBoolean(preferences_dr["AutoIncrementSerial"]); }
+            catch { m_AutoIncrementSerial = false; }
+            try { m_TXSerialNumber = preferences_dr["TXSerialNumber"].ToString(); }
+            catch { m_TXSerialNumber = "001"; }
+            try { m_RXLock = Convert.ToBoolean(preferences_dr["RXLock"]); }
+            catch { m_RXLock = false; }
         }
 
         #region Properties
@@ -241,10 +248,19 @@ namespace MigratePreferences
         private bool m_OptionalLogFields;
         public bool OptionalLogFields
         { get { return m_OptionalLogFields; } set { m_OptionalLogFields = value; } }
+        private bool m_AutoIncrementSerial;
+        public bool AutoIncrementSerial
+        { get { return m_AutoIncrementSerial; } set { m_AutoIncrementSerial = value; } }
+        private string m_TXSerialNumber;
+        public string TXSerialNumber
+        { get { return m_TXSerialNumber; } set { m_TXSerialNumber = value; } }
+        private bool m_RXLock;
+        public bool RXLock
+        { get { return m_RXLock; } set { m_RXLock = value; } }
 #endregion Properties
         /// <summary>
         /// Writes every field into the first row and then replaces the whole file. Each column
-        /// written must already exist in the table, or the indexer throws and nothing is saved.
+        /// written, but for the three added last, must already exist in the table, or the indexer throws and nothing is saved.
         /// </summary>
         public void Save()
         {
@@ -299,6 +315,12 @@ namespace MigratePreferences
             preferences_ds.Tables[0].Rows[0]["PSKReporter"] = m_PSKReporter.ToString();
             preferences_ds.Tables[0].Rows[0]["CheckForUpdates"] = m_CheckForUpdates.ToString();
             preferences_ds.Tables[0].Rows[0]["OptionalLogFields"] = m_OptionalLogFields.ToString();
+            // These three may be missing from an older file, so their columns are added first.
+            foreach (string added in new[] { "AutoIncrementSerial", "TXSerialNumber", "RXLock" })
+                if (!preferences_ds.Tables[0].Columns.Contains(added)) preferences_ds.Tables[0].Columns.Add(added);
+            preferences_ds.Tables[0].Rows[0]["AutoIncrementSerial"] = m_AutoIncrementSerial.ToString();
+            preferences_ds.Tables[0].Rows[0]["TXSerialNumber"] = m_TXSerialNumber;
+            preferences_ds.Tables[0].Rows[0]["RXLock"] = m_RXLock.ToString();
 
             // Marks the row unchanged so WriteXml writes plain current values rather than a
             // diffgram of changes.
