@@ -10,8 +10,8 @@ Friend Module GeodesicSolver
 	''' </summary>
 	Public Function SolveInverse(ByVal point1 As Geo.Coordinate, ByVal point2 As Geo.Coordinate, ByVal spheroid As Ellipsoids.Ellipsoid, <Out()> ByRef forwardAzimuth As Double, <Out()> ByRef reverseAzimuth As Double, <Out()> ByRef longPathDistance As Double) As Double
 		Dim lambdaStart As Double = AngleHelper.ToRadians(point2.GetLongitude().GetDegrees() - point1.GetLongitude().GetDegrees())
-		Dim u1 As Double = Math.Atan((1.0 - spheroid.GetFlattening()) * Math.Tan(AngleHelper.ToRadians(point1.GetLatitude().GetDecimalDegrees())))
-		Dim u2 As Double = Math.Atan((1.0 - spheroid.GetFlattening()) * Math.Tan(AngleHelper.ToRadians(point2.GetLatitude().GetDecimalDegrees())))
+		Dim u1 As Double = Math.Atan((1.0 - spheroid.GetFlattening()) * Math.Tan(AngleHelper.ToRadians(point1.GetLatitude().GetDegrees())))
+		Dim u2 As Double = Math.Atan((1.0 - spheroid.GetFlattening()) * Math.Tan(AngleHelper.ToRadians(point2.GetLatitude().GetDegrees())))
 		Dim sinU1 As Double = Math.Sin(u1)
 		Dim cosU1 As Double = Math.Cos(u1)
 		Dim sinU2 As Double = Math.Sin(u2)
@@ -87,7 +87,7 @@ Friend Module GeodesicSolver
 		Dim alpha1 As Double = AngleHelper.ToRadians(bearing)
 		Dim sinAlpha1 As Double = Math.Sin(alpha1)
 		Dim cosAlpha1 As Double = Math.Cos(alpha1)
-		Dim tanU1 As Double = (1.0 - spheroid.GetFlattening()) * Math.Tan(AngleHelper.ToRadians(start.GetLatitude().GetDecimalDegrees()))
+		Dim tanU1 As Double = (1.0 - spheroid.GetFlattening()) * Math.Tan(AngleHelper.ToRadians(start.GetLatitude().GetDegrees()))
 		Dim cosU1 As Double = 1 / Math.Sqrt(1 + tanU1 * tanU1)
 		Dim sinU1 As Double = tanU1 * cosU1
 		Dim sigma1 As Double = Math.Atan2(tanU1, cosAlpha1)
