@@ -1,0 +1,131 @@
+Public Class SettingsFormsTests
+
+    <Fact>
+    Public Sub BandPlanEditorSavesAndStoreReloads()
+        NewDataFolder()
+        Dim store As New BandConfigStore()
+        Using f As New BandConfigForm()
+            ShowForm(f)
+            Ctl(Of TextBox)(f, "txt5").Text = "14074000"
+            Ctl(Of RadioButton)(f, "rbLSB5").Checked = True
+            Ctl(Of CheckBox)(f, "cbTone5").Checked = True
+            Ctl(Of Button)(f, "btnSave").PerformClick()
+        End Using
+        store.Reload()
+        Assert.Equal("14074000", store.GetFrequency(5))
+        Assert.True(store.GetLsbEnabled(5) AndAlso Not store.GetUsbEnabled(5) AndAlso store.GetToneEnabled(5))
+    End Sub
+
+    <Fact>
+    Public Sub BandPlanEditorRefusesFractionalFrequency()
+        NewDataFolder()
+        Using f As New BandConfigForm()
+            ShowForm(f)
+            Ctl(Of TextBox)(f, "txt2").Text = "5357.5"
+            Assert.Equal("Error!;", AnswerMessageBoxes(Sub() Ctl(Of Button)(f, "btnSave").PerformClick()))
+            Assert.True(f.Visible)
+        End Using
+        Assert.Equal("5000000", New BandConfigStore().GetFrequency(2))
+    End Sub
+
+    <Fact>
+    Public Sub SampleRateInRangeIsSaved()
+        NewDataFolder()
+        Using f As New SampleFrequencyForm()
+            ShowForm(f)
+            Ctl(Of ComboBox)(f, "cmbSampleFrequency").Text = "11030"
+            Ctl(Of Button)(f, "lblSave").PerformClick()
+        End Using
+        Assert.Equal(11030, New AppSettings().GetSampleFrequency())
+    End Sub
+
+    <Fact>
+    Public Sub SampleRateOutsideRangeIsRefused()
+        NewDataFolder()
+        Using f As New SampleFrequencyForm()
+            ShowForm(f)
+            Ctl(Of ComboBox)(f, "cmbSampleFrequency").Text = "48001"
+            Assert.Equal("Error in sample frequency;", AnswerMessageBoxes(Sub() Ctl(Of Button)(f, "lblSave").PerformClick()))
+        End Using
+        Assert.Equal(11025, New AppSettings().GetSampleFrequency())
+    End Sub
+
+    <Fact>
+    Public Sub WaterfallColoursSavedAndRestored()
+        NewDataFolder()
+        Using f As New WaterfallPaletteForm()
+            ShowForm(f)
+            Ctl(Of Button)(f, "btnLevel1").BackColor = Drawing.Color.FromArgb(1, 2, 3)
+            Ctl(Of Button)(f, "btnSave").PerformClick()
+        End Using
+        Assert.Equal(&H30201UI, New AppSettings().GetWfLevel1Color())
+        Using f As New WaterfallPaletteForm()
+            ShowForm(f)
+            Ctl(Of Button)(f, "btnRestore").PerformClick()
+            Ctl(Of Button)(f, "btnSave").PerformClick()
+        End Using
+        Assert.Equal(10485760UI, New AppSettings().GetWfLevel1Color())
+    End Sub
+
+    <Fact>
+    Public Sub MacroEditorSavesNameTextTimerAndColour()
+        NewDataFolder()
+        Using f As New MacroEditorForm()
+            f.SetMacroId(2)
+            ShowForm(f)
+            Ctl(Of TextBox)(f, "txtKeyLabel").Text = "Bye"
+            Ctl(Of TextBox)(f, "tbMacro").Text = "73 <CALL>"
+            Ctl(Of TextBox)(f, "txtMacroInterval").Text = "30"
+            Ctl(Of CheckBox)(f, "cbDefaultlButtonColor").Checked = False
+            Ctl(Of Button)(f, "btnButtonColor").BackColor = Drawing.Color.FromArgb(255, 10, 36, 100)
+            Ctl(Of Button)(f, "btnMacroSave").PerformClick()
+        End Using
+        Dim store As New MacroStore()
+        Assert.Equal({"Bye", "73 <CALL>", "30"}, {store.GetKeyName(2), store.GetKeyMacro(2), store.GetTimer(2)})
+        Assert.Equal(Drawing.Color.FromArgb(255, 10, 36, 100).ToArgb(), store.GetButtonColor(2).ToArgb())
+        Assert.False(store.GetDefaultColor(2))
+    End Sub
+
+    <Fact>
+    Public Sub MacroEditorFillsEmptyLabelAndTimer()
+        NewDataFolder()
+        Using f As New MacroEditorForm()
+            ShowForm(f)
+            Ctl(Of TextBox)(f, "txtKeyLabel").Text = ""
+            Ctl(Of TextBox)(f, "txtMacroInterval").Text = ""
+            Ctl(Of Button)(f, "btnMacroSave").PerformClick()
+        End Using
+        Dim store As New MacroStore()
+        Assert.Equal({"Label", "0"}, {store.GetKeyName(0), store.GetTimer(0)})
+    End Sub
+
+    <Fact>
+    Public Sub OperatorInfoSavedWithPasswordEncrypted()
+        Dim folder As String = NewDataFolder()
+        Using f As New OperatorInfoForm()
+            ShowForm(f)
+            Ctl(Of TextBox)(f, "txtOperatorCallsign").Text = "PA3XYZ"
+            Ctl(Of TextBox)(f, "txtOperatorGrid").Text = "JO22nb"
+            Ctl(Of TextBox)(f, "txtQRZPassword").Text = "s3cret"
+            Ctl(Of RadioButton)(f, "rbKilometers").Checked = True
+            Ctl(Of Button)(f, "btnOperatorInforSave").PerformClick()
+        End Using
+        Dim info As New OperatorInfo()
+        Assert.Equal({"PA3XYZ", "JO22nb", "s3cret", "km"}, {info.GetCallsign(), info.GetGrid(), info.GetQrzPassword(), info.GetUnitDistance()})
+        Dim saved As String = File.ReadAllText(Path.Combine(folder, "OperatorInfo.xml"))
+        Assert.DoesNotContain("s3cret", saved)
+        Assert.Contains(info.Encrypt("s3cret"), saved)
+    End Sub
+
+    <Fact>
+    Public Sub SearchTextSavedToPreferences()
+        NewDataFolder()
+        Using f As New SearchTextForm()
+            ShowForm(f)
+            Ctl(Of TextBox)(f, "tbMCDSearchText").Text = "CQ DX"
+            Ctl(Of Button)(f, "btnOK").PerformClick()
+        End Using
+        Assert.Equal("CQ DX", New PreferencesStore().GetMcdSearchString())
+    End Sub
+
+End Class
