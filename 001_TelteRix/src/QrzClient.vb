@@ -7,8 +7,8 @@ Friend Class QrzClient
     Private bolIsSubscriber As Boolean
     Private strLoginCallsign As String = ""
     Private strPassword As String = ""
-    Private strUrl As String = "https://xmldata.qrz.com/xml/"
-    Private strBaseUrl As String = "https://xmldata.qrz.com/xml/"
+    Private strUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("QrzUrl"), "https://xmldata.qrz.com/xml/")
+    Private strBaseUrl As String = If(System.Configuration.ConfigurationManager.AppSettings("QrzUrl"), "https://xmldata.qrz.com/xml/")
     Private strVersion As String = "1.31"
     Private strnamespace As String = "http://xmldata.qrz.com"
     Private strErrorString As String = ""

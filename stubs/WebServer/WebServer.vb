@@ -65,9 +65,11 @@ Public Class CallbookUpdateServer
         End While
     End Sub
 
+    ' The reply ends where the connection closes. QrzClient never closes its responses, and Mono frees
+    ' the connection of an unclosed response (two per host) only when its stream has hit that end, not
+    ' after Content-Length bytes: so only the files, which UpdateChecker reads and closes, give a length.
     Private Shared Sub SendReply(ByVal stream As Stream, ByVal status As String, ByVal headers As String, ByVal body As Byte())
-        Dim head As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & headers &
-            "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+        Dim head As Byte() = Text.Encoding.ASCII.GetBytes("HTTP/1.1 " & status & vbCrLf & headers & "Connection: close" & vbCrLf & vbCrLf)
         stream.Write(head, 0, head.Length)
         stream.Write(body, 0, body.Length)
     End Sub
@@ -151,7 +153,7 @@ Public Class CallbookUpdateServer
             Return
         End If
         SendReply(stream, "200 OK", "Content-Type: " & If(name.EndsWith(".xml", StringComparison.OrdinalIgnoreCase), "text/xml", "application/octet-stream") & vbCrLf &
-            "Content-Disposition: attachment; filename=" & name & vbCrLf, IO.File.ReadAllBytes(file))
+            "Content-Disposition: attachment; filename=" & name & vbCrLf & "Content-Length: " & New FileInfo(file).Length & vbCrLf, IO.File.ReadAllBytes(file))
     End Sub
 End Class
 
