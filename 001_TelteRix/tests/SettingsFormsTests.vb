@@ -29,6 +29,14 @@ Public Class SettingsFormsTests
     End Sub
 
     <Fact>
+    Public Sub BandStoreReplacesDamagedFileWithDefaults()
+        File.WriteAllText(Path.Combine(NewDataFolder(), "BandSettings.xml"), "<bands><band>")
+        Dim store As New BandConfigStore()
+        Assert.Equal({"160m", "20m", "14070000", "70cm", "432200000"}, {store.GetWavelength(0), store.GetWavelength(5), store.GetFrequency(5), store.GetWavelength(12), store.GetFrequency(12)})
+        Assert.True(store.GetLsbEnabled(3) AndAlso store.GetUsbEnabled(5) AndAlso Not store.GetToneEnabled(5))
+    End Sub
+
+    <Fact>
     Public Sub SampleRateInRangeIsSaved()
         NewDataFolder()
         Using f As New SampleFrequencyForm()
