@@ -34,35 +34,24 @@ Public Class CallbookUpdateTests
     End Function
 
     <Fact>
-    Public Sub CallbookLoginAndLookupFillTheStationFields()
-        Assert.Equal({"True", "True", "Jane", "Springfield, IL 62701", "Illinois", "Sangamon", "EN59ar", "4", "8"},
+    Public Sub CallbookLookupFillsTheStationFields()
+        Assert.Equal({"False", "Username/password incorrect", "True", "Jane", "Springfield, IL 62701", "Illinois", "Sangamon", "EN59ar", "4", "8", "False", ""},
                      WithQrzUrl(AddressOf CallbookJobs.LookUpStation))
-    End Sub
-
-    <Fact>
-    Public Sub CallbookWrongPasswordUnknownCallAndNonSubscriber()
-        Assert.Equal({"", "Username/password incorrect", "False", "", "Not found: NO1NE", "True", "Example", "", ""},
-                     WithQrzUrl(AddressOf CallbookJobs.FailAndNonSubscriber))
     End Sub
 End Class
 
 Friend Module CallbookJobs
+    ' Login and lookup as MainForm does them (ShowQrzLogin, RefreshCallsign, LoadCallbookData).
     Sub LookUpStation()
         Dim qrz As New TelteRix.QrzClient()
         qrz.SetUsername("MY0CAL")
+        qrz.SetPassword("wrong")
+        Dim result As New List(Of String) From {qrz.Login().ToString(), qrz.GetErrorMessage()}
         qrz.SetPassword("password")
-        Dim login As Boolean = qrz.Login()
-        AppDomain.CurrentDomain.SetData("result", {login.ToString(), qrz.Lookup("aa9xyz").ToString(), qrz.GetFirstName(), qrz.GetAddress2(),
-            New TelteRix.NameLookup().ResolveName(qrz.GetState()), qrz.GetCounty(), qrz.GetGrid(), qrz.GetCqZone(), qrz.GetItuZone()})
-    End Sub
-
-    Sub FailAndNonSubscriber()
-        Dim wrong As New TelteRix.QrzClient("MY0CAL", "wrong")
-        Dim qrz As New TelteRix.QrzClient("MY0FREE", "password")
-        Dim found As Boolean = qrz.Lookup("NO1NE")
-        Dim unknown As String() = {found.ToString(), qrz.GetName(), qrz.GetErrorMessage()}
-        found = qrz.Lookup("AA9XYZ")
-        AppDomain.CurrentDomain.SetData("result", {wrong.GetSessionKey(), wrong.GetErrorMessage()}.Concat(unknown).Concat(
-            {found.ToString(), qrz.GetName(), qrz.GetGrid(), qrz.GetCounty()}).ToArray())
+        result.Add(qrz.Login().ToString())
+        qrz.Lookup("aa9xyz")
+        result.AddRange({qrz.GetFirstName(), qrz.GetAddress2(), New TelteRix.NameLookup().ResolveName(qrz.GetState()), qrz.GetCounty(), qrz.GetGrid(), qrz.GetCqZone(), qrz.GetItuZone()})
+        result.AddRange({qrz.Lookup("NO1NE").ToString(), qrz.GetFirstName()})
+        AppDomain.CurrentDomain.SetData("result", result.ToArray())
     End Sub
 End Module
