@@ -225,49 +225,49 @@ Partial Public NotInheritable Class MainForm
         If CopyToolButton.Checked Then
             ' A connection is attempted only when the reporting button is checked; "4739" is the
             ' port passed with the host name.
-            If Not UserPreferences.Connect("report.pskreporter.info", "4739") Then
+            If Not UserPreferences.InitializeReporter("report.pskreporter.info", "4739") Then
                 MessageBox.Show("Unable to connect to PSK Reporter!", "PSK Reporter Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ' On failure the button is unchecked and every model is told reporting is off
                 ' before returning. The models therefore never stay enabled without a connection.
                 CopyToolButton.Checked = False
-                PrimaryModel.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel1.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel2.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel3.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel4.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel5.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel6.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel7.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel8.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel9.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel10.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel11.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel12.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel13.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel14.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel15.SetReportingEnabled(CopyToolButton.Checked)
-                SlotModel16.SetReportingEnabled(CopyToolButton.Checked)
+                PrimaryModel.SetPaused(CopyToolButton.Checked)
+                SlotModel1.SetPaused(CopyToolButton.Checked)
+                SlotModel2.SetPaused(CopyToolButton.Checked)
+                SlotModel3.SetPaused(CopyToolButton.Checked)
+                SlotModel4.SetPaused(CopyToolButton.Checked)
+                SlotModel5.SetPaused(CopyToolButton.Checked)
+                SlotModel6.SetPaused(CopyToolButton.Checked)
+                SlotModel7.SetPaused(CopyToolButton.Checked)
+                SlotModel8.SetPaused(CopyToolButton.Checked)
+                SlotModel9.SetPaused(CopyToolButton.Checked)
+                SlotModel10.SetPaused(CopyToolButton.Checked)
+                SlotModel11.SetPaused(CopyToolButton.Checked)
+                SlotModel12.SetPaused(CopyToolButton.Checked)
+                SlotModel13.SetPaused(CopyToolButton.Checked)
+                SlotModel14.SetPaused(CopyToolButton.Checked)
+                SlotModel15.SetPaused(CopyToolButton.Checked)
+                SlotModel16.SetPaused(CopyToolButton.Checked)
                 Return
             End If
             ' All seventeen models receive the button's state so they stay in step with it. A new
             ' slot model must be added here, in the failure branch above and in HideReporterPanel.
-            PrimaryModel.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel1.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel2.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel3.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel4.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel5.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel6.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel7.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel8.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel9.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel10.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel11.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel12.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel13.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel14.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel15.SetReportingEnabled(CopyToolButton.Checked)
-            SlotModel16.SetReportingEnabled(CopyToolButton.Checked)
+            PrimaryModel.SetPaused(CopyToolButton.Checked)
+            SlotModel1.SetPaused(CopyToolButton.Checked)
+            SlotModel2.SetPaused(CopyToolButton.Checked)
+            SlotModel3.SetPaused(CopyToolButton.Checked)
+            SlotModel4.SetPaused(CopyToolButton.Checked)
+            SlotModel5.SetPaused(CopyToolButton.Checked)
+            SlotModel6.SetPaused(CopyToolButton.Checked)
+            SlotModel7.SetPaused(CopyToolButton.Checked)
+            SlotModel8.SetPaused(CopyToolButton.Checked)
+            SlotModel9.SetPaused(CopyToolButton.Checked)
+            SlotModel10.SetPaused(CopyToolButton.Checked)
+            SlotModel11.SetPaused(CopyToolButton.Checked)
+            SlotModel12.SetPaused(CopyToolButton.Checked)
+            SlotModel13.SetPaused(CopyToolButton.Checked)
+            SlotModel14.SetPaused(CopyToolButton.Checked)
+            SlotModel15.SetPaused(CopyToolButton.Checked)
+            SlotModel16.SetPaused(CopyToolButton.Checked)
         End If
 
     End Sub
@@ -288,24 +288,24 @@ Partial Public NotInheritable Class MainForm
         ' CopyToolButton.Checked is not cleared here, so reopening the panel connects again with
         ' the same choice.
         If CopyToolButton.Checked = True Then
-            PrimaryModel.SetReportingEnabled(False)
-            SlotModel1.SetReportingEnabled(False)
-            SlotModel2.SetReportingEnabled(False)
-            SlotModel3.SetReportingEnabled(False)
-            SlotModel4.SetReportingEnabled(False)
-            SlotModel5.SetReportingEnabled(False)
-            SlotModel6.SetReportingEnabled(False)
-            SlotModel7.SetReportingEnabled(False)
-            SlotModel8.SetReportingEnabled(False)
-            SlotModel9.SetReportingEnabled(False)
-            SlotModel10.SetReportingEnabled(False)
-            SlotModel11.SetReportingEnabled(False)
-            SlotModel12.SetReportingEnabled(False)
-            SlotModel13.SetReportingEnabled(False)
-            SlotModel14.SetReportingEnabled(False)
-            SlotModel15.SetReportingEnabled(False)
-            SlotModel16.SetReportingEnabled(False)
-            UserPreferences.Disconnect()
+            PrimaryModel.SetPaused(False)
+            SlotModel1.SetPaused(False)
+            SlotModel2.SetPaused(False)
+            SlotModel3.SetPaused(False)
+            SlotModel4.SetPaused(False)
+            SlotModel5.SetPaused(False)
+            SlotModel6.SetPaused(False)
+            SlotModel7.SetPaused(False)
+            SlotModel8.SetPaused(False)
+            SlotModel9.SetPaused(False)
+            SlotModel10.SetPaused(False)
+            SlotModel11.SetPaused(False)
+            SlotModel12.SetPaused(False)
+            SlotModel13.SetPaused(False)
+            SlotModel14.SetPaused(False)
+            SlotModel15.SetPaused(False)
+            SlotModel16.SetPaused(False)
+            UserPreferences.UninitializeReporter()
         End If
 
     End Sub
@@ -345,22 +345,22 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub ApplyFrequencySelection()
 
-        ' A QRM entry sets both displays to 0 and returns before the LSB flags are cleared, so on
+        ' A tone entry sets both displays to 0 and returns before the LSB flags are cleared, so on
         ' that path those flags keep their previous values.
-        If BandPlan.TestForQrm(BandComboBox.SelectedIndex) Then
+        If LayoutCalculator.GetToneEnabled(BandComboBox.SelectedIndex) Then
             WaterfallView.dwFreqHz = 0
             SpectrumView.dwFreqHz = 0
             Return
         End If
-        If Not BandPlan.TestForSplit(BandComboBox.SelectedIndex) Then
+        If Not LayoutCalculator.GetLsbEnabled(BandComboBox.SelectedIndex) Then
             ' Integer.Parse throws if the band plan returns text that is not a whole number.
-            WaterfallView.dwFreqHz = Integer.Parse(BandPlan.GetRadioFreq(BandComboBox.SelectedIndex))
-            SpectrumView.dwFreqHz = Integer.Parse(BandPlan.GetRadioFreq(BandComboBox.SelectedIndex))
+            WaterfallView.dwFreqHz = Integer.Parse(LayoutCalculator.GetFrequency(BandComboBox.SelectedIndex))
+            SpectrumView.dwFreqHz = Integer.Parse(LayoutCalculator.GetFrequency(BandComboBox.SelectedIndex))
         Else
-            ' For a split entry each display starts one display width below the radio frequency.
+            ' For an LSB entry each display starts one display width below the radio frequency.
             ' For example, 14070000 with a width of 3000 gives 14067000.
-            WaterfallView.dwFreqHz = Integer.Parse(BandPlan.GetRadioFreq(BandComboBox.SelectedIndex)) - WaterfallView.wWidthFreq
-            SpectrumView.dwFreqHz = Integer.Parse(BandPlan.GetRadioFreq(BandComboBox.SelectedIndex)) - SpectrumView.wWidthFreq
+            WaterfallView.dwFreqHz = Integer.Parse(LayoutCalculator.GetFrequency(BandComboBox.SelectedIndex)) - WaterfallView.wWidthFreq
+            SpectrumView.dwFreqHz = Integer.Parse(LayoutCalculator.GetFrequency(BandComboBox.SelectedIndex)) - SpectrumView.wWidthFreq
         End If
         WaterfallView.bLSB = False
         SpectrumView.bLSB = False
@@ -387,7 +387,7 @@ Partial Public NotInheritable Class MainForm
         FlushPendingText()
         RefreshCallsign()
         If ReportMenuItem.Checked Then
-            DefaultModel.SetMyCall(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
     End Sub
 
@@ -550,17 +550,17 @@ Partial Public NotInheritable Class MainForm
                 Case "»"c
                     StartTransmit()
                 Case "≈"c
-                    AppendCharacter(ControlChars.Etx)
+                    AppendCharacter(ChrW(3))
                 Case "≡"c
-                    AppendCharacter(ControlChars.Eot)
+                    AppendCharacter(ChrW(4))
                 Case "─"c
-                    AppendCharacter(ControlChars.Enq)
+                    AppendCharacter(ChrW(5))
                 Case "│"c
-                    AppendCharacter(ControlChars.Stx)
+                    AppendCharacter(ChrW(2))
                 Case "░"c
-                    AppendCharacter(ControlChars.Bel)
+                    AppendCharacter(ChrW(7))
                 Case "║"c
-                    AppendCharacter(ControlChars.Soh)
+                    AppendCharacter(ChrW(1))
                 Case Else
                     AppendCharacter(charArray(I))
             End Select

@@ -365,7 +365,7 @@ Partial Public NotInheritable Class MainForm
     Private Sub OnPresetCall1Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Tunes the main channel (index 0) to the centre of channel 1. The label names do not
         ' follow the slot numbers, so keep each pairing in step with the layout.
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(1)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(1)
         ' The callsign is set before RefreshCallsign so that the refresh sees the new value.
         CallsignTextBox.Text = FieldLabel1.Text
         RefreshCallsign()
@@ -374,7 +374,7 @@ Partial Public NotInheritable Class MainForm
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
             ' Runs only while the frame is expanded and ReportMenuItem is checked.
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         ' Focus goes back to the transmit box so typing continues there.
@@ -382,195 +382,195 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub OnPresetCall2Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(2)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(2)
         CallsignTextBox.Text = FieldLabel6.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall3Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(3)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(3)
         CallsignTextBox.Text = CallLabel.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall4Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(4)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(4)
         CallsignTextBox.Text = FieldLabel4.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall5Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(5)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(5)
         CallsignTextBox.Text = FieldLabel3.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall6Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(6)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(6)
         CallsignTextBox.Text = FieldLabel2.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall7Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(7)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(7)
         CallsignTextBox.Text = DistanceLabel.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall8Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(8)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(8)
         CallsignTextBox.Text = FieldLabel15.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall9Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(9)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(9)
         CallsignTextBox.Text = BearingLabel.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall10Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(10)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(10)
         CallsignTextBox.Text = ItemLabel12.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall11Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(11)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(11)
         CallsignTextBox.Text = ItemLabel14.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall12Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(12)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(12)
         CallsignTextBox.Text = ItemLabel15.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall13Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(13)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(13)
         CallsignTextBox.Text = ElevationLabel.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall14Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(14)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(14)
         CallsignTextBox.Text = ItemLabel9.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall15Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(15)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(15)
         CallsignTextBox.Text = ItemLabel11.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
     End Sub
 
     Private Sub OnPresetCall16Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(16)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(16)
         CallsignTextBox.Text = AzimuthLabel.Text
         RefreshCallsign()
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            aqh(CallsignTextBox.Text)
+            DefaultModel.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -579,82 +579,82 @@ Partial Public NotInheritable Class MainForm
     'MultiRX buttons
     Private Sub OnCarrierCenter1Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Tunes the main channel without changing the callsign.
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(1)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(1)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter2Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(2)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(2)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter3Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(3)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(3)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter4Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(4)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(4)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter5Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(5)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(5)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter6Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(6)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(6)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter7Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(7)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(7)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter8Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(8)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(8)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter9Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(9)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(9)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter10Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(10)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(10)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter11Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(11)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(11)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter12Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(12)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(12)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter13Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(13)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(13)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter14Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(14)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(14)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter15Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(15)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(15)
         OutputBox.Focus()
     End Sub
 
     Private Sub OnCarrierCenter16Selected(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        RadioState.wRxCarrier(0) = RadioState.wRxCenter(16)
+        ActiveRadio.wRxCarrier(0) = ActiveRadio.wRxCenter(16)
         OutputBox.Focus()
     End Sub
 
@@ -707,23 +707,23 @@ Partial Public NotInheritable Class MainForm
         ApplyDisplayStyle()
 
         ' The primary model and all sixteen slot models are reset together.
-        PrimaryModel.bvk()
-        SlotModel1.bvk()
-        SlotModel2.bvk()
-        SlotModel3.bvk()
-        SlotModel4.bvk()
-        SlotModel5.bvk()
-        SlotModel6.bvk()
-        SlotModel7.bvk()
-        SlotModel8.bvk()
-        SlotModel9.bvk()
-        SlotModel10.bvk()
-        SlotModel11.bvk()
-        SlotModel12.bvk()
-        SlotModel13.bvk()
-        SlotModel14.bvk()
-        SlotModel15.bvk()
-        SlotModel16.bvk()
+        PrimaryModel.Reset()
+        SlotModel1.Reset()
+        SlotModel2.Reset()
+        SlotModel3.Reset()
+        SlotModel4.Reset()
+        SlotModel5.Reset()
+        SlotModel6.Reset()
+        SlotModel7.Reset()
+        SlotModel8.Reset()
+        SlotModel9.Reset()
+        SlotModel10.Reset()
+        SlotModel11.Reset()
+        SlotModel12.Reset()
+        SlotModel13.Reset()
+        SlotModel14.Reset()
+        SlotModel15.Reset()
+        SlotModel16.Reset()
 
     End Sub
 
@@ -812,7 +812,7 @@ Partial Public NotInheritable Class MainForm
 
             ' Other mouse buttons do nothing.
             If e.Button = MouseButtons.Right Then
-                IndexHelper.dsu(i + j)
+                IndexHelper.SetMacroId(i + j)
                 ' The dialog is modal, so the button labels below are refreshed only after editing
                 ' ends.
                 IndexHelper.ShowDialog()
@@ -1033,8 +1033,8 @@ Partial Public NotInheritable Class MainForm
                 sText = sText.Replace("<POWER>", NoteInput.Text)
             ElseIf sText.IndexOf("<MODE>") > -1 Then
                 ' Mode and speed are taken from channel 0.
-                Dim sMode As String = RadioState.strMode(0)
-                Dim dSpeed As Double = RadioState.dblSpeed(0)
+                Dim sMode As String = ActiveRadio.strMode(0)
+                Dim dSpeed As Double = ActiveRadio.dblSpeed(0)
                 sMode = ResolveModeName(sMode, dSpeed)
                 sText = sText.Replace("<MODE>", sMode)
             ElseIf sText.IndexOf("<BAND>") > -1 Then
@@ -1091,23 +1091,23 @@ Partial Public NotInheritable Class MainForm
                 If Not ReceiveSplitPanel.Panel2Collapsed Then
                     ClearDisplayFields()
                     ApplyDisplayStyle()
-                    PrimaryModel.bvk()
-                    SlotModel1.bvk()
-                    SlotModel2.bvk()
-                    SlotModel3.bvk()
-                    SlotModel4.bvk()
-                    SlotModel5.bvk()
-                    SlotModel6.bvk()
-                    SlotModel7.bvk()
-                    SlotModel8.bvk()
-                    SlotModel9.bvk()
-                    SlotModel10.bvk()
-                    SlotModel11.bvk()
-                    SlotModel12.bvk()
-                    SlotModel13.bvk()
-                    SlotModel14.bvk()
-                    SlotModel15.bvk()
-                    SlotModel16.bvk()
+                    PrimaryModel.Reset()
+                    SlotModel1.Reset()
+                    SlotModel2.Reset()
+                    SlotModel3.Reset()
+                    SlotModel4.Reset()
+                    SlotModel5.Reset()
+                    SlotModel6.Reset()
+                    SlotModel7.Reset()
+                    SlotModel8.Reset()
+                    SlotModel9.Reset()
+                    SlotModel10.Reset()
+                    SlotModel11.Reset()
+                    SlotModel12.Reset()
+                    SlotModel13.Reset()
+                    SlotModel14.Reset()
+                    SlotModel15.Reset()
+                    SlotModel16.Reset()
                 End If
                 IsInitialized = False
                 sText = sText.Replace("<MULTICLEAR>", "")

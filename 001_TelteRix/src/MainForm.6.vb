@@ -352,10 +352,10 @@ Partial Public NotInheritable Class MainForm
         If ((IsDragging) AndAlso (StatusFrameLabel.Text.Contains("RTTY"))) Then
             ActiveRadio.strPTTPort = "None"
         Else
-            If (PixelSurface.dck()) Then
-                PixelSurface.ddb(False)
-                PixelSurface.ddi()
-                RenderSettings.bin()
+            If (PixelSurface.IsOpen()) Then
+                PixelSurface.SetKeyed(False)
+                PixelSurface.Disconnect()
+                RenderSettings.EndPolling()
             End If
             Dim objRXDialog As New ComportSettings
             ActiveRadio.bPTTLock = False
@@ -403,7 +403,7 @@ Partial Public NotInheritable Class MainForm
             CfgRadio.SetPollingInterval("600")
         End If
 
-        If RenderSettings.bie() = False Then
+        If RenderSettings.OpenRig() = False Then
             If CfgRadio.GetComPort() <> "None" Then
                 MessageBox.Show("The CAT com port is unavailable for radio control at this time.", _
              "Initializing Radio Control", _
@@ -412,13 +412,13 @@ Partial Public NotInheritable Class MainForm
                 FrequencyTimer.Enabled = False
             End If
         Else
-            If RenderSettings.bif() = False Then
+            If RenderSettings.QueryRigStatus() = False Then
                 MessageBox.Show("Unable to start CAT! Perhaps the com port is used by a different application.", _
              "Initializing Radio Control", _
              MessageBoxButtons.OK, _
              MessageBoxIcon.Exclamation)
                 FrequencyTimer.Enabled = False
-                RenderSettings.big()
+                RenderSettings.ResetRig()
                 Exit Sub
             Else
                 ' This reads the interval after the adjustment above, so slow links poll no faster
@@ -504,38 +504,38 @@ Partial Public NotInheritable Class MainForm
         SlotModel16.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText10))
     End Sub
     Private Sub ApplyPortSettings()
-        If (PixelSurface.dck()) Then
-            PixelSurface.ddb(False)
-            PixelSurface.ddi()
-            RenderSettings.bin()
+        If (PixelSurface.IsOpen()) Then
+            PixelSurface.SetKeyed(False)
+            PixelSurface.Disconnect()
+            RenderSettings.EndPolling()
         End If
         Dim objPortDialog As New FskPortSettings
         IsDragging = objPortDialog.GetPortName().ToLower() <> "none"
-        PixelSurface.dch(objPortDialog.GetPortName())
+        PixelSurface.SetPortName(objPortDialog.GetPortName())
         If FontCombo.SelectedItem IsNot Nothing Then
             ' Only 45, 75 and 100 are passed on as the FSK rate. Anything else, including a PSK or
             ' MFSK speed or no selection, falls back to 45.
             If DirectCast(FontCombo.SelectedItem, Integer) = 45 Or DirectCast(FontCombo.SelectedItem, Integer) = 75 Or DirectCast(FontCombo.SelectedItem, Integer) = 100 Then
-                PixelSurface.dcj(DirectCast(FontCombo.SelectedItem, Integer))
+                PixelSurface.SetBaudRate(DirectCast(FontCombo.SelectedItem, Integer))
             Else
-                PixelSurface.dcj(45)
+                PixelSurface.SetBaudRate(45)
             End If
         Else
-            PixelSurface.dcj(45)
+            PixelSurface.SetBaudRate(45)
         End If
-        PixelSurface.dcm(objPortDialog.GetFskSignal())
-        PixelSurface.dco(objPortDialog.GetPttSignal())
-        PixelSurface.dcq(objPortDialog.GetInvertFsk())
-        PixelSurface.dcs(objPortDialog.GetInvertPtt())
-        PixelSurface.dcu(objPortDialog.GetSoftFsk())
-        PixelSurface.dcx(objPortDialog.GetTinyFsk())
-        PixelSurface.dcz(objPortDialog.GetTinyFskPolarity())
+        PixelSurface.SetDtrLine(objPortDialog.GetFskSignal())
+        PixelSurface.SetRtsLine(objPortDialog.GetPttSignal())
+        PixelSurface.SetInvertDtr(objPortDialog.GetInvertFsk())
+        PixelSurface.SetInvertRts(objPortDialog.GetInvertPtt())
+        PixelSurface.SetUsesNativeHandle(objPortDialog.GetSoftFsk())
+        PixelSurface.SetUsesSerialPort(objPortDialog.GetTinyFsk())
+        PixelSurface.SetPttLevel(objPortDialog.GetTinyFskPolarity())
         IsLoaded = objPortDialog.GetFskAvFeedback()
         ' This repeats the PTT override from ApplyPttSettings, so it holds whichever of the two
         ' runs last.
         If IsDragging AndAlso StatusFrameLabel.Text.Contains("RTTY") Then
             ActiveRadio.strPTTPort = "None"
-            PixelSurface.ddc()
+            PixelSurface.Connect()
         End If
     End Sub
     Private Sub HideLogPanel()
@@ -620,7 +620,7 @@ Partial Public NotInheritable Class MainForm
                 parts = prefix.Split("/"c)
                 prefix = parts(0)
             End If
-            result = ExportQueue.efz(prefix)
+            result = ExportQueue.FindPrefix(prefix)
         End If
         ' Element 2 of the lookup result holds the country name. A missing or empty entry gives
         ' "".
@@ -644,7 +644,7 @@ Partial Public NotInheritable Class MainForm
         Else
             ' Without live CAT data, the frequency comes from the selected band entry in the same
             ' digit format.
-            bandFrequency = LayoutCalculator.ecp(BandComboBox.SelectedIndex)
+            bandFrequency = LayoutCalculator.GetFrequency(BandComboBox.SelectedIndex)
             frequency = bandFrequency.Substring(0, bandFrequency.Length - 6) & "." & bandFrequency.Substring(bandFrequency.Length - 6, 6)
         End If
         ' The country is cut to 50 characters before it is used by both the log repository and the
@@ -780,7 +780,7 @@ Partial Public NotInheritable Class MainForm
         If IsDragging AndAlso StatusFrameLabel.Text.Contains("RTTY") Then
             SyncLock SyncRoot
                 If RetryCount > 0 Then
-                    SharedIndexBuffer(RetryCount) = ChrW(0)
+                    SharedIndexBuffer(RetryCount) = 0
                     RetryCount -= 1
                 End If
             End SyncLock
@@ -871,9 +871,9 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
     Private Sub OnSettingsClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If HitTester.cgs() Then
-            HitTester.cgu(False)
-            HitTester.cgv()
+        If HitTester.IsPortOpen() Then
+            HitTester.SetOutputState(False)
+            HitTester.ClosePort()
         End If
         PlaybackController.ShowDialog()
         ' Preferences are reloaded after the dialog closes, so changes take effect without a
@@ -883,10 +883,10 @@ Partial Public NotInheritable Class MainForm
     Private Sub LoadPreferences()
 
         Dim SC As New PortAddressSettings
-        HitTester.cgr(SC.GetAddress())
-        HitTester.cgw()
+        HitTester.SetAddressText(SC.GetAddress())
+        HitTester.OpenPort()
         ' IsDirty takes the value that cgs() returns after the reload.
-        IsDirty = HitTester.cgs()
+        IsDirty = HitTester.IsPortOpen()
 
     End Sub
 #End Region

@@ -424,6 +424,7 @@ Partial Public NotInheritable Class MainForm
     Private IsDirty As Boolean
     Private Theme As DownloadProgressForm
     Private IsBusy As Boolean
+    Private bFrameCollapsed2 As Boolean
 
     ''' <summary>
     ''' Declare Ansi marshals pszFile to the system ANSI code page. Characters that the code page

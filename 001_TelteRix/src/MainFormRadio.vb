@@ -14,16 +14,16 @@ Partial Public NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
     Private Sub SaveStateOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
-        ViewHost.Stop()
+        ViewHost.StopUpdateCheck()
         If PrimaryModel.IsPaused() Then
             UserPreferences.UninitializeReporter()
         End If
 
         ' An RTTY transmission is dropped back to receive before any settings are read or ports
         ' closed.
-        If PixelSurface.IsTransmitting() Then
-            PixelSurface.SetTransmitting(False)
-            RenderSettings.ShowReceive()
+        If PixelSurface.IsKeyed() Then
+            PixelSurface.SetKeyed(False)
+            RenderSettings.EndPolling()
         End If
 
         ' This only requests cancellation and does not wait for the worker to stop.
@@ -151,17 +151,17 @@ Partial Public NotInheritable Class MainForm
 
         sett.SavePreferences()
 
-        RenderSettings.Shutdown()
+        RenderSettings.ResetRig()
 
         ' Transmit and PTT are released before each port is closed, so the rig is not left keyed
         ' on exit.
-        If PixelSurface.IsPortOpen() = True Then
-            PixelSurface.SetTransmitting(False)
-            PixelSurface.ClosePort()
+        If PixelSurface.IsOpen() = True Then
+            PixelSurface.SetKeyed(False)
+            PixelSurface.Disconnect()
         End If
 
         If HitTester.IsPortOpen() = True Then
-            HitTester.SetPtt(False)
+            HitTester.SetOutputState(False)
             HitTester.ClosePort()
         End If
 
@@ -204,7 +204,7 @@ Partial Public NotInheritable Class MainForm
         HideToolbarItem.Checked = sett.GetCheckForUpdates
         If sett.GetCheckForUpdates Then
             IsBusy = True
-            ViewHost.Start()
+            ViewHost.StartUpdateCheck()
         End If
 
         'form size/pos
@@ -308,24 +308,24 @@ Partial Public NotInheritable Class MainForm
 
         ' Refresh repaints the progress label right away, because each step below blocks the UI
         ' thread until it finishes.
-        Logger.ProgressLabel.Text = "Initializing audio..."
+        Logger.StatusLabel.Text = "Initializing audio..."
         Logger.Refresh()
         LoadSoundSettings()
 
 
-        Logger.ProgressLabel.Text = "Initializing DSP..."
+        Logger.StatusLabel.Text = "Initializing DSP..."
         Logger.Refresh()
         ApplyRadioState()
 
 
-        Logger.ProgressLabel.Text = "Initializing PTT and FSK..."
+        Logger.StatusLabel.Text = "Initializing PTT and FSK..."
         Logger.Refresh()
         ApplyPttSettings()
 
         ApplyPortSettings()
         LoadPreferences()
 
-        Logger.ProgressLabel.Text = "Loading macros..."
+        Logger.StatusLabel.Text = "Loading macros..."
         Logger.Refresh()
 
         ' Bank 12 is the set sent by Shift+F-keys. The Tag "shift" records that this bank is
@@ -338,7 +338,7 @@ Partial Public NotInheritable Class MainForm
             ShowPageBank(0)
         End If
 
-        Logger.ProgressLabel.Text = "Initializing Radio Control..."
+        Logger.StatusLabel.Text = "Initializing Radio Control..."
         Logger.Refresh()
         InitRadioControl()
 
@@ -356,7 +356,7 @@ Partial Public NotInheritable Class MainForm
         If sett.GetCallbookLookup Then
             'login to qrz.com
             If pref.GetQrzUsername() <> "" And pref.GetQrzPassword() <> "" Then
-                Logger.ProgressLabel.Text = "Logging into QRZ.com XML service..."
+                Logger.StatusLabel.Text = "Logging into QRZ.com XML service..."
                 Logger.Refresh()
                 ConfigSource.SetUsername(pref.GetQrzUsername())
                 ConfigSource.SetPassword(pref.GetQrzPassword())
@@ -374,7 +374,7 @@ Partial Public NotInheritable Class MainForm
 
         If sett.GetOpenLogOnStartup Then
             'open logbook
-            Logger.ProgressLabel.Text = "Loading logbook..."
+            Logger.StatusLabel.Text = "Loading logbook..."
             Logger.Refresh()
             LogBookForm.GetInstance().SetCurrentCallsign("")
             LogBookForm.GetInstance().Show()
@@ -446,9 +446,9 @@ Partial Public NotInheritable Class MainForm
         End If
 
 
-        Logger.ProgressLabel.Text = "...Done!"
+        Logger.StatusLabel.Text = "...Done!"
         Logger.Refresh()
-        Logger.Finish()
+        Logger.CloseAndEnableOwner()
 
         ' The form stays hidden with layout suspended through all the steps above, and is shown
         ' once, fully configured.
@@ -740,14 +740,14 @@ Partial Public NotInheritable Class MainForm
             Return True ' We processed the key; don't pass it on.
         ElseIf key = Keys.Escape Then ' escape key
             If IsDragging And StatusFrameLabel.Text.Contains("RTTY") And IsLoaded = False Then
-                If PixelSurface.IsTransmitting() Then
-                    If PixelSurface.IsTuning() Then
-                        PixelSurface.StopTuning()
+                If PixelSurface.IsKeyed() Then
+                    If PixelSurface.HasPendingByte() Then
+                        PixelSurface.ReleaseKey()
                     Else
-                        PixelSurface.SetTransmitting(False)
+                        PixelSurface.SetKeyed(False)
                         IsRunning = True
                     End If
-                    RenderSettings.ShowReceive()
+                    RenderSettings.EndPolling()
                     StatusLabelTwo.BackColor = Color.LimeGreen
                     StatusLabelTwo.Text = "RX"
                     NewToolButton.Text = "Tune"
@@ -964,6 +964,45 @@ Partial Public NotInheritable Class MainForm
         ActiveRadio.dblTxOffset = offsetset.GetTxOffset
     End Sub
 
+    Private Sub ShowRigControl(ByVal sender As Object, ByVal e As System.EventArgs)
+        HistoryStack.ShowDialog()
+        InitRadioControl()
+    End Sub
+
+    Private Sub ShowSerialPortSetup(ByVal sender As Object, ByVal e As System.EventArgs)
+        ImageDecoder.ShowDialog()
+        ApplyPttSettings()
+    End Sub
+
+    Private Sub ShowFskPortSettings(ByVal sender As Object, ByVal e As System.EventArgs)
+        CanvasRenderer.ShowDialog()
+        ApplyPortSettings()
+    End Sub
+
+    Private Sub ShowSampleFrequency(ByVal sender As Object, ByVal e As System.EventArgs)
+        NodeIndex.ShowDialog()
+    End Sub
+
+    Private Sub ShowAudioSetup(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim audioSetup As New AudioSetupForm(BlobStore)
+        audioSetup.ShowDialog()
+        LoadSoundSettings()
+    End Sub
+
+    Private Sub ShowAdifImport(ByVal sender As Object, ByVal e As System.EventArgs)
+        AdifImportForm.GetInstance().ShowDialog()
+    End Sub
+
+    Private Sub ShowPrefixImport(ByVal sender As Object, ByVal e As System.EventArgs)
+        CommandDispatcher = New PrefixImportForm
+        CommandDispatcher.ShowDialog()
+    End Sub
+
+    Private Sub ShowSearchText(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim searchText As New SearchTextForm
+        searchText.ShowDialog()
+    End Sub
+
     Private Function IsHexString(ByVal text As String) As Boolean
         Dim result As Boolean = True
         Dim hexPattern As New System.Text.RegularExpressions.Regex( _
@@ -1003,10 +1042,10 @@ Partial Public NotInheritable Class MainForm
         'if in RTTY mode, toggle, else, engage carrier
         If IsDragging And StatusFrameLabel.Text.Contains("RTTY") And IsLoaded = False Then
             ' IsRunning means receiving. It drives the RX/TX indicator below.
-            If PixelSurface.IsTransmitting() Then 'currently transmitting
-                PixelSurface.SetTransmitting(False)
+            If PixelSurface.IsKeyed() Then 'currently transmitting
+                PixelSurface.SetKeyed(False)
                 IsRunning = True
-                RenderSettings.ShowReceive()
+                RenderSettings.EndPolling()
             Else
                 ' RunWorkerAsync throws if the worker is still busy, so a second click during a
                 ' running transmission does nothing.
@@ -1014,7 +1053,7 @@ Partial Public NotInheritable Class MainForm
                     IsCancelled = False
                     LoadWorker.RunWorkerAsync()
                     IsRunning = False
-                    RenderSettings.ShowTransmit()
+                    RenderSettings.BeginPolling()
                 End If
             End If
             If IsRunning Then 'currently receiving
@@ -1033,7 +1072,7 @@ Partial Public NotInheritable Class MainForm
                 ' When IsDirty is set, PTT is keyed before the tone starts. On stop, it is
                 ' released before SetTX(0).
                 If IsDirty Then
-                    HitTester.SetPtt(True)
+                    HitTester.SetOutputState(True)
                 End If
                 ActiveRadio.SendTone()
                 'turn light red
@@ -1043,7 +1082,7 @@ Partial Public NotInheritable Class MainForm
                 NewToolButton.ForeColor = Color.Red
             Else 'was transmitting
                 If IsDirty Then
-                    HitTester.SetPtt(False)
+                    HitTester.SetOutputState(False)
                 End If
                 ActiveRadio.SetTX(0)
                 'turn light green
