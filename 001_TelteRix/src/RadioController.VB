@@ -21,7 +21,7 @@ Public NotInheritable Class RadioController
 
     Public Sub New()
 
-        port.ReceivedBytesThreshold = (1)
+        RaiseOnEveryByte(port)
         AddHandler port.DataReceived, Sub(sender As Object, e As System.IO.Ports.SerialDataReceivedEventArgs)
 
                                           Dim count As Integer

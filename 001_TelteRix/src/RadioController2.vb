@@ -34,7 +34,7 @@ Public NotInheritable Class RadioController2
 	Public Sub New()
 		' DataReceived fires as soon as a single byte is waiting, so partial frames are collected
 		' as they arrive.
-		elecraft.ReceivedBytesThreshold = 1
+		RaiseOnEveryByte(elecraft)
 		AddHandler elecraft.DataReceived, AddressOf elecraft_DataReceived
 
 	End Sub

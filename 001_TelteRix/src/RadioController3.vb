@@ -24,7 +24,7 @@ Public NotInheritable Class RadioController3
 
     Public Sub New()
         ' Set Threshold and Create EventHandler 
-        m_rit.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(m_rit)
         AddHandler m_rit.DataReceived, AddressOf RitDataHandler
     End Sub
     Public Function LoadSettings() As Boolean

@@ -42,7 +42,7 @@ Public NotInheritable Class RadioController4
 
         With mySerialPort
             ' With a threshold of 1 the handler runs as soon as any byte arrives.
-            .ReceivedBytesThreshold = 1
+            RaiseOnEveryByte(mySerialPort)
         End With
 
         'Setup the interrupt procedure

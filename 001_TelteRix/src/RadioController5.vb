@@ -33,7 +33,7 @@ Public Class RadioController5
 
     Public Sub New()
         ' A threshold of 1 raises DataReceived for every arriving byte.
-        mspMain.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(mspMain)
         AddHandler mspMain.DataReceived, New System.IO.Ports.SerialDataReceivedEventHandler(AddressOf ComDataHandler)
     End Sub
 

@@ -29,7 +29,7 @@ Public NotInheritable Class RadioController6
     Public Sub New()
         ' A threshold of 1 raises DataReceived for every arriving byte, so no reply waits for a
         ' larger batch.
-        _serialPort.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(_serialPort)
         AddHandler _serialPort.DataReceived, AddressOf SerialPort_DataReceived
     End Sub
 

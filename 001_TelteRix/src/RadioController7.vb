@@ -28,7 +28,7 @@ Public NotInheritable Class RadioController7
 
         ' A threshold of 1 raises DataReceived on every byte, so one frame may span several
         ' events. A partly filled row carries over through bytCurrentWriteCol.
-        mySerialPort.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(mySerialPort)
         ' Add handler so we can check for incoming data!
         AddHandler mySerialPort.DataReceived, AddressOf ComSerialPort_DataReceived
 

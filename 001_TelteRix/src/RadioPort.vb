@@ -31,7 +31,7 @@ Public NotInheritable Class RadioPort
     Public Sub New()
         ' Raises DataReceived as soon as any byte arrives. The handler runs on a worker thread, so
         ' ring state is changed only under portLock.
-        comPort.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(comPort)
         AddHandler comPort.DataReceived, AddressOf ComPort_DataReceived
     End Sub
     ''' <summary>

@@ -39,7 +39,7 @@ Public NotInheritable Class RigAsciiController
 
     Public Sub New()
 
-        comPort.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(comPort)
 
         'data received event
         AddHandler comPort.DataReceived, AddressOf SerialEventHandler

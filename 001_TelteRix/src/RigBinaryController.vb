@@ -38,7 +38,7 @@ Public NotInheritable Class RigBinaryController
 
     Public Sub New()
 
-        comPort.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(comPort)
 
         'data received event
         AddHandler comPort.DataReceived, AddressOf SerialEventHandler

@@ -641,10 +641,11 @@ Public NotInheritable Class RigControlForm
         Dim port As String
         For Each p As String In ports
             port = p
-            ' Keeps at most five characters and drops a fifth one that is not a digit. "COM15"
-            ' stays "COM15", "COM7a" becomes "COM7", and "COM123" becomes "COM12". Names that
-            ' shorten to the same text are added twice.
-            If port.Length >= 5 Then
+            ' A COM name keeps at most five characters and drops a fifth one that is not a digit.
+            ' "COM15" stays "COM15", "COM7a" becomes "COM7", and "COM123" becomes "COM12". Names
+            ' that shorten to the same text are added twice. Other names, such as /dev/ttyUSB0,
+            ' are kept whole.
+            If port.Length >= 5 AndAlso port.StartsWith("COM") Then
                 port = port.Substring(0, 5)
                 If Not (port(4) >= "0"c And port(4) <= "9"c) Then
                     port = port.Remove(4)

@@ -10,7 +10,7 @@ Public NotInheritable Class RigController
     Public Sub New()
         ' A threshold of 1 raises DataReceived on every arrival, so a frame is usually assembled
         ' over several events.
-        rotPort.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(rotPort)
         AddHandler rotPort.DataReceived, AddressOf rotPort_DataReceived
     End Sub
 

@@ -24,7 +24,7 @@ Public NotInheritable Class RigController2
     Private ft890Rig As New RigBinaryController
     Private ft920Rig As New RadioController3
     Private ft1000MpRig As New RadioPort
-    Private ft1000DRig As New BinaryCatRadio
+    Private ft1000DRig As New RadioPort
     Private ft100Rig As New SerialRigController
     Private kenwoodRig As New RadioController6
     Private ft2000Rig As New RadioSerialPort
@@ -36,7 +36,7 @@ Public NotInheritable Class RigController2
     Private ts590Rig As New RigAsciiController
     Private ts2000Rig As New RigController
     Private ft991Rig As New YaesuRigController
-    Private ft891Rig As New TextCatRadio
+    Private ft891Rig As New YaesuRigController
 
     ''' <summary>
     ''' Closes every driver, reloads the settings, then hands them to the driver for the selected
@@ -287,7 +287,7 @@ Public NotInheritable Class RigController2
         ElseIf settings.GetRadioType = "FT-1000MP" Then
             Return ft1000MpRig.ReadFrequency(frequency)
         ElseIf settings.GetRadioType() = "FT-1000D" Then
-            Return ft1000DRig.GetFrequency(frequency)
+            Return ft1000DRig.ReadFrequency(frequency)
         ElseIf settings.GetRadioType = "FT-100" Then
             Return ft100Rig.GetFrequency(frequency)
         ElseIf settings.GetRadioType() = "TenTec Orion" Then
@@ -454,7 +454,7 @@ Public NotInheritable Class RigController2
         ElseIf settings.GetRadioType = "FT-1000MP" Then
             Return ft1000MpRig.ReadMode(mode)
         ElseIf settings.GetRadioType() = "FT-1000D" Then
-            Return ft1000DRig.GetMode(mode)
+            Return ft1000DRig.ReadMode(mode)
         ElseIf settings.GetRadioType = "FT-100" Then
             Return ft100Rig.GetMode(mode)
         ElseIf settings.GetRadioType() = "TenTec Orion" Then

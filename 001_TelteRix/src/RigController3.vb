@@ -64,7 +64,7 @@ Public NotInheritable Class RigController3
     ''' </summary>
     Public Sub New()
         '//Set our weighted threshhold so we constantly grab data.
-        SerialPort.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(SerialPort)
         _headerCount = 0
         '//Add a data-received event handler
         AddHandler SerialPort.DataReceived, AddressOf DataReceived

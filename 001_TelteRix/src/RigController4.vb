@@ -37,7 +37,7 @@ Public NotInheritable Class RigController4
     Public Sub New()
         ' A threshold of 1 raises DataReceived as soon as any byte arrives, so one reply may be
         ' gathered across several events.
-        serialPort.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(serialPort)
         AddHandler serialPort.DataReceived, AddressOf SerialPort_DataReceived
     End Sub
 

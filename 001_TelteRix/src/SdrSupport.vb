@@ -227,7 +227,7 @@ Public NotInheritable Class RadioPort2
     Public Sub New()
         ' The event fires as soon as one byte is waiting, and the handler then takes everything
         ' available.
-        portKing.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(portKing)
         AddHandler portKing.DataReceived, AddressOf portKing_DataReceived
     End Sub
 
@@ -695,7 +695,7 @@ Public NotInheritable Class KenwoodRadioPort
     Public Sub New()
         ' The event fires as soon as one byte is waiting, and the handler then takes everything
         ' available.
-        portKing.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(portKing)
         AddHandler portKing.DataReceived, AddressOf portKing_DataReceived
     End Sub
 

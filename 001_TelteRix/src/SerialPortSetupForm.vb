@@ -26,10 +26,10 @@ Public Class SerialPortSetupForm
         Dim strPortName() As String = SerialPort.GetPortNames()
         For Each sp As String In strPortName
             Dim strSplitSP As String = sp
-            ' Names are cut to five characters, and a fifth character that is not a digit is
+            ' COM names are cut to five characters, and a fifth character that is not a digit is
             ' dropped. For example, "COM3x" becomes "COM3", while "COM10" and "COM7" stay as they
-            ' are.
-            If strSplitSP.Length >= 5 Then
+            ' are. Other names, such as /dev/ttyUSB0, are kept whole.
+            If strSplitSP.Length >= 5 AndAlso strSplitSP.StartsWith("COM") Then
                 strSplitSP = strSplitSP.Substring(0, 5)
                 If Not ((strSplitSP(4) >= "0"c) And (strSplitSP(4) <= "9"c)) Then
                     strSplitSP = strSplitSP.Remove(4)

@@ -28,7 +28,7 @@ Public NotInheritable Class SerialRigController
     Public Sub New()
         ' A threshold of 1 raises DataReceived as soon as any byte arrives. The handler then takes
         ' everything available.
-        ft450dPort.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(ft450dPort)
         AddHandler ft450dPort.DataReceived, AddressOf ft450dDataReceivedHandler
     End Sub
     '===FT450D===

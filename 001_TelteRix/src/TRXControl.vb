@@ -20,7 +20,7 @@ Public NotInheritable Class RadioSerialPort
 
     Public Sub New()
 
-        pobjCOMtrx.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(pobjCOMtrx)
         AddHandler pobjCOMtrx.DataReceived, AddressOf pobjReceivedData
 
     End Sub

@@ -36,7 +36,7 @@ Public NotInheritable Class YaesuRigController
     Private ftdx3000ReceiveByteBufferArray(9, 15) As Byte
 #End Region
     Sub New()
-        mySerialPort.ReceivedBytesThreshold = 1
+        RaiseOnEveryByte(mySerialPort)
         AddHandler mySerialPort.DataReceived,
             Sub(sender As Object, e As System.IO.Ports.SerialDataReceivedEventArgs)
                 Dim bytesToRead As Integer = mySerialPort.BytesToRead

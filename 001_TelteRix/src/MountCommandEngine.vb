@@ -1,0 +1,90 @@
+Imports System.Threading
+
+''' <summary>
+''' How the period set by bhb is used. Divisor: the period is divided into the number of
+''' segments set by bhd, and the handler runs once per segment.
+''' </summary>
+Public Enum ProtocolMode
+    Divisor
+End Enum
+
+''' <summary>
+''' The bit clock for software FSK. Between bgq and bgr it calls the handler set by bgn on a thread
+''' of its own, once per segment of the period set by bhb (in milliseconds). Ticks are kept on a
+''' running schedule, so a late tick does not slow the average rate.
+''' </summary>
+Public NotInheritable Class MountCommandEngine
+    Private tickHandler As EventHandler
+    Private periodMs As Integer = 1
+    Private segments As Integer = 1
+    Private streams As Object
+    Private mode As ProtocolMode = ProtocolMode.Divisor
+    Private tickThread As Thread
+    Private running As Boolean
+
+    ''' <summary>
+    ''' Sets the handler called on each tick.
+    ''' </summary>
+    Public Sub bgn(ByVal handler As EventHandler)
+        tickHandler = handler
+    End Sub
+
+    ''' <summary>
+    ''' Sets the period in milliseconds. A running clock uses the new value from its next tick.
+    ''' </summary>
+    Public Sub bhb(ByVal milliseconds As Integer)
+        periodMs = milliseconds
+    End Sub
+
+    ''' <summary>
+    ''' Sets the number of segments, and so of handler calls, per period.
+    ''' </summary>
+    Public Sub bhd(ByVal count As Integer)
+        segments = count
+    End Sub
+
+    ''' <summary>
+    ''' Sets the stream list, passed to the handler as its sender.
+    ''' </summary>
+    Public Sub bgz(ByVal list As Object)
+        streams = list
+    End Sub
+
+    Public Sub bhf(ByVal value As ProtocolMode)
+        mode = value
+    End Sub
+
+    ''' <summary>
+    ''' Starts the clock. A clock already running is left as it is.
+    ''' </summary>
+    Public Sub bgq()
+        If running Then Return
+        running = True
+        tickThread = New Thread(AddressOf RunClock)
+        tickThread.IsBackground = True
+        tickThread.Priority = ThreadPriority.Highest
+        tickThread.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Stops the clock and waits for a tick in progress to finish.
+    ''' </summary>
+    Public Sub bgr()
+        running = False
+        If tickThread IsNot Nothing Then
+            tickThread.Join()
+            tickThread = Nothing
+        End If
+    End Sub
+
+    Private Sub RunClock()
+        Dim clock As Stopwatch = Stopwatch.StartNew()
+        Dim due As Double = 0
+        While running
+            due += CDbl(periodMs) / segments
+            Dim wait As Integer = CInt(due - clock.Elapsed.TotalMilliseconds)
+            If wait > 0 Then Thread.Sleep(wait)
+            If tickHandler IsNot Nothing Then tickHandler(streams, EventArgs.Empty)
+        End While
+    End Sub
+End Class
