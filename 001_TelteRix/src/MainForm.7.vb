@@ -253,7 +253,7 @@ Partial Public Class MainForm
     End Sub
 
     Public Function CheckForUpdates(ByVal sender As UpdateInfo) As Boolean
-        If ((sender.IsError = True) OrElse (sender.Filename.Length = 0) OrElse sender.Version Is Nothing) Then
+        If ((sender.modVersionChanged = True) OrElse (sender.mstrFileURL.Length = 0) OrElse sender.modVersion Is Nothing) Then
             MessageBox.Show(Me, "Error while looking for the latest version", _
                                   "Check for Updates", _
                                   MessageBoxButtons.OK, _
@@ -263,7 +263,7 @@ Partial Public Class MainForm
 
         Dim v As Version = Assembly.GetExecutingAssembly().GetName().Version
 
-        If (v.CompareTo(sender.Version) >= 0) Then
+        If (v.CompareTo(sender.modVersion) >= 0) Then
             If (IsBusy = False) Then
                 MessageBox.Show(Me, "No new version detected", _
                                   "Check for Updates", _
@@ -278,7 +278,7 @@ Partial Public Class MainForm
                        "Your version: {0}." & vbLf & _
                        "Latest version: {1}." & vbLf & vbLf & _
                        "Would you like to download and install the latest version?", _
-                       v, sender.Version)
+                       v, sender.modVersion)
 
         Dim r As Boolean = (System.Windows.Forms.DialogResult.Yes = _
               MessageBox.Show(Me, msg, _
@@ -301,7 +301,7 @@ Partial Public Class MainForm
             Theme = Nothing
         End If
 
-        If (sender.IsError = True) Then
+        If (sender.modDownloadPassed = True) Then
             MessageBox.Show(Me, "Error while downloading the installer", _
                             "Check for Updates", _
                             MessageBoxButtons.OK, _
@@ -322,7 +322,7 @@ Partial Public Class MainForm
 
         If (r = False) Then
             Try
-                File.Delete(sender.TempFilename)
+                File.Delete(sender.modDownloadLocalFilePath)
             Catch
                 ' Suppress all exceptions
             End Try
@@ -330,7 +330,7 @@ Partial Public Class MainForm
         End If
 
         Try
-            Process.Start(sender.TempFilename)
+            Process.Start(sender.modDownloadLocalFilePath)
             Me.Close()
         Catch
             MessageBox.Show(Me, "Error while running the installer.", _
@@ -338,7 +338,7 @@ Partial Public Class MainForm
                             MessageBoxButtons.OK, _
                             MessageBoxIcon.Error)
             Try
-                File.Delete(sender.TempFilename)
+                File.Delete(sender.modDownloadLocalFilePath)
             Catch
                 ' Suppress all exceptions
             End Try

@@ -1,4 +1,3 @@
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
@@ -99,9 +98,7 @@ Partial Public NotInheritable Class MainForm
         Me.LockTxButton = New System.Windows.Forms.ToolStripButton()
         Me.FollowCarrierButton = New System.Windows.Forms.ToolStripButton()
         Me.ToolSeparatorSix = New System.Windows.Forms.ToolStripSeparator()
-        Me.ZoomLabel = New System.Windows.Forms.ToolStripLabel()
         Me.ModeComboBox = New System.Windows.Forms.ToolStripComboBox()
-        Me.FontLabel = New System.Windows.Forms.ToolStripLabel()
         Me.FontCombo = New System.Windows.Forms.ToolStripComboBox()
         Me.ToolSeparatorSeven = New System.Windows.Forms.ToolStripSeparator()
         Me.BoldToolButton = New System.Windows.Forms.ToolStripButton()
@@ -720,7 +717,8 @@ Partial Public NotInheritable Class MainForm
         '
         'MainToolStrip
         '
-        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewToolButton, Me.OpenToolButton, Me.ToolSeparatorThree, Me.SaveToolButton, Me.PrintToolButton, Me.PreviewToolButton, Me.ToolSeparatorFour, Me.AutoFrequencyButton, Me.CopyToolButton, Me.ToolSeparatorFive, Me.LockTxButton, Me.FollowCarrierButton, Me.ToolSeparatorSix, Me.ZoomLabel, Me.ModeComboBox, Me.FontLabel, Me.FontCombo, Me.ToolSeparatorSeven, Me.BoldToolButton, Me.ItalicToolButton, Me.UnderlineToolButton, Me.AlignLeftToolButton, Me.ToolSeparatorEight, Me.ExitToolButton, Me.HelpToolButton})
+        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewToolButton, Me.OpenToolButton, Me.ToolSeparatorThree, Me.SaveToolButton, Me.PrintToolButton, Me.PreviewToolButton, Me.ToolSeparatorFour, Me.AutoFrequencyButton, Me.CopyToolButton, Me.ToolSeparatorFive, Me.LockTxButton, Me.FollowCarrierButton, Me.ToolSeparatorSix, Me.ModeComboBox, Me.FontCombo, Me.ToolSeparatorSeven, Me.BoldToolButton, Me.ItalicToolButton, Me.UnderlineToolButton, Me.AlignLeftToolButton, Me.ToolSeparatorEight, Me.ExitToolButton, Me.HelpToolButton})
+        Me.MainToolStrip.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.MainToolStrip.Location = New System.Drawing.Point(0, 24)
         Me.MainToolStrip.Name = "MainToolStrip"
         Me.MainToolStrip.Size = New System.Drawing.Size(785, 25)
@@ -783,7 +781,7 @@ Partial Public NotInheritable Class MainForm
         Me.CopyToolButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.CopyToolButton.CheckOnClick = True
         Me.CopyToolButton.Name = "CopyToolButton"
-        Me.CopyToolButton.Text = "PSK Reporter"
+        Me.CopyToolButton.Text = "PSKR"
         Me.CopyToolButton.ToolTipText = "Report decoded callsigns to PSK Reporter"
         '
         'ToolSeparatorFive
@@ -809,27 +807,19 @@ Partial Public NotInheritable Class MainForm
         '
         Me.ToolSeparatorSix.Name = "ToolSeparatorSix"
         '
-        'ZoomLabel
-        '
-        Me.ZoomLabel.Name = "ZoomLabel"
-        Me.ZoomLabel.Text = "Mode:"
-        '
         'ModeComboBox
         '
         Me.ModeComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ModeComboBox.Items.AddRange(New Object() {"PSK", "QPSK Normal", "QPSK Inverted", "MFSK Normal", "MFSK Inverted", "RTTY Normal", "RTTY Inverted"})
-        Me.ModeComboBox.Size = New System.Drawing.Size(110, 25)
+        Me.ModeComboBox.Size = New System.Drawing.Size(100, 25)
+        Me.ModeComboBox.ToolTipText = "Mode"
         Me.ModeComboBox.Name = "ModeComboBox"
-        '
-        'FontLabel
-        '
-        Me.FontLabel.Name = "FontLabel"
-        Me.FontLabel.Text = "Speed:"
         '
         'FontCombo
         '
         Me.FontCombo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.FontCombo.Size = New System.Drawing.Size(50, 25)
+        Me.FontCombo.Size = New System.Drawing.Size(45, 25)
+        Me.FontCombo.ToolTipText = "Speed"
         Me.FontCombo.Name = "FontCombo"
         '
         'ToolSeparatorSeven
@@ -872,7 +862,7 @@ Partial Public NotInheritable Class MainForm
         '
         Me.ExitToolButton.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.ExitToolButton.Name = "ExitToolButton"
-        Me.ExitToolButton.Text = "Log Fields"
+        Me.ExitToolButton.Text = "Fields"
         Me.ExitToolButton.ToolTipText = "Show the optional log fields"
         '
         'HelpToolButton
@@ -895,7 +885,7 @@ Partial Public NotInheritable Class MainForm
         Me.StatusLabel.AutoSize = False
         Me.StatusLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
         Me.StatusLabel.Name = "StatusLabel"
-        Me.StatusLabel.Size = New System.Drawing.Size(140, 17)
+        Me.StatusLabel.Size = New System.Drawing.Size(100, 17)
         Me.StatusLabel.Text = ""
         Me.StatusLabel.Spring = True
         '
@@ -904,7 +894,7 @@ Partial Public NotInheritable Class MainForm
         Me.StatusFrequencyLabel.AutoSize = False
         Me.StatusFrequencyLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
         Me.StatusFrequencyLabel.Name = "StatusFrequencyLabel"
-        Me.StatusFrequencyLabel.Size = New System.Drawing.Size(90, 17)
+        Me.StatusFrequencyLabel.Size = New System.Drawing.Size(105, 17)
         Me.StatusFrequencyLabel.Text = "Freq: 0 Hz"
         '
         'StatusFrameLabel
@@ -912,7 +902,7 @@ Partial Public NotInheritable Class MainForm
         Me.StatusFrameLabel.AutoSize = False
         Me.StatusFrameLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
         Me.StatusFrameLabel.Name = "StatusFrameLabel"
-        Me.StatusFrameLabel.Size = New System.Drawing.Size(95, 17)
+        Me.StatusFrameLabel.Size = New System.Drawing.Size(110, 17)
         Me.StatusFrameLabel.Text = "Mode: PSK31"
         '
         'StatusFilterLabel
@@ -920,7 +910,7 @@ Partial Public NotInheritable Class MainForm
         Me.StatusFilterLabel.AutoSize = False
         Me.StatusFilterLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
         Me.StatusFilterLabel.Name = "StatusFilterLabel"
-        Me.StatusFilterLabel.Size = New System.Drawing.Size(90, 17)
+        Me.StatusFilterLabel.Size = New System.Drawing.Size(100, 17)
         Me.StatusFilterLabel.Text = "Filter: None"
         '
         'StatusVolumeLabel
@@ -928,7 +918,7 @@ Partial Public NotInheritable Class MainForm
         Me.StatusVolumeLabel.AutoSize = False
         Me.StatusVolumeLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
         Me.StatusVolumeLabel.Name = "StatusVolumeLabel"
-        Me.StatusVolumeLabel.Size = New System.Drawing.Size(60, 17)
+        Me.StatusVolumeLabel.Size = New System.Drawing.Size(70, 17)
         Me.StatusVolumeLabel.Text = "AFC: Off"
         '
         'StatusPathLabel
@@ -936,7 +926,7 @@ Partial Public NotInheritable Class MainForm
         Me.StatusPathLabel.AutoSize = False
         Me.StatusPathLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
         Me.StatusPathLabel.Name = "StatusPathLabel"
-        Me.StatusPathLabel.Size = New System.Drawing.Size(70, 17)
+        Me.StatusPathLabel.Size = New System.Drawing.Size(80, 17)
         Me.StatusPathLabel.Text = "S/N: Off"
         '
         'StatusLabelTwo
@@ -944,7 +934,7 @@ Partial Public NotInheritable Class MainForm
         Me.StatusLabelTwo.AutoSize = False
         Me.StatusLabelTwo.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
         Me.StatusLabelTwo.Name = "StatusLabelTwo"
-        Me.StatusLabelTwo.Size = New System.Drawing.Size(30, 17)
+        Me.StatusLabelTwo.Size = New System.Drawing.Size(28, 17)
         Me.StatusLabelTwo.Text = "RX"
         Me.StatusLabelTwo.BackColor = System.Drawing.Color.LimeGreen
         '
@@ -953,7 +943,7 @@ Partial Public NotInheritable Class MainForm
         Me.StatusMessageLabel.AutoSize = False
         Me.StatusMessageLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
         Me.StatusMessageLabel.Name = "StatusMessageLabel"
-        Me.StatusMessageLabel.Size = New System.Drawing.Size(80, 17)
+        Me.StatusMessageLabel.Size = New System.Drawing.Size(100, 17)
         Me.StatusMessageLabel.Text = ""
         '
         'StatusEncodingLabel
@@ -961,7 +951,7 @@ Partial Public NotInheritable Class MainForm
         Me.StatusEncodingLabel.AutoSize = False
         Me.StatusEncodingLabel.BorderSides = System.Windows.Forms.ToolStripStatusLabelBorderSides.Right
         Me.StatusEncodingLabel.Name = "StatusEncodingLabel"
-        Me.StatusEncodingLabel.Size = New System.Drawing.Size(65, 17)
+        Me.StatusEncodingLabel.Size = New System.Drawing.Size(72, 17)
         Me.StatusEncodingLabel.Text = ""
         '
         'ContentView
@@ -2199,7 +2189,7 @@ Partial Public NotInheritable Class MainForm
         Me.GroupButtonOne.Name = "GroupButtonOne"
         Me.GroupButtonOne.Size = New System.Drawing.Size(58, 23)
         Me.GroupButtonOne.TabStop = False
-        Me.GroupButtonOne.Text = "U-Narrow"
+        Me.GroupButtonOne.Text = "Ultra"
         Me.GroupButtonOne.UseVisualStyleBackColor = True
         '
         'GroupButtonTwo
