@@ -193,7 +193,7 @@ Public Class MainFormTests
     <Fact>
     Sub ControlGlyphsQueueTheirControlCodes()
         Dim main As MainForm = OpenMain()
-        main.UndoMenuItem.PerformClick()
+        Part(Of ToolStripMenuItem)(main, "UndoMenuItem").PerformClick()
         Run(main, "ProcessControlCodes", "≈≡─│░║¥a" & vbCrLf)
         Dim queued As Char() = Part(Of Char())(GetType(MainForm), "SharedCharBuffer")
         Assert.Equal(9, Part(Of Integer)(GetType(MainForm), "ActiveCount"))
