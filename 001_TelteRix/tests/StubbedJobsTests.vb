@@ -1,7 +1,17 @@
+Imports System.Runtime.InteropServices
+
 ''' <summary>
 ''' Jobs of 001 that run through the stand-ins in stubs/ (System.Deployment, inpout32).
 ''' </summary>
 Public Class StubbedJobsTests
+
+    <DllImport("inpout32.dll")>
+    Private Shared Sub Out32(ByVal portAddress As Short, ByVal portValue As Short)
+    End Sub
+
+    <DllImport("inpout32.dll")>
+    Private Shared Function Inp32(ByVal portAddress As Short) As Short
+    End Function
 
     <Fact>
     Public Sub AboutBoxShowsTheAssemblyVersionWhenNotNetworkDeployed()
@@ -9,6 +19,19 @@ Public Class StubbedJobsTests
             about.Show()
             Assert.Equal("Version " & GetType(TelteRix.AboutForm).Assembly.GetName().Version.ToString(), about._versionLabel.Text)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ParallelPortPttSetsAndClearsOnlyBitsZeroAndTwoOfTheControlRegister()
+        Dim lpt As New TelteRix.ParallelPort()
+        lpt.SetAddressText("378")
+        Out32(&H37A, &HF2)
+        lpt.OpenPort()
+        Assert.True(lpt.IsPortOpen())
+        lpt.SetOutputState(True)
+        Assert.Equal(&HF7S, Inp32(&H37A))
+        lpt.SetOutputState(False)
+        Assert.Equal(&HF2S, Inp32(&H37A))
     End Sub
 
 End Class
