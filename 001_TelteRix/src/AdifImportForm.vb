@@ -1,10 +1,10 @@
-Imports System.Data.OleDb
+Imports Mono.Data.Sqlite
 Imports System.IO
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' Imports an ADIF file on the UI thread. Records go to a semicolon-separated temp file, and one
-''' Jet query appends that file to the logbook table.
+''' Imports an ADIF file on the UI thread. Records go to a semicolon-separated temp file, whose
+''' lines are then appended to the logbook table in one transaction.
 ''' </summary>
 Public NotInheritable Class AdifImportForm
 
@@ -301,22 +301,40 @@ Public NotInheritable Class AdifImportForm
 		logWriter.Close()
 
 		If completedLogbookEntries > 0 Then
-			Dim Connection As OleDbConnection
+			Dim Connection As SqliteConnection
 			Dim provider As String
-			Dim oleDBcmd As OleDbCommand
+			Dim oleDBcmd As SqliteCommand
 			Dim CommandLine As String
 
-			' The Jet 4.0 OLE DB provider works only in a 32-bit process.
+			' SQLite ignores the Provider and Jet keys of this connection string.
 			provider = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Program.DataDirectory & "\logbook.mdb;Jet OLEDB:Global Partial Bulk Ops=1"
-			Connection = New OleDbConnection(provider)
+			Connection = New SqliteConnection(provider)
 
-			' [tempfile#txt] names tempfile.txt through Jet's text driver, with the folder serving
-			' as the database.
-			CommandLine = "INSERT INTO logbook SELECT * FROM [tempfile#txt] IN """ & Program.DataDirectory & """ 'Text;';"
+			' Each line of tempfile.txt is one record, its fields in keyword order without SUBMODE.
+			' An empty field is stored as NULL, and a record the table refuses (a duplicate QSO or
+			' a missing key field) is skipped, as Jet's partial bulk append did.
+			CommandLine = "INSERT OR IGNORE INTO logbook ("
+			Dim placeholders As String = ""
+			For counter As Integer = 0 To keywordCount - 1
+				If dFreqKeywords(counter, 0).ToUpper <> "SUBMODE" Then
+					CommandLine &= If(placeholders = "", "[", ", [") & dFreqKeywords(counter, 0) & "]"
+					placeholders &= If(placeholders = "", "?", ", ?")
+				End If
+			Next
+			CommandLine &= ") VALUES (" & placeholders & ");"
 
-			oleDBcmd = New OleDbCommand(CommandLine, Connection)
+			oleDBcmd = New SqliteCommand(CommandLine, Connection)
 			Connection.Open()
-			oleDBcmd.ExecuteNonQuery()
+			Dim importTransaction As SqliteTransaction = Connection.BeginTransaction()
+			For Each tempLine As String In File.ReadAllLines(Program.DataDirectory & "\tempfile.txt")
+				Dim fields() As String = tempLine.Split(";"c)
+				oleDBcmd.Parameters.Clear()
+				For counter As Integer = 0 To fields.Length - 2
+					oleDBcmd.Parameters.AddWithValue(Nothing, If(fields(counter) = "", CObj(DBNull.Value), fields(counter)))
+				Next
+				oleDBcmd.ExecuteNonQuery()
+			Next
+			importTransaction.Commit()
 			Connection.Close()
 		End If
 

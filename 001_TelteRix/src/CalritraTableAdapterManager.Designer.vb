@@ -18,6 +18,14 @@ Partial Public NotInheritable Class CalritraTableAdapterManager
     
     Private _connection As Global.System.Data.IDbConnection
     
+    '''<summary>
+    '''Update order option
+    '''</summary>
+    Public Enum UpdateOrder
+        InsertUpdateDelete = 0
+        UpdateInsertDelete = 1
+    End Enum
+    
     Public Function GetUpdateOrder() As UpdateOrder
         Return Me._updateOrder
     End Function
@@ -242,8 +250,8 @@ Partial Public NotInheritable Class CalritraTableAdapterManager
             '
             If (Not (Me._routeAdapter) Is Nothing) Then
                 revertConnections.Add(Me._routeAdapter, Me._routeAdapter.GetConnection())
-                Me._routeAdapter.SetConnection(CType(workConnection,Global.System.Data.OleDb.OleDbConnection))
-                Me._routeAdapter.SetTransaction(CType(workTransaction,Global.System.Data.OleDb.OleDbTransaction))
+                Me._routeAdapter.SetConnection(CType(workConnection,Global.Mono.Data.Sqlite.SqliteConnection))
+                Me._routeAdapter.SetTransaction(CType(workTransaction,Global.Mono.Data.Sqlite.SqliteTransaction))
                 If Me._routeAdapter.GetDataAdapter().AcceptChangesDuringUpdate Then
                     Me._routeAdapter.GetDataAdapter().AcceptChangesDuringUpdate = false
                     adaptersWithAcceptChangesDuringUpdate.Add(Me._routeAdapter.GetDataAdapter())
@@ -251,8 +259,8 @@ Partial Public NotInheritable Class CalritraTableAdapterManager
             End If
             If (Not (Me._stationAdapter) Is Nothing) Then
                 revertConnections.Add(Me._stationAdapter, Me._stationAdapter.GetConnection())
-                Me._stationAdapter.SetConnection(CType(workConnection,Global.System.Data.OleDb.OleDbConnection))
-                Me._stationAdapter.SetTransaction(CType(workTransaction,Global.System.Data.OleDb.OleDbTransaction))
+                Me._stationAdapter.SetConnection(CType(workConnection,Global.Mono.Data.Sqlite.SqliteConnection))
+                Me._stationAdapter.SetTransaction(CType(workTransaction,Global.Mono.Data.Sqlite.SqliteTransaction))
                 If Me._stationAdapter.GetDataAdapter().AcceptChangesDuringUpdate Then
                     Me._stationAdapter.GetDataAdapter().AcceptChangesDuringUpdate = false
                     adaptersWithAcceptChangesDuringUpdate.Add(Me._stationAdapter.GetDataAdapter())
@@ -318,11 +326,11 @@ Partial Public NotInheritable Class CalritraTableAdapterManager
                 workConnection.Close
             End If
             If (Not (Me._routeAdapter) Is Nothing) Then
-                Me._routeAdapter.SetConnection(CType(revertConnections(Me._routeAdapter),Global.System.Data.OleDb.OleDbConnection))
+                Me._routeAdapter.SetConnection(CType(revertConnections(Me._routeAdapter),Global.Mono.Data.Sqlite.SqliteConnection))
                 Me._routeAdapter.SetTransaction(Nothing)
             End If
             If (Not (Me._stationAdapter) Is Nothing) Then
-                Me._stationAdapter.SetConnection(CType(revertConnections(Me._stationAdapter),Global.System.Data.OleDb.OleDbConnection))
+                Me._stationAdapter.SetConnection(CType(revertConnections(Me._stationAdapter),Global.Mono.Data.Sqlite.SqliteConnection))
                 Me._stationAdapter.SetTransaction(Nothing)
             End If
             If (0 < adaptersWithAcceptChangesDuringUpdate.Count) Then

@@ -19,7 +19,7 @@ Friend NotInheritable Class DataFolderSetup
             Dim tmpOperatorInfo As New OperatorInfo
             Dim tmpPreferencesStore As New PreferencesStore
             Dim tmpRigSettings As New RigSettings
-            Dim sourcePath As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles) & "\TelteRix"
+            Dim sourcePath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
             System.IO.File.Copy(sourcePath & "\ADIF2keywords.txt", path & "\ADIF2keywords.txt")
             System.IO.File.Copy(sourcePath & "\logbook.mdb", path & "\logbook.mdb")
             System.IO.File.Copy(sourcePath & "\schema.ini", path & "\schema.ini")

@@ -1,22 +1,28 @@
 Partial Public NotInheritable Class DataTableAdapter
     Inherits Global.System.ComponentModel.Component
 
-    Private _connection As Global.System.Data.OleDb.OleDbConnection
+    Private _connection As Global.Mono.Data.Sqlite.SqliteConnection
 
-    Private _commands() As Global.System.Data.OleDb.OleDbCommand
+    Private _commands() As Global.Mono.Data.Sqlite.SqliteCommand
+
+    <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+     Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
+    Private Sub InitializeAdapter()
+        Me._dataAdapter = New Global.Mono.Data.Sqlite.SqliteDataAdapter()
+    End Sub
 
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
     Private Sub InitConnection()
-        Me._connection = New Global.System.Data.OleDb.OleDbConnection()
+        Me._connection = New Global.Mono.Data.Sqlite.SqliteConnection()
         Me._connection.ConnectionString = Global.TelteRix.Properties.Settings.Default.logbookConnectionString1
     End Sub
 
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")>  _
     Private Sub InitCommands()
-        Me._commands = New Global.System.Data.OleDb.OleDbCommand(1) {}
-        Me._commands(0) = New Global.System.Data.OleDb.OleDbCommand()
+        Me._commands = New Global.Mono.Data.Sqlite.SqliteCommand(1) {}
+        Me._commands(0) = New Global.Mono.Data.Sqlite.SqliteCommand()
         Me._commands(0).Connection = Me.GetConnection()
         Me._commands(0).CommandText = "SELECT        ID, ADDRESS, ADIF_VER, AGE, A_INDEX, ANT_AZ, ANT_EL, ANT_PATH, ARRL_SECT," &
     " [BAND], BAND_RX, CALL, [CHECK], CLASS, CNTY, COMMENT, CONT, " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                         CONTACTED_OP, C" &
@@ -33,11 +39,11 @@ Partial Public NotInheritable Class DataTableAdapter
     ", " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "                         WEB" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "FROM            LogBook" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "ORDER BY QSO_DATE," &
     " TIME_ON"
         Me._commands(0).CommandType = Global.System.Data.CommandType.Text
-        Me._commands(1) = New Global.System.Data.OleDb.OleDbCommand()
+        Me._commands(1) = New Global.Mono.Data.Sqlite.SqliteCommand()
         Me._commands(1).Connection = Me.GetConnection()
         Me._commands(1).CommandText = "SELECT *  FROM LogBook WHERE (ID = ?) ORDER BY QSO_DATE, TIME_ON"
         Me._commands(1).CommandType = Global.System.Data.CommandType.Text
-        Me._commands(1).Parameters.Add(New Global.System.Data.OleDb.OleDbParameter("ID", Global.System.Data.OleDb.OleDbType.[Integer], 0, Global.System.Data.ParameterDirection.Input, CType(0, Byte), CType(0, Byte), "ID", Global.System.Data.DataRowVersion.Current, False, Nothing))
+        Me._commands(1).Parameters.Add(New Global.Mono.Data.Sqlite.SqliteParameter("ID", Global.System.Data.DbType.Int32, 0, Global.System.Data.ParameterDirection.Input, CType(0, Byte), CType(0, Byte), "ID", Global.System.Data.DataRowVersion.Current, False, Nothing))
     End Sub
 
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _

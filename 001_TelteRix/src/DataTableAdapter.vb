@@ -12,9 +12,9 @@ Option Explicit On
 Partial Public NotInheritable Class DataTableAdapter
     Inherits Global.System.ComponentModel.Component
 
-    Private _dataAdapter As Global.System.Data.OleDb.OleDbDataAdapter
+    Private _dataAdapter As Global.Mono.Data.Sqlite.SqliteDataAdapter
 
-    Private _transaction As Global.System.Data.OleDb.OleDbTransaction
+    Private _transaction As Global.Mono.Data.Sqlite.SqliteTransaction
 
     Private _clearBeforeFill As Boolean
 
@@ -29,14 +29,14 @@ Partial Public NotInheritable Class DataTableAdapter
     ''' <summary>
     ''' The adapter is created on first use and then reused.
     ''' </summary>
-    Protected Friend Function GetDataAdapter() As Global.System.Data.OleDb.OleDbDataAdapter
+    Protected Friend Function GetDataAdapter() As Global.Mono.Data.Sqlite.SqliteDataAdapter
         If (Me._dataAdapter Is Nothing) Then
             Me.InitializeAdapter()
         End If
         Return Me._dataAdapter
     End Function
 
-    Friend Function GetConnection() As Global.System.Data.OleDb.OleDbConnection
+    Friend Function GetConnection() As Global.Mono.Data.Sqlite.SqliteConnection
         If (Me._connection Is Nothing) Then
             Me.InitConnection()
         End If
@@ -47,7 +47,7 @@ Partial Public NotInheritable Class DataTableAdapter
     ''' Setting the connection forces the adapter and the command array to be created, so all of
     ''' them share this connection. The adapter's SelectCommand is not updated here.
     ''' </summary>
-    Friend Sub SetConnection(ByVal value As Global.System.Data.OleDb.OleDbConnection)
+    Friend Sub SetConnection(ByVal value As Global.Mono.Data.Sqlite.SqliteConnection)
         Me._connection = value
         If (Not (Me.GetDataAdapter().InsertCommand) Is Nothing) Then
             Me.GetDataAdapter().InsertCommand.Connection = value
@@ -72,14 +72,14 @@ Partial Public NotInheritable Class DataTableAdapter
     ''' <summary>
     ''' Returns Nothing until SetTransaction is called.
     ''' </summary>
-    Friend Function GetTransaction() As Global.System.Data.OleDb.OleDbTransaction
+    Friend Function GetTransaction() As Global.Mono.Data.Sqlite.SqliteTransaction
         Return Me._transaction
     End Function
 
     ''' <summary>
     ''' Passing Nothing detaches every command from its transaction.
     ''' </summary>
-    Friend Sub SetTransaction(ByVal value As Global.System.Data.OleDb.OleDbTransaction)
+    Friend Sub SetTransaction(ByVal value As Global.Mono.Data.Sqlite.SqliteTransaction)
         Me._transaction = value
         ' Unlike SetConnection, this loop has no Nothing check, so every array entry must be a
         ' command.
@@ -104,7 +104,7 @@ Partial Public NotInheritable Class DataTableAdapter
         End If
     End Sub
 
-    Protected Function GetCommands() As Global.System.Data.OleDb.OleDbCommand()
+    Protected Function GetCommands() As Global.Mono.Data.Sqlite.SqliteCommand()
         If (Me._commands Is Nothing) Then
             Me.InitCommands()
         End If

@@ -2,11 +2,11 @@ Friend NotInheritable Class PrefixLookup
     Public Function FindPrefix(ByVal grid As String) As String()
 
         Dim sConstr As String = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Program.DataDirectory & "\logbook.mdb;Jet OLEDB:Global Partial Bulk Ops=1"
-        Dim dbcconn As New OleDb.OleDbConnection(sConstr)
-        Dim sSQLstring As String = "SELECT TOP 1 [P].* FROM [Prefixes] AS [P] WHERE ? LIKE P.[Prefix] + '%' ORDER BY LEN([P].[Prefix]) DESC"
-        Dim dbcommandx As New OleDb.OleDbCommand(sSQLstring, dbcconn)
+        Dim dbcconn As New Global.Mono.Data.Sqlite.SqliteConnection(sConstr)
+        Dim sSQLstring As String = "SELECT [P].* FROM [Prefixes] AS [P] WHERE ? LIKE P.[Prefix] || '%' ORDER BY LENGTH([P].[Prefix]) DESC LIMIT 1"
+        Dim dbcommandx As New Global.Mono.Data.Sqlite.SqliteCommand(sSQLstring, dbcconn)
         dbcommandx.Parameters.AddWithValue("@grid", If(grid, ""))
-        Dim dbReaderx As OleDb.OleDbDataReader = Nothing
+        Dim dbReaderx As Global.Mono.Data.Sqlite.SqliteDataReader = Nothing
         Dim rtn(10) As String
 
         dbcconn.Open()

@@ -1,6 +1,6 @@
 ''' <summary>
-''' Flattens a prefix data file to one line per prefix in a temp text file, then loads it into
-''' Prefixes with a single Jet INSERT.
+''' Flattens a prefix data file to one line per prefix in a temp text file, then loads its lines
+''' into Prefixes in one transaction.
 ''' </summary>
 Public NotInheritable Class PrefixImportForm
 
@@ -25,10 +25,10 @@ Public NotInheritable Class PrefixImportForm
             Dim connString As String
             connString = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Program.DataDirectory & "\logbook.mdb;Jet OLEDB:Global Partial Bulk Ops=1"
 
-            Dim conn As New System.Data.OleDb.OleDbConnection(connString)
+            Dim conn As New Mono.Data.Sqlite.SqliteConnection(connString)
             ' The table is emptied before the file is read, so a later failure leaves it empty.
             Dim iCommand As String = "DELETE FROM Prefixes"
-            Dim dbdelcommand As New System.Data.OleDb.OleDbCommand(iCommand, conn)
+            Dim dbdelcommand As New Mono.Data.Sqlite.SqliteCommand(iCommand, conn)
             conn.Open()
             dbdelcommand.ExecuteNonQuery()
             conn.Close()
@@ -139,7 +139,7 @@ Public NotInheritable Class PrefixImportForm
                                 End Select
                             End If
                         Next
-                        ' SELECT * below takes these eleven fields in order, so they must match
+                        ' The INSERT below takes these eleven fields in order, so they must match
                         ' the column order of Prefixes.
                         tempfile.Write(pfx & ";" & country & ";" & mark & ";" & nwm & ";" & ituz & ";" & cqz & ";" & lat & ";" & lon & ";" & utc & ";" & invalid.ToString & ";" & hasSubPrefixes.ToString & ";")
                         tempfile.Write(vbCrLf)
@@ -165,13 +165,21 @@ Public NotInheritable Class PrefixImportForm
 
             'Import entire TEMP Text datafile into the PREFIX Data table.
             connString = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Program.DataDirectory & "\logbook.mdb;Jet OLEDB:Global Partial Bulk Ops=1"
-            Dim con As New System.Data.OleDb.OleDbConnection(connString)
-            ' "#" stands for the dot in a Jet text table name, and IN names the directory as a
-            ' Text database, with quotes doubled.
-            Dim iProperty As String = "INSERT INTO Prefixes SELECT * FROM " & "[tempprefixfile#txt]" & " IN '" & Replace(Program.DataDirectory, "'", "''") & "' 'Text;';"
-            Dim dbcommand As New System.Data.OleDb.OleDbCommand(iProperty, con)
+            Dim con As New Mono.Data.Sqlite.SqliteConnection(connString)
+            ' Each line of the temp file is one row of eleven fields; an empty field is stored as NULL.
+            Dim iProperty As String = "INSERT INTO Prefixes VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?);"
+            Dim dbcommand As New Mono.Data.Sqlite.SqliteCommand(iProperty, con)
             con.Open()
-            dbcommand.ExecuteNonQuery()
+            Dim importTransaction As Mono.Data.Sqlite.SqliteTransaction = con.BeginTransaction()
+            For Each tempLine As String In System.IO.File.ReadAllLines(Program.DataDirectory & "\tempprefixfile.txt")
+                Dim fields() As String = tempLine.Split(";"c)
+                dbcommand.Parameters.Clear()
+                For i As Integer = 0 To 10
+                    dbcommand.Parameters.AddWithValue(Nothing, If(fields(i) = "", CObj(DBNull.Value), fields(i)))
+                Next
+                dbcommand.ExecuteNonQuery()
+            Next
+            importTransaction.Commit()
             con.Close()
             ' If the INSERT throws, this is not reached and the temp file stays.
             Dim f As New System.IO.FileInfo(Program.DataDirectory & "\tempprefixfile.txt")
