@@ -1,0 +1,104 @@
+' Each test gets a fresh data folder holding the logbook.mdb the build made from logbook.sql.
+Public Class DataLayerTests
+    Private ReadOnly dataDir As String
+
+    Public Sub New()
+        Dim home As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", home)
+        dataDir = Path.Combine(home, "TelteRix")
+        Directory.CreateDirectory(dataDir)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "logbook.mdb"), Path.Combine(dataDir, "logbook.mdb"))
+        Program.DataDirectory = dataDir
+        AppDomain.CurrentDomain.SetData("DataDirectory", dataDir)
+    End Sub
+
+    Private Shared Function Field(owner As Object, name As String, Optional declaring As Type = Nothing) As Object
+        Return If(declaring, owner.GetType()).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner)
+    End Function
+
+    ' Answers the next file dialog with a path and its OK button, from a timer the modal loop runs.
+    Private Shared Sub AnswerFileDialog(dialog As FileDialog, fileName As String)
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim f As Form = CType(Field(dialog, "form", GetType(FileDialog)), Form)
+                               If f Is Nothing OrElse Not f.Visible Then Return
+                               t.Stop()
+                               CType(Field(dialog, "fileNameComboBox", GetType(FileDialog)), ComboBox).Text = fileName
+                               GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(dialog, {Nothing, EventArgs.Empty})
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Function ShowUntil(f As Form, label As Label) As String
+        f.Show()
+        Dim until As DateTime = DateTime.Now.AddSeconds(20)
+        While label.Text = "" AndAlso DateTime.Now < until
+            Application.DoEvents()
+        End While
+        f.Close()
+        Return label.Text
+    End Function
+
+    Private Function ImportAdif(text As String) As String
+        Dim adi As String = Path.Combine(dataDir, "in.adi")
+        File.WriteAllText(adi, text)
+        Dim f As New AdifImportForm()
+        AnswerFileDialog(f._openFileDialog, adi)
+        Return ShowUntil(f, f._completeLabel)
+    End Function
+
+    Private Shared Function LogRows() As Data.DataRow()
+        Return New DataTableAdapter().GetLogbook().Rows.Cast(Of Data.DataRow)().ToArray()
+    End Function
+
+    Private Const TwoQsos As String = "made-up log <EOH>" & vbCrLf &
+        "<CALL:6>DL1ABC <BAND:3>20m <MODE:4>RTTY <QSO_DATE:8>20240101 <TIME_ON:4>1200 <NAME:4>Hans <EOR>" & vbCrLf &
+        "<CALL:5>G4XYZ <FREQ:6>14.080 <MODE:3>PSK <SUBMODE:5>PSK31 <QSO_DATE:8>20240102 <TIME_ON:4>1300 <EOR>" & vbCrLf
+
+    <Fact>
+    Public Sub LoggingAQsoWritesALogBookRow()
+        Dim repo As New LogBookRepository()
+        repo.__ncf947357128205464b87503a("Hans", "Berlin", "PSK31", "cmt", "20m", "20240101", "120000", "DL1ABC", "599", "579", "50", "14.070000", "JO62", "EU-001", "001", "002", "BE", "Mitte", "note", "14", "28", "DL0QSL", "Germany")
+        Dim row As Data.DataRow = LogRows().Single()
+        Assert.Equal("DL1ABC|Hans|Berlin|PSK31|579|DL0QSL|Germany", String.Join("|", {row("CALL"), row("NAME"), row("QTH"), row("MODE"), row("RST_SENT"), row("QSL_VIA"), row("COUNTRY")}))
+        Assert.Equal(1, repo.CountByCallsign("DL1ABC"))
+    End Sub
+
+    <Fact>
+    Public Sub AdifImportAddsTheRecordsOfTheFile()
+        Assert.Equal("2 log entries imported!", ImportAdif(TwoQsos))
+        Dim rows As Data.DataRow() = LogRows()
+        Assert.Equal("DL1ABC 20m RTTY|G4XYZ 20m PSK31", String.Join("|", rows.Select(Function(r) r("CALL") & " " & r("BAND") & " " & r("MODE"))))
+        ' An empty field is stored as NULL.
+        Assert.True(rows(1).IsNull("NAME"))
+    End Sub
+
+    <Fact>
+    Public Sub AdifImportSkipsAQsoAlreadyInTheLog()
+        ImportAdif(TwoQsos)
+        ImportAdif(TwoQsos.Replace("G4XYZ", "G4ZZZ"))
+        Assert.Equal("DL1ABC G4XYZ G4ZZZ", String.Join(" ", LogRows().Select(Function(r) r("CALL"))))
+    End Sub
+
+    <Fact>
+    Public Sub AdifImportOfAFileWithoutRecordsReportsIt()
+        Assert.Equal("Empty ADIF file, nothing to import!", ImportAdif("header only <EOH>" & vbCrLf))
+        Assert.Empty(LogRows())
+    End Sub
+
+    <Fact>
+    Public Sub PrefixFileImportThenLookupFindsTheCountry()
+        Dim dat As String = Path.Combine(dataDir, "cty.dat")
+        File.WriteAllText(dat, "Germany:14:28:EU:51.00:-10.00:-1.0:DL:" & vbCrLf & "    DA,DL;" & vbCrLf &
+                               "England:14:27:EU:52.77:1.47:0.0:G:G,M;" & vbCrLf)
+        Dim f As New PrefixImportForm()
+        AnswerFileDialog(CType(Field(f, "openFileDialog1"), FileDialog), dat)
+        Assert.Equal("4 log entries imported!", ShowUntil(f, f._completeLabel))
+        Dim lookup As New PrefixLookup()
+        Assert.Equal("DL|DL|Germany|14|28|EU", String.Join("|", lookup.FindPrefix("DL1ABC").Take(6)))
+        Assert.Equal("England", lookup.FindPrefix("M0XYZ")(2))
+        ' A callsign no prefix matches gives an array of Nothing.
+        Assert.True(lookup.FindPrefix("ZZ9").All(Function(v) v Is Nothing))
+    End Sub
+
+End Class
