@@ -454,9 +454,10 @@ Public Class LogBookForm
                         End If
                         'For removing multiple rows from gridview
                         For Each objRow As DataGridViewRow In LogBookGrid.SelectedRows()
-                            ' Removing a bound grid row deletes its DataRow. Update then sends the
+                            ' Deleting the bound DataRow also removes its grid row (under Mono,
+                            ' Rows.Remove leaves the DataRow in place). Update then sends the
                             ' deletes.
-                            LogBookGrid.Rows.Remove(objRow)
+                            CType(objRow.DataBoundItem, DataRowView).Delete()
                         Next
                         Repository.Update(Me.LogBookData)
                         Me.LogBookData.GetTables()("LogBook").AcceptChanges()
@@ -495,7 +496,8 @@ Public Class LogBookForm
         Dim uCount As Integer = 0
         Dim uIndexCount As Integer = 0
         ' Reads the triples back in the same column order as FormClosing writes them. A missing or
-        ' unparsable entry falls back to the column's position, a width of 70, and visible.
+        ' unparsable entry falls back to the column's position, a width of 70 (or the
+        ' column's minimum width, which Mono does not raise a smaller width to), and visible.
         For Each DGCol As DataGridViewColumn In LogBookGrid.Columns
             Try
                 DGCol.DisplayIndex = Int32.Parse(AryColumnSettings(uCount))
@@ -507,7 +509,7 @@ Public Class LogBookForm
             Try
                 DGCol.Width = Int32.Parse(AryColumnSettings(uCount))
             Catch
-                DGCol.Width = 70
+                DGCol.Width = Math.Max(70, DGCol.MinimumWidth)
             End Try
             uCount = uCount + 1
             Try

@@ -29,6 +29,20 @@ Public Class DataLayerTests
         t.Start()
     End Sub
 
+    Private Shared Sub AnswerMessageBoxYes()
+        Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If f.GetType().Name = "MessageBoxForm" Then
+                                       t.Stop()
+                                       f.DialogResult = DialogResult.Yes
+                                       Return
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
     Private Shared Function ShowUntil(f As Form, label As Label) As String
         f.Show()
         Dim until As DateTime = DateTime.Now.AddSeconds(20)
@@ -62,6 +76,53 @@ Public Class DataLayerTests
         Dim row As Data.DataRow = LogRows().Single()
         Assert.Equal("DL1ABC|Hans|Berlin|PSK31|579|DL0QSL|Germany", String.Join("|", {row("CALL"), row("NAME"), row("QTH"), row("MODE"), row("RST_SENT"), row("QSL_VIA"), row("COUNTRY")}))
         Assert.Equal(1, repo.CountByCallsign("DL1ABC"))
+    End Sub
+
+    <Fact>
+    Public Sub LogBookWindowViewsFindsAddsEditsAndDeletes()
+        ImportAdif(TwoQsos)
+        Dim f As New LogBookForm()
+        f.Show()
+        Dim table As Data.DataTable = f.LogBookData.GetTables()("LogBook")
+        Assert.Equal(2, table.Rows.Count)
+        Assert.False(f.TrySelectCallsign("N0BODY"))
+        Assert.True(f.TrySelectCallsign("G4XYZ"))
+        Assert.Equal(1, table.Rows.Count)
+        f.AddNewButton.PerformClick()
+        Assert.Equal("DL1ABC G4XYZ EDIT", String.Join(" ", table.Rows.Cast(Of Data.DataRow)().Select(Function(r) r("CALL"))))
+        table.Rows(2)("CALL") = "K1ABC"
+        f.LogBookGrid.CurrentCell = f.LogBookGrid.Rows(0).Cells("CALL")
+        AnswerMessageBoxYes()
+        f.DeleteButton.PerformClick()
+        f.Close()
+        Assert.Equal("G4XYZ K1ABC", String.Join(" ", LogRows().Select(Function(r) r("CALL"))))
+    End Sub
+
+    <Fact>
+    Public Sub AdifExportWritesTheWholeLog()
+        ImportAdif(TwoQsos)
+        Dim adi As String = Path.Combine(dataDir, "out.adi")
+        Dim f As New AdifExportForm()
+        AnswerFileDialog(f._saveDialog, adi)
+        Assert.Equal("2 log entries exported!", ShowUntil(f, f._statusLabel))
+        Dim text As String = File.ReadAllText(adi)
+        Assert.Contains("<BAND:3>20m <CALL:6>DL1ABC <MODE:4>RTTY <NAME:4>Hans <QSO_DATE:8>20240101 <TIME_ON:4>1200 <EOR>", text)
+        Assert.Contains("<MODE:3>PSK <SUBMODE:5>PSK31 ", text)
+    End Sub
+
+    <Fact>
+    Public Sub LogBookExportWritesTheSelectedRows()
+        ImportAdif(TwoQsos)
+        Dim adi As String = Path.Combine(dataDir, "sel.adi")
+        Dim f As New LogBookForm()
+        f.Show()
+        f.LogBookGrid.Rows(1).Selected = True
+        AnswerFileDialog(CType(Field(f, "_SaveFileDialog1"), FileDialog), adi)
+        f.GetType().GetMethod("tsmExport_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, EventArgs.Empty})
+        f.Close()
+        Dim text As String = File.ReadAllText(adi)
+        Assert.Contains("<CALL:5>G4XYZ ", text)
+        Assert.DoesNotContain("DL1ABC", text)
     End Sub
 
     <Fact>
