@@ -496,8 +496,8 @@ Public Class LogBookForm
         Dim uCount As Integer = 0
         Dim uIndexCount As Integer = 0
         ' Reads the triples back in the same column order as FormClosing writes them. A missing or
-        ' unparsable entry falls back to the column's position, a width of 70 (or the
-        ' column's minimum width, which Mono does not raise a smaller width to), and visible.
+        ' unparsable entry falls back to the column's position, a width of 70 (at least the
+        ' column's minimum width; under Mono a smaller width throws), and visible.
         For Each DGCol As DataGridViewColumn In LogBookGrid.Columns
             Try
                 DGCol.DisplayIndex = Int32.Parse(AryColumnSettings(uCount))

@@ -3,10 +3,7 @@ Public Class DataLayerTests
     Private ReadOnly dataDir As String
 
     Public Sub New()
-        Dim home As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", home)
-        dataDir = Path.Combine(home, "TelteRix")
-        Directory.CreateDirectory(dataDir)
+        dataDir = UseNewDataFolder()
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "logbook.mdb"), Path.Combine(dataDir, "logbook.mdb"))
         Program.DataDirectory = dataDir
         AppDomain.CurrentDomain.SetData("DataDirectory", dataDir)
