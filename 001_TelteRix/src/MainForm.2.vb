@@ -334,10 +334,10 @@ Partial Public NotInheritable Class MainForm
 
         SaveQsoToLog()
 
-        ' The new contact goes into the log book repository only while that window is visible.
-        ' MoveLast then selects the inserted row.
+        ' The log book window is refilled from the repository only while it is visible, so the
+        ' new contact shows. MoveLast then selects the inserted row.
         If LogBookForm.GetInstance().Visible Then
-            LogBookForm.GetInstance().Repository.InsertContact(LogBookForm.GetInstance().LogBookData.GetNewContact())
+            LogBookForm.GetInstance().Repository.Fill(LogBookForm.GetInstance().LogBookData.GetLogBookTable())
             LogBookForm.GetInstance().LogBookBinding.MoveLast()
         End If
         OutputBox.Focus()

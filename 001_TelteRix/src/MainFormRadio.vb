@@ -378,7 +378,7 @@ Partial Public NotInheritable Class MainForm
             Logger.Refresh()
             LogBookForm.GetInstance().SetCurrentCallsign("")
             LogBookForm.GetInstance().Show()
-            LogBookForm.GetInstance().Repository.Fill(LogBookForm.GetInstance().LogBookData.dataOp_log)
+            LogBookForm.GetInstance().Repository.Fill(LogBookForm.GetInstance().LogBookData.GetLogBookTable())
             LogBookForm.GetInstance().LogBookBinding.MoveLast()
             LogBookForm.GetInstance().Focus()
 
@@ -465,7 +465,7 @@ Partial Public NotInheritable Class MainForm
                                                                                       If LogBookForm.GetInstance().Visible = False Then
                                                                                           LogBookForm.GetInstance().Show()
                                                                                       End If
-                                                                                      LogBookForm.GetInstance().Repository.FillByCallsign(LogBookForm.GetInstance().LogBookData.dataOp_log, eti)
+                                                                                      LogBookForm.GetInstance().Repository.FillByCallsign(LogBookForm.GetInstance().LogBookData.GetLogBookTable(), eti)
                                                                                       LogBookForm.GetInstance().LogBookBinding.MoveLast()
                                                                                       OutputBox.Focus()
                                                                                   End If
@@ -611,7 +611,7 @@ Partial Public NotInheritable Class MainForm
                     If CallsignTextBox.Text.Length > 0 Then
                         SaveQsoToLog()
                         If LogBookForm.GetInstance().Visible = True Then
-                            LogBookForm.GetInstance().Repository.Fill(LogBookForm.GetInstance().LogBookData.dataOp_log)
+                            LogBookForm.GetInstance().Repository.Fill(LogBookForm.GetInstance().LogBookData.GetLogBookTable())
                             LogBookForm.GetInstance().LogBookBinding.MoveLast()
                         End If
                         LogoBox.Visible = False
@@ -621,7 +621,7 @@ Partial Public NotInheritable Class MainForm
                 Case Keys.Alt Or Keys.W
                     ClearLogForm()
                     If LogBookForm.GetInstance().Visible = True Then
-                        LogBookForm.GetInstance().Repository.Fill(LogBookForm.GetInstance().LogBookData.dataOp_log)
+                        LogBookForm.GetInstance().Repository.Fill(LogBookForm.GetInstance().LogBookData.GetLogBookTable())
                         LogBookForm.GetInstance().LogBookBinding.MoveLast()
                     End If
                     LogoBox.Visible = False

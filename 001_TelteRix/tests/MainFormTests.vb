@@ -171,8 +171,8 @@ Public Class MainFormTests
         Assert.Equal("009", serial.Text)
 
         Dim book As LogBookForm = LogBookForm.GetInstance()
-        book.Repository.Fill(book.LogBookData.dataOp_log)
-        Assert.Equal(2, book.LogBookData.dataOp_log.Rows.Count)
+        book.Repository.Fill(book.LogBookData.GetLogBookTable())
+        Assert.Equal(2, book.LogBookData.GetLogBookTable().Rows.Count)
         Assert.False(main.SearchButton.Enabled)
         CloseMain(main)
     End Sub
