@@ -40,8 +40,11 @@ Public Class MainFormTests
                                     Next
                                 End Sub
         closer.Start()
-        action()
-        closer.Stop()
+        Try
+            action()
+        Finally
+            closer.Stop()
+        End Try
         Return seen
     End Function
 
@@ -180,6 +183,8 @@ Public Class MainFormTests
     <Fact>
     Sub EachSettingsOpenerOpensItsForm()
         Dim main As MainForm = OpenMain()
+        ' Another test may leave the import window's shared instance closed.
+        GetType(AdifImportForm).GetField("LuckyInstance", Members).SetValue(Nothing, Nothing)
         For Each opener As String() In {New String() {"EffectMenuItem", "RigControlForm"}, New String() {"TransformMenuItem", "SerialPortSetupForm"},
                                         New String() {"BrushMenuItem", "FskPortSettingsForm"}, New String() {"SizeMenuItem", "SampleFrequencyForm"},
                                         New String() {"ColorMenuItem", "AudioSetupForm"}, New String() {"ImportMenuItem", "AdifImportForm"},
