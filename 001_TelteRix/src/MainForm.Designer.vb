@@ -811,7 +811,7 @@ Partial Public NotInheritable Class MainForm
         '
         Me.ModeComboBox.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ModeComboBox.Items.AddRange(New Object() {"PSK", "QPSK Normal", "QPSK Inverted", "MFSK Normal", "MFSK Inverted", "RTTY Normal", "RTTY Inverted"})
-        Me.ModeComboBox.Size = New System.Drawing.Size(100, 25)
+        Me.ModeComboBox.Size = New System.Drawing.Size(92, 25)
         Me.ModeComboBox.ToolTipText = "Mode"
         Me.ModeComboBox.Name = "ModeComboBox"
         '
