@@ -6,6 +6,8 @@ cd "$(dirname "$0")"
 ./build.sh || exit 1
 runner=$(ls -d "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 export MONO_IOMAP=all
+# The pty shim (stubs/Rig): lets the rig-control tests open a socat pseudo-terminal as a serial port.
+export LD_PRELOAD=$PWD/stubs/Rig/libptyshim.so
 passed=0; failed=0; status=0
 for dll in 001_TelteRix/tests/bin/Debug/net48/TelteRix.Tests.dll \
            002_MigrateMacros/tests/bin/Debug/net48/MigrateMacros.Tests.dll \

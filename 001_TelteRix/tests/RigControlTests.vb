@@ -3,15 +3,15 @@ Imports System.Text
 Imports System.Threading
 
 ''' <summary>
-''' Plays the rig on a socat pty pair. The program's end is linked as /dev/ttyUSB97, a name Mono
-''' lists among the serial ports; the rig's end is read by a thread into Heard. Run with the pty
+''' Plays the rig on a socat pty pair. The program's end is linked as port (/dev/ttyUSB9x, a name
+''' Mono lists among the serial ports); the rig's end is read by a thread into Heard. Run with the pty
 ''' shim preloaded (test.sh does). New(type) saves rig settings for that radio type on this port
 ''' and opens it through RigController2.
 ''' </summary>
 Public NotInheritable Class RigLine
     Implements IDisposable
-    Public Const Port As String = "/dev/ttyUSB97"
-    Private Const RigEnd As String = "/tmp/telterix-rig"
+    Public ReadOnly Port As String
+    Private ReadOnly RigEnd As String
     Private ReadOnly socat As Process
     Private ReadOnly rig As IO.FileStream
     Private ReadOnly received As New List(Of Byte)
@@ -22,7 +22,9 @@ Public NotInheritable Class RigLine
         Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\TelteRix")
     End Sub
 
-    Public Sub New(Optional radioType As String = Nothing, Optional pttCat As Boolean = True, Optional pttRts As Boolean = False)
+    Public Sub New(Optional radioType As String = Nothing, Optional pttCat As Boolean = True, Optional pttRts As Boolean = False, Optional link As String = "/dev/ttyUSB97")
+        Port = link
+        RigEnd = "/tmp/telterix-rig-" & Path.GetFileName(link)
         ' A killed socat leaves its links behind.
         File.Delete(Port) : File.Delete(RigEnd)
         socat = Process.Start("socat", "pty,raw,echo=0,link=" & Port & " pty,raw,echo=0,link=" & RigEnd)
@@ -46,6 +48,7 @@ Public NotInheritable Class RigLine
         If radioType Is Nothing Then Return
         Dim s As New RigSettings
         s.SetComPort(Port) : s.SetRadioType(radioType) : s.SetBaudRate("9600") : s.SetRtsHandshake(False)
+        s.SetRtsHigh(False) : s.SetDtrHigh(False) : s.SetIcomAddress("3a")
         s.SetPttCat(pttCat) : s.SetPttOnRts(pttRts) : s.SetPttOnDtr(False)
         s.SaveSettings()
         Control = New RigController2
@@ -89,44 +92,188 @@ Public NotInheritable Class RigLine
     End Sub
 End Class
 
-Public Class RigProbe
+Public Class RigControlTests
+    Private Shared ReadOnly Ft747Status As String = "00 00 14 07 40" & String.Concat(Enumerable.Repeat(" 00", 19)) & " 08" & String.Concat(Enumerable.Repeat(" 00", 320))
+
+    ''' <summary>
+    ''' One row per driver class: the read request, the rig's reply (and its mode reply where the
+    ''' mode is asked apart), what RigController2 then reads (frequency, mode, band), and what it
+    ''' writes to set 14.070 MHz, USB, and to key and unkey by CAT.
+    ''' </summary>
     <Theory>
-    <InlineData("TS-2000", "IF00014074000     +00000000002" & "0000000;", False)>
-    <InlineData("Kenwood", "IF00014074000     +000000000020000000;", False)>
-    <InlineData("TS-590", "IF00014074000     +000000000020000000;", False)>
-    <InlineData("FLEX-6300", "ZZIF00014074000     +0000000000010000000;", False)>
-    <InlineData("Elecraft K3", "FA00014074000;MD2;", False)>
-    <InlineData("FT-2000", "FA14074000;MD02;", False)>
-    <InlineData("FT-891", "FA014074000;MD02;", False)>
-    <InlineData("FT-817", "01 40 74 00 01", True)>
-    <InlineData("FT-747", "00 00 14 07 40 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 08 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00", True)>
-    <InlineData("FT-840", "00 00 15 79 A8 00 00 01 00 00 00 00 00 00 00 00 00 00 00", True)>
-    <InlineData("FT-890", "00 00 15 79 A8 00 00 01 00 00 00 00 00 00 00 00 00 00 00", True)>
-    <InlineData("FT-920", "00 00 D6 C0 90 00 00 40 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00", True)>
-    <InlineData("FT-1000D", "00 01 57 A0 80 00 00 01 00 00 00 00 00 00 00 00", True)>
-    <InlineData("FT-100", "00 00 AB CD 40 01 00 00 00 00 00 00 00 00 00 00", True)>
-    <InlineData("IC-7300", "FE FE E0 3A 03 00 40 07 14 00 FD FE FE E0 3A 04 01 01 FD", True)>
-    <InlineData("TenTec Orion", "40 41 00 D6 C0 90 0D 40 52 4D 4D 30 0D", True)>
-    <InlineData("TenTec Omni VII", "41 00 D6 C0 90 0D 4D 31 31 0D", True)>
-    <InlineData("TenTec Eagle", "@AF14074000" & vbCr & "@RMM0" & vbCr & "", False)>
-    Public Sub Probe(t As String, reply As String, hex As Boolean)
-        Using rig As New RigLine(t)
+    <InlineData("TS-2000", False, "IF;", "IF00014074000     +00000000002" & "0000000;", "", "00014074000 USB 20m", "FA00014070000;MD2;TX0;RX;")>
+    <InlineData("Kenwood", False, "IF;", "IF00014074000     +00000000002" & "0000000;", "", "00014074000 USB 20m", "FA00014070000;MD2;TX;RX;")>
+    <InlineData("TS-590", False, "IF;", "IF00014074000     +00000000002" & "0000000;", "", "00014074000 USB 20m", "FA00014070000;MD2;TX1;RX;")>
+    <InlineData("FLEX-6300", False, "ZZIF;", "ZZIF00014074000     +000000000001" & "0000000;", "", "00014074000 USB 20m", "ZZFA00014070000;ZZMD01;ZZTX1;ZZTX0;")>
+    <InlineData("Elecraft K3", False, "FA;", "FA00014074000;", "MD2;", "00014074000 USB 20m", "FA00014070000;MD2;TX;RX;")>
+    <InlineData("FT-2000", False, "FA;", "FA14074000;", "MD02;", "14074000 USB 20m", "FA14070000;MD02;MX1;MX0;")>
+    <InlineData("FT-891", False, "FA;", "FA014074000;", "MD02;", "014074000 USB 20m", "FA014070000;MD02;MX1;MX0;")>
+    <InlineData("TenTec Eagle", False, "?AF" & vbCr, "@AF14074000" & vbCr, "@RMM0" & vbCr, "14074000 USB 20m", "*AF14070000" & vbCr & "*RMM0" & vbCr & "*TK" & vbCr & "*TU" & vbCr)>
+    <InlineData("TenTec Orion", True, "3F 41 0D", "40 41 00 D6 C0 90 0D", "40 52 4D 4D 30 0D", "14074000 USB 20m", "2A 41 44 36 42 30 46 2A 52 4D 4D 30 0D 2A 54 4B 0D 2A 54 55 0D")>
+    <InlineData("TenTec Omni VII", True, "3F 41 0D", "41 00 D6 C0 90 0D", "4D 31 31 0D", "14074000 USB 20m", "2A 41 44 36 42 30 46 2A 4D 31 31 0D 2A 04 00 0D 2A 00 00 0D")>
+    <InlineData("IC-7300", True, "FE FE 3A E0 03 FD", "FE FE E0 3A 03 00 40 07 14 00 FD", "FE FE E0 3A 04 01 01 FD", "0014074000 USB 20m", "FE FE 3A E0 00 00 00 07 14 00 FD FE FE 3A E0 01 01 02 FD FE FE 3A E0 1C 00 01 FD FE FE 3A E0 1C 00 00 FD")>
+    <InlineData("FT-817", True, "00 00 00 00 03", "01 40 74 00 01", "", "014074000 USB 20m", "01 40 70 00 01 01 00 00 00 07 00 00 00 00 08 00 00 00 00 88")>
+    <InlineData("FT-747", True, "00 00 00 00 10", "747", "", "14074000 USB 20m", "00 70 40 01 0A 00 00 00 01 0C 00 00 00 01 0F 00 00 00 00 0F")>
+    <InlineData("FT-840", True, "00 00 00 02 10", "00 00 15 79 A8 00 00 01 00 00 00 00 00 00 00 00 00 00 00", "", "14074000 USB 20m", "00 70 40 01 0A 01 00 00 00 0C 00 00 00 01 0F 00 00 00 00 0F")>
+    <InlineData("FT-890", True, "00 00 00 02 10", "00 00 15 79 A8 00 00 01 00 00 00 00 00 00 00 00 00 00 00", "", "14074000 USB 20m", "00 70 40 01 0A 01 00 00 00 0C 00 00 00 01 0F 00 00 00 00 0F")>
+    <InlineData("FT-920", True, "00 00 00 02 10", "00 00 D6 C0 90 00 00 40 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00 00", "", "14074000 USB 20m", "00 70 40 01 0A 01 00 00 00 08")>
+    <InlineData("FT-1000D", True, "00 00 00 02 10", "00 01 57 9A 80 00 00 01 00 00 00 00 00 00 00 00", "", "14074000 USB 20m", "00 70 40 01 0A 01 00 00 00 0C 00 00 00 01 0F 00 00 00 00 0F")>
+    <InlineData("FT-100", True, "00 00 00 00 10", "00 00 AB CD 40 01 00 00 00 00 00 00 00 00 00 00", "", "14074000 USB 20m", "00 70 40 01 0A 00 00 00 01 0C 00 00 00 01 0F 00 00 00 00 0F")>
+    Public Sub EachDriverReadsAndSetsTheRig(type As String, hex As Boolean, request As String, reply As String, modeReply As String, shown As String, sets As String)
+        Using rig As New RigLine(type)
             Assert.True(rig.Opened)
-            Dim p0 = rig.Poll()
-            Dim req = rig.Heard(Not hex)
-            rig.Say(reply, hex)
-            Dim p1 = rig.Poll()
-            Dim p2 = rig.Poll()
+            Dim value As String = ""
+            rig.Control.ReadResponse(value)
+            Assert.EndsWith(request, rig.Heard(Not hex))
+            rig.Say(If(reply = "747", Ft747Status, reply), hex)
+            If modeReply <> "" Then
+                rig.Control.ReadSetting(value)
+                rig.Say(modeReply, hex)
+            End If
+            Assert.Equal(shown, rig.Poll())
             rig.Heard()
             rig.Control.SendCommand("14070000")
-            Dim sf = rig.Heard(Not hex)
-            rig.Control.SendControl("RTTY")
-            Dim sm = rig.Heard(Not hex)
-            rig.Control.BeginPolling()
-            Dim pon = rig.Heard(Not hex)
-            rig.Control.EndPolling()
-            Dim poff = rig.Heard(Not hex)
-            File.AppendAllText("/tmp/probe/out.txt", String.Join(" | ", {t, p0, req, p1, p2, sf, sm, pon, poff}) & vbLf)
+            rig.Control.SendControl("USB")
+            Assert.True(rig.Control.BeginPolling())
+            Assert.True(rig.Control.EndPolling())
+            Assert.Equal(sets, rig.Heard(Not hex))
         End Using
     End Sub
+
+    ''' <summary>
+    ''' PTT by RTS alone: no CAT bytes, and the pty shim's log shows the line go up and down.
+    ''' </summary>
+    <Fact>
+    Public Sub PttByRtsRaisesAndDropsTheLine()
+        Dim log As String = Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("PTYSHIM_LOG", log)
+        Using rig As New RigLine("TS-590", pttCat:=False, pttRts:=True)
+            File.WriteAllText(log, "")
+            Assert.True(rig.Control.BeginPolling())
+            Assert.True(rig.Control.EndPolling())
+            Assert.Equal("", rig.Heard(True))
+            Assert.Equal({"RTS 1", "RTS 0"}, File.ReadAllLines(log).Select(Function(l) l.Substring(l.IndexOf(" "c) + 1)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RigDialogSavesAndTheNextLoadShowsIt()
+        Using line As New RigLine()
+            Using form As New RigControlForm
+                form.Show()
+                Ctl(form, "cmbRadioType").SelectedItem = "TS-590(S)(SG)"
+                Ctl(form, "cmbSerialPort").SelectedItem = line.Port
+                Ctl(form, "cmbBaudRate").SelectedItem = "4800"
+                Ctl(form, "cbPTTonRTS").Checked = True
+                Ctl(form, "btnSave").PerformClick()
+            End Using
+            Dim saved As New RigSettings
+            Assert.Equal({line.Port, "TS-590(S)(SG)", "4800", "True"}, {saved.GetComPort(), saved.GetRadioType(), saved.GetBaudRate(), saved.GetPttOnRts().ToString()})
+            Using again As New RigControlForm
+                again.Show()
+                Assert.Equal({line.Port, "TS-590(S)(SG)", "4800", "True"}, {Ctl(again, "cmbSerialPort").SelectedItem, Ctl(again, "cmbRadioType").SelectedItem, Ctl(again, "cmbBaudRate").SelectedItem, Ctl(again, "cbPTTonRTS").Checked.ToString()})
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The FSK dialog's choices, applied as the main form applies them, key a TinyFSK interface:
+    ''' PTT level and rate commands on connect, then key, one character, unkey.
+    ''' </summary>
+    <Fact>
+    Public Sub FskDialogSavesAndTinyFskKeysThePort()
+        Using line As New RigLine(link:="/dev/ttyUSB98")
+            Using form As New FskPortSettingsForm
+                form.Show()
+                form.FskPortComboBox.SelectedItem = line.Port
+                form.PttLineComboBox.SelectedIndex = 2
+                form.SoftFskCheckBox.Checked = False
+                form.TinyFskCheckBox.Checked = True
+                form.TinyFskPolarityComboBox.SelectedItem = "High"
+                form.btnSave.PerformClick()
+            End Using
+            Dim saved As New FskPortSettings
+            Assert.Equal({line.Port, "2", "False", "True"}, {saved.GetPortName(), saved.GetPttSignal().ToString(), saved.GetSoftFsk().ToString(), saved.GetTinyFsk().ToString()})
+            Dim fsk As New SerialPortController
+            fsk.SetPortName(saved.GetPortName())
+            fsk.SetBaudRate(45)
+            fsk.SetUsesNativeHandle(saved.GetSoftFsk())
+            fsk.SetUsesSerialPort(saved.GetTinyFsk())
+            fsk.SetPttLevel(saved.GetTinyFskPolarity())
+            Assert.True(fsk.Connect())
+            fsk.SetKeyed(True)
+            fsk.SendByte(AscW("R"c))
+            fsk.SetKeyed(False)
+            fsk.Disconnect()
+            Assert.Equal("~0~4[R]", line.Heard(True))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SerialPttDialogSavesThePortAndLines()
+        Using line As New RigLine(link:="/dev/ttyUSB99")
+            Using form As New SerialPortSetupForm
+                form.Show()
+                form.SerialPortComboBox.SelectedItem = line.Port
+                form.RtsAsPttCheckBox.Checked = True
+                form.DtrAsPttCheckBox.Checked = False
+                form.SaveButton.PerformClick()
+            End Using
+            Dim saved As New ComportSettings
+            Assert.Equal({line.Port, "True", "False"}, {saved.GetComportName(), saved.GetRtsAsPtt().ToString(), saved.GetDtrAsPtt().ToString()})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TxOffsetDialogSavesTheOffset()
+        Using form As New TxOffsetForm
+            form.Show()
+            Ctl(form, "txtTXOffset").Text = "123"
+            Ctl(form, "btnSave").PerformClick()
+        End Using
+        Assert.Equal(123, New AppSettings().GetTxOffset())
+    End Sub
+
+    <Fact>
+    Public Sub NoPortMeansNoRigControl()
+        Dim s As New RigSettings
+        s.SetComPort("None")
+        s.SaveSettings()
+        Dim control As New RigController2
+        Dim frequency As String = "unread"
+        Assert.False(control.OpenRig())
+        Assert.False(control.QueryRigStatus())
+        Assert.False(control.ReadResponse(frequency))
+        Assert.False(control.BeginPolling())
+        Assert.Equal("unread", frequency)
+    End Sub
+
+    <Fact>
+    Public Sub APortThatIsGoneFailsToOpen()
+        Dim control As RigController2
+        Using rig As New RigLine("IC-7300")
+            control = rig.Control
+        End Using
+        Assert.False(control.QueryRigStatus())
+    End Sub
+
+    ''' <summary>
+    ''' A CI-V frame cut short is dropped, and the last good reading stays. The rig first acks
+    ''' an earlier PTT command, as a real one does; the driver drops that ack.
+    ''' </summary>
+    <Fact>
+    Public Sub AGarbledReplyLeavesTheLastReading()
+        Using rig As New RigLine("IC-7300")
+            rig.Poll()
+            rig.Say("FE FE E0 3A FB FD", True)
+            rig.Say("FE FE E0 3A 03 00 40 07 14 00 FD", True)
+            Assert.StartsWith("0014074000 ", rig.Poll())
+            rig.Say("FE FE E0 3A 03 00 50 FD", True)
+            Assert.StartsWith("0014074000 ", rig.Poll())
+        End Using
+    End Sub
+
+    Private Shared Function Ctl(form As Form, name As String) As Object
+        Return form.Controls.Find(name, True)(0)
+    End Function
 End Class
