@@ -273,6 +273,20 @@ Public Class RigControlTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LptDialogSavesTheAddressThatParallelPortOpens()
+        Using form As New PortSettingsForm
+            form.Show()
+            Ctl(form, "cmbLPTPortAddress").SelectedItem = "378"
+            Ctl(form, "btnSave").PerformClick()
+        End Using
+        Dim lpt As New ParallelPort
+        lpt.SetAddressText(New PortAddressSettings().GetAddress())
+        lpt.OpenPort()
+        Assert.Equal("378", lpt.GetAddressText())
+        Assert.True(lpt.IsPortOpen())
+    End Sub
+
     Private Shared Function Ctl(form As Form, name As String) As Object
         Return form.Controls.Find(name, True)(0)
     End Function
