@@ -18,7 +18,6 @@ Public NotInheritable Class MountCommandEngine
     Private periodMs As Integer = 1
     Private segments As Integer = 1
     Private streams As Object
-    Private mode As ProtocolMode = ProtocolMode.Divisor
     Private tickThread As Thread
     Private running As Boolean
 
@@ -50,8 +49,10 @@ Public NotInheritable Class MountCommandEngine
         streams = list
     End Sub
 
+    ''' <summary>
+    ''' Sets how the period is used. Divisor, the only mode, is what the clock does.
+    ''' </summary>
     Public Sub bhf(ByVal value As ProtocolMode)
-        mode = value
     End Sub
 
     ''' <summary>

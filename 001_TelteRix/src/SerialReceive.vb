@@ -12,6 +12,7 @@ Public Module SerialReceive
     Private ReadOnly onDataReceived As MethodInfo = GetType(SerialPort).GetMethod("OnDataReceived", BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {GetType(SerialDataReceivedEventArgs)}, Nothing)
     Private ReadOnly charsArgs As Object() = {Activator.CreateInstance(GetType(SerialDataReceivedEventArgs), BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Object() {SerialData.Chars}, Nothing)}
     Private ReadOnly ports As New List(Of WeakReference)
+    Private ReadOnly polling As New Object
     Private pollTimer As Timer
 
     ''' <summary>
@@ -33,7 +34,7 @@ Public Module SerialReceive
     ''' Ports that have been collected are dropped from the list.
     ''' </summary>
     Private Sub Poll(ByVal state As Object)
-        If Not Monitor.TryEnter(onDataReceived) Then Return
+        If Not Monitor.TryEnter(polling) Then Return
         Try
             Dim waiting As New List(Of SerialPort)
             SyncLock ports
@@ -54,7 +55,7 @@ Public Module SerialReceive
                 If count > 0 Then onDataReceived.Invoke(port, charsArgs)
             Next
         Finally
-            Monitor.Exit(onDataReceived)
+            Monitor.Exit(polling)
         End Try
     End Sub
 End Module

@@ -27,11 +27,13 @@ Public NotInheritable Class RigLine
         RigEnd = "/tmp/telterix-rig-" & Path.GetFileName(link)
         ' A killed socat leaves its links behind.
         File.Delete(Port) : File.Delete(RigEnd)
-        socat = Process.Start("socat", "pty,raw,echo=0,link=" & Port & " pty,raw,echo=0,link=" & RigEnd)
-        Dim until As Date = Now.AddSeconds(5)
-        While Not (File.Exists(Port) AndAlso File.Exists(RigEnd)) AndAlso Now < until
-            Thread.Sleep(20)
-        End While
+        ' socat reports its links ready (and the ptys set raw) with "starting data transfer loop".
+        Dim start As New ProcessStartInfo("socat", "-d -d pty,raw,echo=0,link=" & Port & " pty,raw,echo=0,link=" & RigEnd)
+        start.UseShellExecute = False
+        start.RedirectStandardError = True
+        socat = Process.Start(start)
+        Do
+        Loop Until socat.StandardError.ReadLine().Contains("starting data transfer loop")
         rig = New IO.FileStream(RigEnd, FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
         Dim reader As New Thread(Sub()
                                      Dim b(255) As Byte, n As Integer
