@@ -58,7 +58,7 @@ Public NotInheritable Class RigLine
     End Sub
 
     ''' <summary>
-    ''' The bytes the program wrote within the last 300 ms, as hex ("FE FE …") or as text.
+    ''' What the program wrote since the last call, after a 300 ms wait, as hex ("FE FE …") or text.
     ''' </summary>
     Public Function Heard(Optional asText As Boolean = False) As String
         Thread.Sleep(300)
