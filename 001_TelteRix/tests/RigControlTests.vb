@@ -91,6 +91,7 @@ Public NotInheritable Class RigLine
         socat.Kill()
         socat.WaitForExit()
         rig.Dispose()
+        File.Delete(Port) : File.Delete(RigEnd)
     End Sub
 End Class
 
