@@ -1,0 +1,48 @@
+Imports CoreAudioApi
+
+''' <summary>
+''' The sound devices VolumeControl and the audio setup dialog choose from: the active recording
+''' and playback endpoints, each named "Source (Device)", e.g. "Microphone (USB Audio Device)".
+''' The lists are read once, when the host is made.
+''' </summary>
+Public NotInheritable Class ConfigHost
+    Private recordingNames() As String
+    Private playbackNames() As String
+
+    Public Sub New()
+        recordingNames = ListEndpoints(EDataFlow.eCapture)
+        playbackNames = ListEndpoints(EDataFlow.eRender)
+    End Sub
+
+    Private Function ListEndpoints(ByVal flow As EDataFlow) As String()
+        Dim DevCollection As MMDeviceCollection = New MMDeviceEnumerator().EnumerateAudioEndPoints(flow, EDeviceState.DEVICE_STATE_ACTIVE)
+        Dim names(DevCollection.Count - 1) As String
+        For i As Integer = 0 To DevCollection.Count - 1
+            names(i) = DevCollection(i).FriendlyName.Trim() & " (" & DevCollection(i).AudioAdapterFriendlyName.Trim() & ")"
+        Next
+        Return names
+    End Function
+
+    ''' <summary>
+    ''' Recording device names; eso gives how many.
+    ''' </summary>
+    Public Function esr() As String()
+        Return recordingNames
+    End Function
+
+    Public Function eso() As Integer
+        Return recordingNames.Length
+    End Function
+
+    ''' <summary>
+    ''' Playback device names; esp gives how many.
+    ''' </summary>
+    Public Function ess() As String()
+        Return playbackNames
+    End Function
+
+    Public Function esp() As Integer
+        Return playbackNames.Length
+    End Function
+
+End Class
