@@ -18,7 +18,7 @@ Public NotInheritable Class ConfigHost
         Dim DevCollection As MMDeviceCollection = New MMDeviceEnumerator().EnumerateAudioEndPoints(flow, EDeviceState.DEVICE_STATE_ACTIVE)
         Dim names(DevCollection.Count - 1) As String
         For i As Integer = 0 To DevCollection.Count - 1
-            names(i) = DevCollection(i).FriendlyName.Trim() & " (" & DevCollection(i).AudioAdapterFriendlyName.Trim() & ")"
+            names(i) = DevCollection(i).FriendlyName
         Next
         Return names
     End Function

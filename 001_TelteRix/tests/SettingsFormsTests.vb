@@ -136,4 +136,31 @@ Public Class SettingsFormsTests
         Assert.Equal("CQ DX", New PreferencesStore().GetMcdSearchString())
     End Sub
 
+    <Fact>
+    Public Sub AudioSetupSavesDevicesLinesChannelAndVolumes()
+        NewDataFolder()
+        Dim host As New ConfigHost()
+        Dim volume As New VolumeControl("Stand-in Audio", "Stand-in Audio", "Microphone", "Speakers", host)
+        volume.SetRecordingVolume(40)
+        volume.SetPlaybackVolume(70)
+        Using f As New AudioSetupForm(host)
+            ShowForm(f)
+            Ctl(Of RadioButton)(f, "rbLeft").Checked = True
+            Ctl(Of ComboBox)(f, "cbSelectInput").SelectedIndex = 0
+            Ctl(Of ComboBox)(f, "cbSelectOutputLine").SelectedIndex = 0
+            Ctl(Of Button)(f, "btnSaveAudioConfig").PerformClick()
+        End Using
+        Dim settings As New AudioSettings()
+        Assert.Equal({"Stand-in Audio", "Microphone", "Stand-in Audio", "Speakers"}, {settings.GetInputDevice(), settings.GetInputLine(), settings.GetOutputDevice(), settings.GetOutputLine()})
+        Assert.Equal({40, 70, 1}, {settings.GetInputVolume(), settings.GetOutputVolume(), settings.GetInputChannel()})
+    End Sub
+
+    <Fact>
+    Public Sub VolumeControlFallsBackToFirstDeviceAndLine()
+        Dim recDevice As String = "Gone", playDevice As String = "Gone", recLine As String = "Line", playLine As String = "Line"
+        Dim volume As New VolumeControl(recDevice, playDevice, recLine, playLine, New ConfigHost())
+        Assert.Equal({"Stand-in Audio", "Microphone", "Stand-in Audio", "Speakers"}, {recDevice, recLine, playDevice, playLine})
+        Assert.Equal("0,0", volume.GetRecordingDeviceIndex() & "," & volume.GetPlaybackDeviceIndex())
+    End Sub
+
 End Class
