@@ -1,21 +1,10 @@
 Imports System.Net
 
 ''' <summary>
-''' Helpers for the settings, callbook and audio tests: a fresh data folder per test, message
-''' boxes answered, and web replies for the callbook client.
+''' Helpers for the settings, callbook and audio tests: message boxes answered, controls found by
+''' name, and web replies for the callbook client.
 ''' </summary>
 Friend Module SettingsTestSupport
-
-    ''' <summary>
-    ''' Points LocalApplicationData (XDG_DATA_HOME under Mono) at a new folder and returns its
-    ''' TelteRix folder.
-    ''' </summary>
-    Function NewDataFolder() As String
-        Dim root As String = Path.Combine(Path.GetTempPath(), "trx" & Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(Path.Combine(root, "TelteRix"))
-        Environment.SetEnvironmentVariable("XDG_DATA_HOME", root)
-        Return Path.Combine(root, "TelteRix")
-    End Function
 
     ''' <summary>
     ''' Runs action, closing every message box it shows; returns their captions.
