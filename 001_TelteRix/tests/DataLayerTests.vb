@@ -159,4 +159,13 @@ Public Class DataLayerTests
         Assert.True(lookup.FindPrefix("ZZ9").All(Function(v) v Is Nothing))
     End Sub
 
+    <Fact>
+    Public Sub FirstRunInstallMakesTheDataFolderFromBesideTheExe()
+        Directory.Delete(dataDir, True)
+        Assert.True(New DataFolderSetup().InstallDataFiles())
+        Assert.True({"ADIF2keywords.txt", "logbook.mdb", "schema.ini", "Preferences.xml", "Macros.xml"}.All(Function(n) File.Exists(Path.Combine(dataDir, n))))
+        ' A second run finds the files there and reports it.
+        Assert.False(New DataFolderSetup().InstallDataFiles())
+    End Sub
+
 End Class
