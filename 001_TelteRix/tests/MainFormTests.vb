@@ -49,7 +49,7 @@ Public Class MainFormTests
     End Function
 
     Private Shared Function OpenMain() As MainForm
-        AppDomain.CurrentDomain.SetData("DataDirectory", NewDataFolder())
+        AppDomain.CurrentDomain.SetData("DataDirectory", UseNewDataFolder())
         Call New DataFolderSetup().InstallDataFiles()
         Dim main As New MainForm()
         AnswerMessageBoxes(Sub() ShowForm(main))
@@ -90,7 +90,7 @@ Public Class MainFormTests
 
     <Fact>
     Sub StartCreatesTheDataFolderOnceThenOpensTheMainWindow()
-        Dim folder As String = NewDataFolder()
+        Dim folder As String = UseNewDataFolder()
         Directory.Delete(folder, True)
         Assert.Contains("Warning!", StartProgram())
         Assert.True(File.Exists(Path.Combine(folder, "logbook.mdb")))
