@@ -53,6 +53,8 @@ Partial Public NotInheritable Class MainForm
         Me.TransformMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BrushMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PenMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ListSeparatorOne = New System.Windows.Forms.ToolStripSeparator()
+        Me.TreeOpenItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.OptionsMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FileFilterItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AutoLookupMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -80,7 +82,6 @@ Partial Public NotInheritable Class MainForm
         Me.ListRenameItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ListCopyItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ListExportItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.TreeOpenItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.FileContextMenu = New System.Windows.Forms.ContextMenuStrip(Me.Components)
         Me.NoteContextMenu = New System.Windows.Forms.ContextMenuStrip(Me.Components)
         Me.ListContextMenu = New System.Windows.Forms.ContextMenuStrip(Me.Components)
@@ -503,7 +504,7 @@ Partial Public NotInheritable Class MainForm
         'ThemeMenuItem
         '
         Me.ThemeMenuItem.Name = "ThemeMenuItem"
-        Me.ThemeMenuItem.Text = "&Macros and Bands..."
+        Me.ThemeMenuItem.Text = "&Band Plan..."
         '
         'ToolSeparatorOne
         '
@@ -548,9 +549,18 @@ Partial Public NotInheritable Class MainForm
         Me.PenMenuItem.Name = "PenMenuItem"
         Me.PenMenuItem.Text = "&LPT PTT Port..."
         '
+        'ListSeparatorOne
+        '
+        Me.ListSeparatorOne.Name = "ListSeparatorOne"
+        '
+        'TreeOpenItem
+        '
+        Me.TreeOpenItem.Name = "TreeOpenItem"
+        Me.TreeOpenItem.Text = "M&CD Highlight Text..."
+        '
         'ToolsMenuItem
         '
-        Me.ToolsMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SettingsMenuItem, Me.ThemeMenuItem, Me.ToolSeparatorOne, Me.ColorMenuItem, Me.SizeMenuItem, Me.CropMenuItem, Me.ToolSeparatorTwo, Me.EffectMenuItem, Me.TransformMenuItem, Me.BrushMenuItem, Me.PenMenuItem})
+        Me.ToolsMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.SettingsMenuItem, Me.ThemeMenuItem, Me.ToolSeparatorOne, Me.ColorMenuItem, Me.SizeMenuItem, Me.CropMenuItem, Me.ToolSeparatorTwo, Me.EffectMenuItem, Me.TransformMenuItem, Me.BrushMenuItem, Me.PenMenuItem, Me.ListSeparatorOne, Me.TreeOpenItem})
         Me.ToolsMenuItem.Name = "ToolsMenuItem"
         Me.ToolsMenuItem.Text = "&Tools"
         '
@@ -613,47 +623,47 @@ Partial Public NotInheritable Class MainForm
         'FileOpenItem
         '
         Me.FileOpenItem.Name = "FileOpenItem"
-        Me.FileOpenItem.Text = "Call"
+        Me.FileOpenItem.Text = "Copy to Call"
         '
         'FileCopyItem
         '
         Me.FileCopyItem.Name = "FileCopyItem"
-        Me.FileCopyItem.Text = "Name"
+        Me.FileCopyItem.Text = "Copy to Name"
         '
         'FilePasteItem
         '
         Me.FilePasteItem.Name = "FilePasteItem"
-        Me.FilePasteItem.Text = "QTH"
+        Me.FilePasteItem.Text = "Copy to QTH"
         '
         'FileCutItem
         '
         Me.FileCutItem.Name = "FileCutItem"
-        Me.FileCutItem.Text = "RST Received"
+        Me.FileCutItem.Text = "Copy to RST Received"
         '
         'FileInfoItem
         '
         Me.FileInfoItem.Name = "FileInfoItem"
-        Me.FileInfoItem.Text = "Comment"
+        Me.FileInfoItem.Text = "Add to Comment"
         '
         'FileSortItem
         '
         Me.FileSortItem.Name = "FileSortItem"
-        Me.FileSortItem.Text = "County"
+        Me.FileSortItem.Text = "Copy to County"
         '
         'SortAscItem
         '
         Me.SortAscItem.Name = "SortAscItem"
-        Me.SortAscItem.Text = "Grid"
+        Me.SortAscItem.Text = "Copy to Grid"
         '
         'SortDescItem
         '
         Me.SortDescItem.Name = "SortDescItem"
-        Me.SortDescItem.Text = "CQ Zone"
+        Me.SortDescItem.Text = "Copy to CQ Zone"
         '
         'ShowGridItem
         '
         Me.ShowGridItem.Name = "ShowGridItem"
-        Me.ShowGridItem.Text = "Notes"
+        Me.ShowGridItem.Text = "Add to Notes"
         '
         'ShowRulerItem
         '
@@ -695,11 +705,6 @@ Partial Public NotInheritable Class MainForm
         Me.ListExportItem.Name = "ListExportItem"
         Me.ListExportItem.Text = "Highlight Color..."
         '
-        'TreeOpenItem
-        '
-        Me.TreeOpenItem.Name = "TreeOpenItem"
-        Me.TreeOpenItem.Text = "Highlight Text..."
-        '
         'FileContextMenu
         '
         Me.FileContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileOpenItem, Me.FileCopyItem, Me.FilePasteItem, Me.FileCutItem, Me.FileInfoItem, Me.FileSortItem, Me.SortAscItem, Me.SortDescItem, Me.ShowGridItem, Me.ShowRulerItem})
@@ -712,7 +717,7 @@ Partial Public NotInheritable Class MainForm
         '
         'ListContextMenu
         '
-        Me.ListContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ListOpenItem, Me.ListRenameItem, Me.ListCopyItem, Me.ListExportItem, Me.TreeOpenItem})
+        Me.ListContextMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ListOpenItem, Me.ListRenameItem, Me.ListCopyItem, Me.ListExportItem})
         Me.ListContextMenu.Name = "ListContextMenu"
         '
         'MainToolStrip
@@ -2353,6 +2358,7 @@ Partial Public NotInheritable Class MainForm
         AddHandler Me.TransformMenuItem.Click, New System.EventHandler(AddressOf Me.ShowSerialPortSetup)
         AddHandler Me.BrushMenuItem.Click, New System.EventHandler(AddressOf Me.ShowFskPortSettings)
         AddHandler Me.PenMenuItem.Click, New System.EventHandler(AddressOf Me.OnSettingsClick)
+        AddHandler Me.TreeOpenItem.Click, New System.EventHandler(AddressOf Me.ShowSearchText)
         AddHandler Me.ReportMenuItem.Click, New System.EventHandler(AddressOf Me.ToggleVuMeterVisible)
         AddHandler Me.HideToolbarItem.Click, New System.EventHandler(AddressOf Me.ToggleWaterfall)
         AddHandler Me.HelpContentsItem.Click, New System.EventHandler(AddressOf Me.CancelUpdateCheck)
@@ -2374,7 +2380,6 @@ Partial Public NotInheritable Class MainForm
         AddHandler Me.ListRenameItem.Click, New System.EventHandler(AddressOf Me.ChooseFont)
         AddHandler Me.ListCopyItem.Click, New System.EventHandler(AddressOf Me.ChooseColor)
         AddHandler Me.ListExportItem.Click, New System.EventHandler(AddressOf Me.ChooseColors)
-        AddHandler Me.TreeOpenItem.Click, New System.EventHandler(AddressOf Me.ShowSearchText)
         AddHandler Me.NewToolButton.Click, New System.EventHandler(AddressOf Me.ToggleTransmit)
         AddHandler Me.OpenToolButton.Click, New System.EventHandler(AddressOf Me.OnTxRxButtonClick)
         AddHandler Me.SaveToolButton.Click, New System.EventHandler(AddressOf Me.ToggleAfc)
