@@ -722,8 +722,8 @@ Partial Public NotInheritable Class MainForm
         '
         'MainToolStrip
         '
-        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewToolButton, Me.OpenToolButton, Me.ToolSeparatorThree, Me.SaveToolButton, Me.PrintToolButton, Me.PreviewToolButton, Me.ToolSeparatorFour, Me.AutoFrequencyButton, Me.CopyToolButton, Me.ToolSeparatorFive, Me.LockTxButton, Me.FollowCarrierButton, Me.ToolSeparatorSix, Me.ModeComboBox, Me.FontCombo, Me.ToolSeparatorSeven, Me.BoldToolButton, Me.ItalicToolButton, Me.UnderlineToolButton, Me.AlignLeftToolButton, Me.ToolSeparatorEight, Me.ExitToolButton, Me.HelpToolButton})
         Me.MainToolStrip.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
+        Me.MainToolStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewToolButton, Me.OpenToolButton, Me.ToolSeparatorThree, Me.SaveToolButton, Me.PrintToolButton, Me.PreviewToolButton, Me.ToolSeparatorFour, Me.AutoFrequencyButton, Me.CopyToolButton, Me.ToolSeparatorFive, Me.LockTxButton, Me.FollowCarrierButton, Me.ToolSeparatorSix, Me.ModeComboBox, Me.FontCombo, Me.ToolSeparatorSeven, Me.BoldToolButton, Me.ItalicToolButton, Me.UnderlineToolButton, Me.AlignLeftToolButton, Me.ToolSeparatorEight, Me.ExitToolButton, Me.HelpToolButton})
         Me.MainToolStrip.Location = New System.Drawing.Point(0, 24)
         Me.MainToolStrip.Name = "MainToolStrip"
         Me.MainToolStrip.Size = New System.Drawing.Size(785, 25)
