@@ -2,7 +2,7 @@ Public Class SettingsFormsTests
 
     <Fact>
     Public Sub BandPlanEditorSavesAndStoreReloads()
-        NewDataFolder()
+        UseNewDataFolder()
         Dim store As New BandConfigStore()
         Using f As New BandConfigForm()
             ShowForm(f)
@@ -18,7 +18,7 @@ Public Class SettingsFormsTests
 
     <Fact>
     Public Sub BandPlanEditorRefusesFractionalFrequency()
-        NewDataFolder()
+        UseNewDataFolder()
         Using f As New BandConfigForm()
             ShowForm(f)
             Ctl(Of TextBox)(f, "txt2").Text = "5357.5"
@@ -30,7 +30,7 @@ Public Class SettingsFormsTests
 
     <Fact>
     Public Sub BandStoreReplacesDamagedFileWithDefaults()
-        File.WriteAllText(Path.Combine(NewDataFolder(), "BandSettings.xml"), "<bands><band>")
+        File.WriteAllText(Path.Combine(UseNewDataFolder(), "BandSettings.xml"), "<bands><band>")
         Dim store As New BandConfigStore()
         Assert.Equal({"160m", "20m", "14070000", "70cm", "432200000"}, {store.GetWavelength(0), store.GetWavelength(5), store.GetFrequency(5), store.GetWavelength(12), store.GetFrequency(12)})
         Assert.True(store.GetLsbEnabled(3) AndAlso store.GetUsbEnabled(5) AndAlso Not store.GetToneEnabled(5))
@@ -38,7 +38,7 @@ Public Class SettingsFormsTests
 
     <Fact>
     Public Sub SampleRateInRangeIsSaved()
-        NewDataFolder()
+        UseNewDataFolder()
         Using f As New SampleFrequencyForm()
             ShowForm(f)
             Ctl(Of ComboBox)(f, "cmbSampleFrequency").Text = "11030"
@@ -49,7 +49,7 @@ Public Class SettingsFormsTests
 
     <Fact>
     Public Sub SampleRateOutsideRangeIsRefused()
-        NewDataFolder()
+        UseNewDataFolder()
         Using f As New SampleFrequencyForm()
             ShowForm(f)
             Ctl(Of ComboBox)(f, "cmbSampleFrequency").Text = "48001"
@@ -60,7 +60,7 @@ Public Class SettingsFormsTests
 
     <Fact>
     Public Sub WaterfallColoursSavedAndRestored()
-        NewDataFolder()
+        UseNewDataFolder()
         Using f As New WaterfallPaletteForm()
             ShowForm(f)
             Ctl(Of Button)(f, "btnLevel1").BackColor = Drawing.Color.FromArgb(1, 2, 3)
@@ -77,7 +77,7 @@ Public Class SettingsFormsTests
 
     <Fact>
     Public Sub MacroEditorSavesNameTextTimerAndColour()
-        NewDataFolder()
+        UseNewDataFolder()
         Using f As New MacroEditorForm()
             f.SetMacroId(2)
             ShowForm(f)
@@ -96,7 +96,7 @@ Public Class SettingsFormsTests
 
     <Fact>
     Public Sub MacroEditorFillsEmptyLabelAndTimer()
-        NewDataFolder()
+        UseNewDataFolder()
         Using f As New MacroEditorForm()
             ShowForm(f)
             Ctl(Of TextBox)(f, "txtKeyLabel").Text = ""
@@ -109,7 +109,7 @@ Public Class SettingsFormsTests
 
     <Fact>
     Public Sub OperatorInfoSavedWithPasswordEncrypted()
-        Dim folder As String = NewDataFolder()
+        Dim folder As String = UseNewDataFolder()
         Using f As New OperatorInfoForm()
             ShowForm(f)
             Ctl(Of TextBox)(f, "txtOperatorCallsign").Text = "PA3XYZ"
@@ -127,13 +127,40 @@ Public Class SettingsFormsTests
 
     <Fact>
     Public Sub SearchTextSavedToPreferences()
-        NewDataFolder()
+        UseNewDataFolder()
         Using f As New SearchTextForm()
             ShowForm(f)
             Ctl(Of TextBox)(f, "tbMCDSearchText").Text = "CQ DX"
             Ctl(Of Button)(f, "btnOK").PerformClick()
         End Using
         Assert.Equal("CQ DX", New PreferencesStore().GetMcdSearchString())
+    End Sub
+
+    <Fact>
+    Public Sub AudioSetupSavesDevicesLinesChannelAndVolumes()
+        UseNewDataFolder()
+        Dim host As New ConfigHost()
+        Dim volume As New VolumeControl("Stand-in Audio", "Stand-in Audio", "Microphone", "Speakers", host)
+        volume.SetRecordingVolume(40)
+        volume.SetPlaybackVolume(70)
+        Using f As New AudioSetupForm(host)
+            ShowForm(f)
+            Ctl(Of RadioButton)(f, "rbLeft").Checked = True
+            Ctl(Of ComboBox)(f, "cbSelectInput").SelectedIndex = 0
+            Ctl(Of ComboBox)(f, "cbSelectOutputLine").SelectedIndex = 0
+            Ctl(Of Button)(f, "btnSaveAudioConfig").PerformClick()
+        End Using
+        Dim settings As New AudioSettings()
+        Assert.Equal({"Stand-in Audio", "Microphone", "Stand-in Audio", "Speakers"}, {settings.GetInputDevice(), settings.GetInputLine(), settings.GetOutputDevice(), settings.GetOutputLine()})
+        Assert.Equal({40, 70, 1}, {settings.GetInputVolume(), settings.GetOutputVolume(), settings.GetInputChannel()})
+    End Sub
+
+    <Fact>
+    Public Sub VolumeControlFallsBackToFirstDeviceAndLine()
+        Dim recDevice As String = "Gone", playDevice As String = "Gone", recLine As String = "Line", playLine As String = "Line"
+        Dim volume As New VolumeControl(recDevice, playDevice, recLine, playLine, New ConfigHost())
+        Assert.Equal({"Stand-in Audio", "Microphone", "Stand-in Audio", "Speakers"}, {recDevice, recLine, playDevice, playLine})
+        Assert.Equal("0,0", volume.GetRecordingDeviceIndex() & "," & volume.GetPlaybackDeviceIndex())
     End Sub
 
 End Class
