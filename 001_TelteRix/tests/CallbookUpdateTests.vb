@@ -6,6 +6,7 @@ Imports System.Net
 ' http_proxy gives a user's run).
 Public Class CallbookUpdateTests
     Private Shared Port As Integer
+    Private Shared Updates As String
     Private Shared ReadOnly Server As WebServer.CallbookUpdateServer = StartServer()
 
     Private Shared Function StartServer() As WebServer.CallbookUpdateServer
@@ -14,7 +15,11 @@ Public Class CallbookUpdateTests
         Port = CType(probe.LocalEndpoint, IPEndPoint).Port
         probe.Stop()
         Dim data As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data")
-        Dim result As New WebServer.CallbookUpdateServer(Port, Path.Combine(data, "callbook.xml"), Path.Combine(data, "downloads"))
+        Updates = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "trxupd" & Port)).FullName
+        For Each f As String In Directory.GetFiles(Path.Combine(data, "downloads"))
+            File.Copy(f, Path.Combine(Updates, Path.GetFileName(f)), True)
+        Next
+        Dim result As New WebServer.CallbookUpdateServer(Port, Path.Combine(data, "callbook.xml"), Updates)
         result.Start()
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & Port)
         Return result
@@ -37,6 +42,68 @@ Public Class CallbookUpdateTests
     Public Sub CallbookLookupFillsTheStationFields()
         Assert.Equal({"False", "Username/password incorrect", "True", "Jane", "Springfield, IL 62701", "Illinois", "Sangamon", "EN59ar", "4", "8", "False", ""},
                      WithQrzUrl(AddressOf CallbookJobs.LookUpStation))
+    End Sub
+    Private Shared Function Field(Of T)(ByVal owner As Object, ByVal name As String) As T
+        Return CType(owner.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner), T)
+    End Function
+
+    Private Shared Sub Offer(ByVal version As String)
+        Dim file As String = Path.Combine(Updates, "LatestVersion.xml")
+        IO.File.WriteAllText(file, Text.RegularExpressions.Regex.Replace(IO.File.ReadAllText(file), "<version>.*</version>", "<version>" & version & "</version>"))
+    End Sub
+
+    ' Pumps messages until the message boxes have been given the answers in turn and the check has
+    ' ended; returns their texts.
+    ' It takes hold of the progress bar of the download window while that is open, and when the
+    ' download is reported it reads the installer saved in the temporary folder.
+    Private Shared Function Answer(ByVal main As MainForm, ByVal ParamArray answers() As DialogResult) As String
+        Dim seen As New List(Of String)
+        Dim closer As New Timer With {.Interval = 50}
+        AddHandler closer.Tick, Sub()
+                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                                        seen.Add(Field(Of String)(box, "msgbox_text"))
+                                        If seen.Last().StartsWith("The latest version has been downloaded") Then Saved = File.ReadAllBytes(Path.Combine(Path.GetTempPath(), "TelteRixSetup.exe"))
+                                        box.DialogResult = answers(seen.Count - 1)
+                                    Next
+                                End Sub
+        closer.Start()
+        Dim until As Date = Now.AddSeconds(20)
+        Dim check As Threading.Thread = Field(Of Threading.Thread)(Field(Of Object)(main, "ViewHost"), "updateThread")
+        While (seen.Count < answers.Length OrElse check.IsAlive) AndAlso Now < until
+            Application.DoEvents()
+            If Field(Of Form)(main, "Theme") IsNot Nothing Then Progress = Ctl(Of ProgressBar)(Field(Of Form)(main, "Theme"), "pbDownloadUpdate")
+            Threading.Thread.Sleep(10)
+        End While
+        closer.Stop()
+        Return String.Join("|", seen)
+    End Function
+    Private Shared Progress As ProgressBar
+    Private Shared Saved As Byte()
+
+    <Fact>
+    Public Sub UpdateCheckAtStartAndNowDownloadsTheInstaller()
+        AppDomain.CurrentDomain.SetData("DataDirectory", UseNewDataFolder())
+        Call New DataFolderSetup().InstallDataFiles()
+        Dim prefs As New PreferencesStore()
+        prefs.SetCheckForUpdates(True)
+        prefs.SavePreferences()
+        Offer("1.1.0.0")
+        Dim main As New MainForm()
+        main.Show()
+        Assert.StartsWith("New version found!", Answer(main, DialogResult.No))
+        Offer("1.0.0.0")
+        Field(Of ToolStripMenuItem)(main, "HelpContentsItem").PerformClick()
+        Assert.Equal("No new version detected", Answer(main, DialogResult.OK))
+        Offer("1.1.0.0")
+        ' An installer of 1 MB, so the download window stays open for many progress steps.
+        Dim installer(1 << 20) As Byte
+        Call New Random(9).NextBytes(installer)
+        File.WriteAllBytes(Path.Combine(Updates, "TelteRixSetup.exe"), installer)
+        Field(Of ToolStripMenuItem)(main, "HelpContentsItem").PerformClick()
+        Assert.StartsWith("New version found!", Answer(main, DialogResult.Yes, DialogResult.No).Split("|"c)(0))
+        Assert.Equal(100, Progress.Value)
+        Assert.Equal(installer, Saved)
+        AnswerMessageBoxes(Sub() main.Close())
     End Sub
 End Class
 
