@@ -43,6 +43,7 @@ Public Class CallbookUpdateTests
         Assert.Equal({"False", "Username/password incorrect", "True", "Jane", "Springfield, IL 62701", "Illinois", "Sangamon", "EN59ar", "4", "8", "False", ""},
                      WithQrzUrl(AddressOf CallbookJobs.LookUpStation))
     End Sub
+
     Private Shared Function Field(Of T)(ByVal owner As Object, ByVal name As String) As T
         Return CType(owner.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner), T)
     End Function
@@ -53,9 +54,8 @@ Public Class CallbookUpdateTests
     End Sub
 
     ' Pumps messages until the message boxes have been given the answers in turn and the check has
-    ' ended; returns their texts.
-    ' It takes hold of the progress bar of the download window while that is open, and when the
-    ' download is reported it reads the installer saved in the temporary folder.
+    ' ended; returns their texts. It takes hold of the download window's progress bar while that is
+    ' open, and when the download is reported it reads the installer saved in the temporary folder.
     Private Shared Function Answer(ByVal main As MainForm, ByVal ParamArray answers() As DialogResult) As String
         Dim seen As New List(Of String)
         Dim closer As New Timer With {.Interval = 50}
