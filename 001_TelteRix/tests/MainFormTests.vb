@@ -58,6 +58,16 @@ Public Class MainFormTests
 
     Private Shared Sub CloseMain(ByVal main As MainForm)
         AnswerMessageBoxes(Sub() main.Close())
+        ReleaseLogWindow()
+    End Sub
+
+    ''' <summary>
+    ''' Closing the main window makes the log window; it is released here, since Mono's finalizer
+    ''' can't dispose its tool strip once the display is gone.
+    ''' </summary>
+    Private Shared Sub ReleaseLogWindow()
+        LogBookForm.GetInstance().Dispose()
+        GetType(LogBookForm).GetField("instance", Members).SetValue(Nothing, Nothing)
     End Sub
 
     Private Shared Sub SaveWithAltS(ByVal main As MainForm)
@@ -84,6 +94,7 @@ Public Class MainFormTests
                                 End Sub
         closer.Start()
         Dim captions As String = AnswerMessageBoxes(Sub() Program.Main(New String() {}))
+        ReleaseLogWindow()
         Assert.StartsWith("TelteRix", title)
         Return captions
     End Function
