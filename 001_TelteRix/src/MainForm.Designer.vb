@@ -2318,10 +2318,10 @@ Partial Public NotInheritable Class MainForm
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(785, 566)
         Me.Controls.Add(Me.ContentView)
-        Me.Controls.Add(Me.ActiveRadio)
         Me.Controls.Add(Me.MainStatusStrip)
         Me.Controls.Add(Me.MainToolStrip)
         Me.Controls.Add(Me.MainMenu)
+        Me.Controls.Add(Me.ActiveRadio)
         Me.MainMenuStrip = Me.MainMenu
         Me.MinimumSize = New System.Drawing.Size(793, 600)
         Me.Name = "MainForm"
