@@ -12,7 +12,7 @@ passed=0; failed=0; status=0
 for dll in 001_TelteRix/tests/bin/Debug/net48/TelteRix.Tests.dll \
            002_MigrateMacros/tests/bin/Debug/net48/MigrateMacros.Tests.dll \
            003_MigratePreferences/tests/bin/Debug/net48/MigratePreferences.Tests.dll; do
-  out=$(xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -parallel none 2>&1) || status=1
+  out=$(timeout 1500 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -parallel none 2>&1) || status=1
   echo "$out"
   line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+" | tail -1)
   total=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); fail=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/')

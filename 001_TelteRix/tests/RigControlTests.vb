@@ -31,6 +31,7 @@ Public NotInheritable Class RigLine
         Dim start As New ProcessStartInfo("socat", "-d -d pty,raw,echo=0,link=" & Port & " pty,raw,echo=0,link=" & RigEnd)
         start.UseShellExecute = False
         start.RedirectStandardError = True
+        start.RedirectStandardOutput = True
         socat = Process.Start(start)
         Do
         Loop Until socat.StandardError.ReadLine().Contains("starting data transfer loop")
