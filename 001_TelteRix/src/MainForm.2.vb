@@ -495,6 +495,22 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Typed characters are queued as pasted ones are, Enter as a line feed. A backspace takes back
+    ''' the last character not yet sent; after that it is queued and sent itself.
+    ''' </summary>
+    Private Sub HandleEditorKeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        If e.KeyChar = ControlChars.Back AndAlso ActiveCount > PendingCount Then
+            DeleteLastChar()
+        ElseIf e.KeyChar = ControlChars.Back AndAlso RetryCount > ErrorCount Then
+            PopRttyCharacter()
+        ElseIf e.KeyChar = ControlChars.Cr Then
+            AppendCharacter(ControlChars.Lf)
+        ElseIf e.KeyChar = ControlChars.Back OrElse Not Char.IsControl(e.KeyChar) Then
+            ProcessControlCodes(e.KeyChar.ToString)
+        End If
+    End Sub
+
     Private Sub CopyReceivedText(ByVal sender As Object, ByVal e As System.EventArgs)
         OutputBox.Copy()
 

@@ -913,7 +913,7 @@ Partial Public NotInheritable Class MainForm
             ' The value is in seconds and the interval in milliseconds, so "30" gives 30000.
             AnimationTimer.Interval = Integer.Parse(ob.GetTimer(k)) * 1000
             ' The macro index is kept in Tag so the tick handler can send the same macro again.
-            ' This method sets Interval and Tag only and never sets Enabled.
+            ' OnTxStateChanged starts the timer when the transmission ends.
             AnimationTimer.Tag = k.ToString
 
             ' A timed macro starts from an empty transmit box with all four counters at zero.

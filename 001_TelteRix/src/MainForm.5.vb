@@ -506,6 +506,71 @@ Partial Public NotInheritable Class MainForm
         OutputBox.SelectionStart = caretPosition
         OutputBox.SelectionFont = New Font(OutputBox.SelectionFont, FontStyle.Regular)
     End Sub
+    ''' <summary>
+    ''' While the modem transmits, each tick hands it one byte: the next byte of a running file
+    ''' transfer through its window, or else the next queued character, which is then underlined as
+    ''' sent. The RX mark (queued as 0) goes back to receive after the characters before it.
+    ''' </summary>
+    Private Sub SendNextCharacter(ByVal sender As Object, ByVal e As System.EventArgs)
+        If Not ActiveRadio.bTX Then
+            Return
+        End If
+
+        If ReceiveForm IsNot Nothing AndAlso ReceiveForm.Visible Then
+            ReceiveForm.SendNextByte()
+        ElseIf ClipboardHelper IsNot Nothing AndAlso ClipboardHelper.Visible Then
+            ClipboardHelper.SendNextByte()
+        ElseIf PendingCount < ActiveCount Then
+            Dim ch As Char = SharedCharBuffer(PendingCount)
+            PendingCount += 1
+            If ch = ControlChars.NullChar Then
+                StopTransmit()
+            Else
+                ActiveRadio.SendChar(CShort(AscW(ch)))
+            End If
+            UnderlineReceivedText()
+        End If
+    End Sub
+    ''' <summary>
+    ''' The FSK sender: keys the port, then sends the RTTY queue from ErrorCount on until the RX
+    ''' mark (0), a cancel or an unkey, and unkeys. Each character sent is reported as the new
+    ''' ErrorCount; SendByte signals _transmitDone once the character is handed off.
+    ''' </summary>
+    Private Sub SendRttyQueue(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+        PixelSurface.SetKeyed(True)
+        Dim character As Integer = -1
+        While Not IsCancelled AndAlso PixelSurface.IsKeyed() AndAlso character <> 0
+            character = -1
+            SyncLock SyncRoot
+                If ErrorCount < RetryCount Then
+                    character = SharedIndexBuffer(ErrorCount)
+                    ErrorCount += 1
+                End If
+            End SyncLock
+            If character > 0 Then
+                PixelSurface.SendByte(CByte(character))
+                PixelSurface._transmitDone.WaitOne()
+                LoadWorker.ReportProgress(ErrorCount)
+            ElseIf character = -1 Then
+                Threading.Thread.Sleep(10)
+            End If
+        End While
+        If PixelSurface.IsKeyed() Then
+            PixelSurface.SetKeyed(False)
+        End If
+    End Sub
+    Private Sub OnRttyCharacterSent(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
+        PendingCount = e.ProgressPercentage
+        UnderlineReceivedText()
+    End Sub
+    Private Sub OnRttyTransmitDone(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        IsRunning = True
+        RenderSettings.EndPolling()
+        StatusLabelTwo.BackColor = Color.LimeGreen
+        StatusLabelTwo.Text = "RX"
+        NewToolButton.Text = "Tune"
+        OpenToolButton.Text = "TX"
+    End Sub
     Private Sub OnRxCarrierChanged(ByVal sender As Object, ByVal e As AxMMVARILib._DMMVARIEvents_OnRxCarrierEvent)
         ' The handler unhooks itself while it runs because set_wRxCarrier below raises OnRxCarrier
         ' again. It is hooked back at the end.
@@ -576,15 +641,15 @@ Partial Public NotInheritable Class MainForm
             End If
 
             Dim receiveVisible As Boolean = False
-            If Not ReceiveFileWindow Is Nothing Then
-                receiveVisible = ReceiveFileWindow.Visible
+            If Not ReceiveForm Is Nothing Then
+                receiveVisible = ReceiveForm.Visible
             End If
 
             ' The receive file window takes priority over the transmit one; only the low byte of
             ' wChar is passed on.
             If receiveVisible Then
                 If IsRunning Then
-                    ReceiveFileWindow.FeedByte(CByte(e.wChar And &HFF))
+                    ReceiveForm.FeedByte(CByte(e.wChar And &HFF))
                 End If
 
             Else
@@ -713,6 +778,10 @@ Partial Public NotInheritable Class MainForm
                 LogBox.SelectionColor = preferences.GetRxWindowTextColor
 
                 IsRunning = True
+                ' A timed macro is sent again its interval after its transmission ended.
+                If AnimationTimer.Tag IsNot Nothing Then
+                    AnimationTimer.Enabled = True
+                End If
             Case 1
                 StatusLabelTwo.BackColor = Color.Red
                 StatusLabelTwo.Text = "TX"

@@ -542,6 +542,11 @@ Partial Public NotInheritable Class MainForm
         SearchLabel.Visible = False
         SearchButton.Enabled = True
     End Sub
+    Private Sub OnCallsignChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        If CallsignTextBox.Text <> "" Then
+            HideLogPanel()
+        End If
+    End Sub
     ''' <summary>
     ''' Comparison is on the lower-cased mode. If no speed branch matches, the input string is
     ''' returned unchanged.

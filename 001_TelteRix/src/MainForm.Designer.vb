@@ -259,6 +259,7 @@ Partial Public NotInheritable Class MainForm
         Me.LevelControl = New AxMMVARILib.AxXMMVLvl()
         Me.RefreshTimer = New System.Windows.Forms.Timer(Me.Components)
         Me.AnimationTimer = New System.Windows.Forms.Timer(Me.Components)
+        Me.SendTimer = New System.Windows.Forms.Timer(Me.Components)
         Me.FrequencyTimer = New System.Windows.Forms.Timer(Me.Components)
         Me.StatusTimer = New System.Windows.Forms.Timer(Me.Components)
         Me.MainToolTip = New System.Windows.Forms.ToolTip(Me.Components)
@@ -2291,6 +2292,11 @@ Partial Public NotInheritable Class MainForm
         '
         Me.AnimationTimer.Interval = 1000
         '
+        'SendTimer
+        '
+        Me.SendTimer.Enabled = True
+        Me.SendTimer.Interval = 100
+        '
         'FrequencyTimer
         '
         Me.FrequencyTimer.Interval = 600
@@ -2401,6 +2407,9 @@ Partial Public NotInheritable Class MainForm
         AddHandler Me.SearchButton.Click, New System.EventHandler(AddressOf Me.SaveQsoLogEntry)
         AddHandler Me.LogBox.MouseDown, New System.Windows.Forms.MouseEventHandler(AddressOf Me.MarkSelectionStarted)
         AddHandler Me.OutputBox.KeyDown, New System.Windows.Forms.KeyEventHandler(AddressOf Me.HandleEditorKeyDown)
+        AddHandler Me.OutputBox.KeyPress, New System.Windows.Forms.KeyPressEventHandler(AddressOf Me.HandleEditorKeyPress)
+        AddHandler Me.CallsignTextBox.TextChanged, New System.EventHandler(AddressOf Me.OnCallsignChanged)
+        AddHandler Me.BandComboBox.SelectedIndexChanged, New System.EventHandler(AddressOf Me.ApplyFrequencySelection)
         AddHandler Me.ExportButton.MouseDown, New System.Windows.Forms.MouseEventHandler(AddressOf Me.OnPanelButtonMouseDown1)
         AddHandler Me.StopButton.MouseDown, New System.Windows.Forms.MouseEventHandler(AddressOf Me.OnPanelButtonMouseDown2)
         AddHandler Me.PauseButton.MouseDown, New System.Windows.Forms.MouseEventHandler(AddressOf Me.OnPanelButtonMouseDown3)
@@ -2500,6 +2509,10 @@ Partial Public NotInheritable Class MainForm
         AddHandler Me.LevelControl.OnLMouseUp, AddressOf Me.LevelMouseUp
         AddHandler Me.RefreshTimer.Tick, New System.EventHandler(AddressOf Me.OnSyncTimer)
         AddHandler Me.AnimationTimer.Tick, New System.EventHandler(AddressOf Me.OnSendTimerTick)
+        AddHandler Me.SendTimer.Tick, New System.EventHandler(AddressOf Me.SendNextCharacter)
+        AddHandler Me.LoadWorker.DoWork, New System.ComponentModel.DoWorkEventHandler(AddressOf Me.SendRttyQueue)
+        AddHandler Me.LoadWorker.ProgressChanged, New System.ComponentModel.ProgressChangedEventHandler(AddressOf Me.OnRttyCharacterSent)
+        AddHandler Me.LoadWorker.RunWorkerCompleted, New System.ComponentModel.RunWorkerCompletedEventHandler(AddressOf Me.OnRttyTransmitDone)
         AddHandler Me.FrequencyTimer.Tick, New System.EventHandler(AddressOf Me.PollRadioTick)
         AddHandler Me.StatusTimer.Tick, New System.EventHandler(AddressOf Me.UpdateUtcClock)
         AddHandler Me.Load, New System.EventHandler(AddressOf Me.InitializeRadioSession)

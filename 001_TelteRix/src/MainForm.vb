@@ -126,6 +126,7 @@ Partial Public NotInheritable Class MainForm
     Friend EraserMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend FontPicker As System.Windows.Forms.FontDialog
     Friend AnimationTimer As System.Windows.Forms.Timer
+    Friend SendTimer As System.Windows.Forms.Timer
     Friend GridMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend MainTabs As System.Windows.Forms.TabControl
     Friend GeneralTab As System.Windows.Forms.TabPage
@@ -359,7 +360,6 @@ Partial Public NotInheritable Class MainForm
     ''' These helper fields start as Nothing. Any code that uses one must create it first or check
     ''' for Nothing.
     ''' </summary>
-    Private ReceiveFileWindow As ReceiveFileForm
     Private ClipboardHelper As TransmitFileForm
     Private CommandDispatcher As PrefixImportForm
     Private ExportQueue As PrefixLookup
