@@ -500,7 +500,8 @@ Partial Public NotInheritable Class MainForm
         Dim caretPosition As Integer = OutputBox.SelectionStart
         OutputBox.SelectionStart = 0
         OutputBox.SelectionLength = PendingCount
-        OutputBox.SelectionFont = New Font(OutputBox.SelectionFont, FontStyle.Underline)
+        ' A selection of underlined and plain text has no SelectionFont, so the box's font is the base.
+        OutputBox.SelectionFont = New Font(OutputBox.Font, FontStyle.Underline)
 
         OutputBox.DeselectAll()
         OutputBox.SelectionStart = caretPosition

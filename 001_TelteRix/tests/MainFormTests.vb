@@ -11,12 +11,12 @@ Public Class MainFormTests
     ''' <summary>
     ''' A designer field or a private member's value (most fields of MainForm are private).
     ''' </summary>
-    Private Shared Function Part(Of T)(ByVal owner As Object, ByVal name As String) As T
+    Friend Shared Function Part(Of T)(ByVal owner As Object, ByVal name As String) As T
         Dim type As Type = If(TypeOf owner Is Type, CType(owner, Type), owner.GetType())
         Return CType(type.GetField(name, Members).GetValue(If(TypeOf owner Is Type, Nothing, owner)), T)
     End Function
 
-    Private Shared Function Run(ByVal owner As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+    Friend Shared Function Run(ByVal owner As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return owner.GetType().GetMethod(name, Members, Nothing, args.Select(Function(a) a.GetType()).ToArray(), Nothing).Invoke(owner, args)
     End Function
 
@@ -48,7 +48,7 @@ Public Class MainFormTests
         Return seen
     End Function
 
-    Private Shared Function OpenMain() As MainForm
+    Friend Shared Function OpenMain() As MainForm
         AppDomain.CurrentDomain.SetData("DataDirectory", UseNewDataFolder())
         Call New DataFolderSetup().InstallDataFiles()
         Dim main As New MainForm()
@@ -56,7 +56,7 @@ Public Class MainFormTests
         Return main
     End Function
 
-    Private Shared Sub CloseMain(ByVal main As MainForm)
+    Friend Shared Sub CloseMain(ByVal main As MainForm)
         AnswerMessageBoxes(Sub() main.Close())
         ReleaseLogWindow()
     End Sub
@@ -70,7 +70,7 @@ Public Class MainFormTests
         GetType(LogBookForm).GetField("instance", Members).SetValue(Nothing, Nothing)
     End Sub
 
-    Private Shared Sub SaveWithAltS(ByVal main As MainForm)
+    Friend Shared Sub SaveWithAltS(ByVal main As MainForm)
         GetType(MainForm).GetMethod("ProcessCmdKey", Members).Invoke(main, New Object() {Message.Create(main.Handle, &H104, IntPtr.Zero, IntPtr.Zero), Keys.Alt Or Keys.S})
     End Sub
 
