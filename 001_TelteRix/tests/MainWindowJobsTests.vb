@@ -1,4 +1,5 @@
 Imports System.Net
+Imports System.Reflection
 Imports System.Net.Sockets
 Imports System.Text
 Imports TelteRix.Tests.MainFormTests
@@ -27,19 +28,32 @@ Public Class MainWindowJobsTests
     ''' <summary>
     ''' Runs the window's messages until done holds (at most 5 s); returns what came over the air.
     ''' </summary>
-    Private Shared Function Listen(ByVal air As UdpClient, ByVal done As Func(Of String, Boolean)) As String
+    Private Shared Function Listen(ByVal air As UdpClient, ByVal done As Func(Of String, Boolean), Optional ByVal seconds As Integer = 5) As String
         Dim heard As String = ""
         Dim from As New IPEndPoint(IPAddress.Loopback, 0)
-        Dim until As DateTime = DateTime.Now.AddSeconds(5)
+        Dim until As DateTime = DateTime.Now.AddSeconds(seconds)
         Do Until done(heard) OrElse DateTime.Now > until
             Application.DoEvents()
             Threading.Thread.Sleep(10)
             While air.Available > 0
-                heard &= Encoding.Default.GetString(air.Receive(from))
+                heard &= Latin1.GetString(air.Receive(from))
             End While
         Loop
         Return heard
     End Function
+
+    ''' <summary>
+    ''' Plays what was heard to the modem hearing on port, and forgets it.
+    ''' </summary>
+    Private Shared Sub Play(ByRef heard As String, ByVal port As Integer)
+        Using sender As New UdpClient()
+            Dim bytes As Byte() = Latin1.GetBytes(heard)
+            sender.Send(bytes, bytes.Length, New IPEndPoint(IPAddress.Loopback, port))
+        End Using
+        heard = ""
+    End Sub
+
+    Private Shared ReadOnly Latin1 As Encoding = Encoding.GetEncoding(28591)
 
     Private Shared Function OpenAir() As UdpClient
         Environment.SetEnvironmentVariable("AXMMVARI_SEND_PORT", "7375")
@@ -70,6 +84,47 @@ Public Class MainWindowJobsTests
         Listen(New UdpClient(), Function(h) main.LogBox.Text.Contains("de DL1ABC"))
         Assert.Contains("de DL1ABC", main.LogBox.Text)
         CloseMain(main)
+    End Sub
+
+    ''' <summary>
+    ''' Two windows, hearing on 7373 and 7374, both send to the test's air; what one sends reaches
+    ''' the other once it is back to receive (the windows share the program's TX state). The file
+    ''' dialogs' choices are set as SendFileDialog and ReceiveFileDialog set them, the file's path
+    ''' written the Windows way, which the file header's name is cut from.
+    ''' </summary>
+    <Fact>
+    Sub AFileSentByOneWindowIsReceivedByAnotherWithTheSameBytes()
+        Dim source As String = Path.GetTempFileName()
+        File.WriteAllBytes(source, Encoding.ASCII.GetBytes("73 de N0TST" & vbCrLf))
+        Dim folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
+        Using air As UdpClient = OpenAir()
+            Environment.SetEnvironmentVariable("AXMMVARI_RECEIVE_PORT", "7374")
+            Dim receiver As MainForm = OpenMain()
+            Environment.SetEnvironmentVariable("AXMMVARI_RECEIVE_PORT", Nothing)
+            Dim sender As MainForm = OpenMain()
+            For Each main As MainForm In {sender, receiver}
+                main.CallsignTextBox.Text = If(main Is sender, "RX0ONE", "TX0ONE")
+                main.SendTimer.Interval = 10
+            Next
+            Dim rx As New ReceiveFileForm(receiver) With {.OutputPath = folder, .PortName = "TX0ONE"}
+            GetType(MainForm).GetField("ReceiveForm", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(receiver, rx)
+            rx.StartReception()
+            Dim tx As New TransmitFileForm(sender) With {.FileName = source.Replace("/", "\"), .FileTitle = "RX0ONE"}
+            GetType(MainForm).GetField("ClipboardHelper", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(sender, tx)
+            tx.BeginTransfer()
+            Dim received As String = Path.Combine(folder, Path.GetFileName(source))
+            Dim toReceiver As String = "", toSender As String = "", seen As Integer = 0
+            Listen(air, Function(h)
+                            If sender.ActiveRadio.bTX Then toReceiver &= h.Substring(seen) Else toSender &= h.Substring(seen)
+                            seen = h.Length
+                            If Not sender.ActiveRadio.bTX AndAlso toReceiver <> "" Then Play(toReceiver, 7374)
+                            If Not receiver.ActiveRadio.bTX AndAlso toSender <> "" Then Play(toSender, 7373)
+                            Return File.Exists(received) AndAlso New FileInfo(received).Length > 0
+                        End Function, 60)
+            Assert.Equal(File.ReadAllBytes(source), File.ReadAllBytes(received))
+            tx.Close() : rx.Close()
+            CloseMain(sender) : CloseMain(receiver)
+        End Using
     End Sub
 
     <Fact>
