@@ -122,6 +122,9 @@ Public Class MainWindowJobsTests
                             Return File.Exists(received) AndAlso New FileInfo(received).Length > 0
                         End Function, 60)
             Assert.Equal(File.ReadAllBytes(source), File.ReadAllBytes(received))
+            ' The sessions' reply timers would key the closed windows.
+            Part(Of FileTransferSession)(tx, "txFile").Shutdown()
+            Part(Of FileTransferSession)(rx, "myTransferFile").Shutdown()
             tx.Close() : rx.Close()
             CloseMain(sender) : CloseMain(receiver)
         End Using
