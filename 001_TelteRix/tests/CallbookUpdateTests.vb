@@ -103,7 +103,7 @@ Public Class CallbookUpdateTests
         Assert.StartsWith("New version found!", Answer(main, DialogResult.Yes, DialogResult.No).Split("|"c)(0))
         Assert.Equal(100, Progress.Value)
         Assert.Equal(installer, Saved)
-        AnswerMessageBoxes(Sub() main.Close())
+        MainFormTests.CloseMain(main)
     End Sub
 End Class
 
