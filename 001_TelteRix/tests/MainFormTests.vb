@@ -49,7 +49,9 @@ Public Class MainFormTests
     End Function
 
     Friend Shared Function OpenMain() As MainForm
-        AppDomain.CurrentDomain.SetData("DataDirectory", UseNewDataFolder())
+        ' As Program.Main sets them; the prefix lookup reads Program.DataDirectory.
+        Program.DataDirectory = UseNewDataFolder()
+        AppDomain.CurrentDomain.SetData("DataDirectory", Program.DataDirectory)
         Call New DataFolderSetup().InstallDataFiles()
         Dim main As New MainForm()
         AnswerMessageBoxes(Sub() ShowForm(main))

@@ -174,8 +174,6 @@ Public Class MainWindowJobsTests
     <Fact>
     Sub ACallsignEnablesSavingAndSavingDisablesIt()
         Dim main As MainForm = OpenMain()
-        ' The prefix lookup reads the data folder Program.Main sets.
-        Program.DataDirectory = CStr(AppDomain.CurrentDomain.GetData("DataDirectory"))
         main.CallsignTextBox.Text = "DL1ABC"
         Assert.True(main.SearchButton.Enabled)
         main.SearchButton.PerformClick()
