@@ -44,10 +44,6 @@ Public Class CallbookUpdateTests
                      WithQrzUrl(AddressOf CallbookJobs.LookUpStation))
     End Sub
 
-    Private Shared Function Field(Of T)(ByVal owner As Object, ByVal name As String) As T
-        Return CType(owner.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner), T)
-    End Function
-
     Private Shared Sub Offer(ByVal version As String)
         Dim file As String = Path.Combine(Updates, "LatestVersion.xml")
         IO.File.WriteAllText(file, Text.RegularExpressions.Regex.Replace(IO.File.ReadAllText(file), "<version>.*</version>", "<version>" & version & "</version>"))
@@ -61,17 +57,17 @@ Public Class CallbookUpdateTests
         Dim closer As New Timer With {.Interval = 50}
         AddHandler closer.Tick, Sub()
                                     For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                        seen.Add(Field(Of String)(box, "msgbox_text"))
+                                        seen.Add(MainFormTests.Part(Of String)(box, "msgbox_text"))
                                         If seen.Last().StartsWith("The latest version has been downloaded") Then Saved = File.ReadAllBytes(Path.Combine(Path.GetTempPath(), "TelteRixSetup.exe"))
                                         box.DialogResult = answers(seen.Count - 1)
                                     Next
                                 End Sub
         closer.Start()
         Dim until As Date = Now.AddSeconds(20)
-        Dim check As Threading.Thread = Field(Of Threading.Thread)(Field(Of Object)(main, "ViewHost"), "updateThread")
+        Dim check As Threading.Thread = MainFormTests.Part(Of Threading.Thread)(MainFormTests.Part(Of Object)(main, "ViewHost"), "updateThread")
         While (seen.Count < answers.Length OrElse check.IsAlive) AndAlso Now < until
             Application.DoEvents()
-            If Field(Of Form)(main, "Theme") IsNot Nothing Then Progress = Ctl(Of ProgressBar)(Field(Of Form)(main, "Theme"), "pbDownloadUpdate")
+            If MainFormTests.Part(Of Form)(main, "Theme") IsNot Nothing Then Progress = Ctl(Of ProgressBar)(MainFormTests.Part(Of Form)(main, "Theme"), "pbDownloadUpdate")
             Threading.Thread.Sleep(10)
         End While
         closer.Stop()
@@ -92,14 +88,14 @@ Public Class CallbookUpdateTests
         main.Show()
         Assert.StartsWith("New version found!", Answer(main, DialogResult.No))
         Offer("1.0.0.0")
-        Field(Of ToolStripMenuItem)(main, "HelpContentsItem").PerformClick()
+        MainFormTests.Part(Of ToolStripMenuItem)(main, "HelpContentsItem").PerformClick()
         Assert.Equal("No new version detected", Answer(main, DialogResult.OK))
         Offer("1.1.0.0")
         ' An installer of 1 MB, so the download window stays open for many progress steps.
         Dim installer(1 << 20) As Byte
         Call New Random(9).NextBytes(installer)
         File.WriteAllBytes(Path.Combine(Updates, "TelteRixSetup.exe"), installer)
-        Field(Of ToolStripMenuItem)(main, "HelpContentsItem").PerformClick()
+        MainFormTests.Part(Of ToolStripMenuItem)(main, "HelpContentsItem").PerformClick()
         Assert.StartsWith("New version found!", Answer(main, DialogResult.Yes, DialogResult.No).Split("|"c)(0))
         Assert.Equal(100, Progress.Value)
         Assert.Equal(installer, Saved)
