@@ -461,7 +461,7 @@ Partial Public NotInheritable Class MainForm
         If IsInitialized Then
             For dX As Integer = 0 To ViewIndex - 1
                 If (CharBuffer(dX) = ControlChars.Cr) Then
-                    LogBox.AppendText(ControlChars.Cr.ToString)
+                    LogBox.AppendText(ControlChars.Lf.ToString)
                 Else
                     LogBox.AppendText(CharBuffer(dX).ToString)
                 End If

@@ -728,22 +728,22 @@ Partial Public NotInheritable Class MainForm
                     End If
                 ElseIf e.strChar = vbCr Then
                     If CurrentPath = vbCr Then
-                        LogBox.AppendText(vbCr)
+                        LogBox.AppendText(vbLf)
                         CurrentPath = e.strChar
                     ElseIf CurrentPath = vbLf Then
                         CurrentPath = ""
                     Else
-                        LogBox.AppendText(vbCr)
+                        LogBox.AppendText(vbLf)
                         CurrentPath = e.strChar
                     End If
                 ElseIf e.strChar = vbLf Then
                     If CurrentPath = vbLf Then
-                        LogBox.AppendText(vbCr)
+                        LogBox.AppendText(vbLf)
                         CurrentPath = e.strChar
                     ElseIf CurrentPath = vbCr Then
                         CurrentPath = ""
                     Else
-                        LogBox.AppendText(vbCr)
+                        LogBox.AppendText(vbLf)
                         CurrentPath = e.strChar
                     End If
                 Else

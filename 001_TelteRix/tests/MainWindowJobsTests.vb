@@ -75,14 +75,19 @@ Public Class MainWindowJobsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' CR LF, a lone CR and a lone LF each break the line; a backspace after a break removes the
+    ''' new line's last character.
+    ''' </summary>
     <Fact>
     Sub DatagramsHeardByTheModemAppearInTheRxPane()
         Dim main As MainForm = OpenMain()
+        Dim heard As String = "CQ de W1AW" & vbCrLf & "de W1AX" & ControlChars.Back & "W" & vbCr & "QRZ" & vbLf & "de DL1ABC"
         Using sender As New UdpClient()
-            sender.Send(Encoding.ASCII.GetBytes("de DL1ABC"), 9, New IPEndPoint(IPAddress.Loopback, 7373))
+            sender.Send(Encoding.ASCII.GetBytes(heard), heard.Length, New IPEndPoint(IPAddress.Loopback, 7373))
         End Using
         Listen(New UdpClient(), Function(h) main.LogBox.Text.Contains("de DL1ABC"))
-        Assert.Contains("de DL1ABC", main.LogBox.Text)
+        Assert.Equal({"CQ de W1AW", "de W1AW", "QRZ", "de DL1ABC"}, main.LogBox.Lines)
         CloseMain(main)
     End Sub
 
