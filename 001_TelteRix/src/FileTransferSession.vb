@@ -1460,8 +1460,8 @@ Public NotInheritable Class FileTransferSession
     Private Function BuildFileHeader() As Byte()
 
 
-        'find the short name of the file: Vecchio\Nuovo\pippo.txt becomes pippo.txt.
-        Dim pattern As String = "^.*\\"
+        'find the short name of the file: Vecchio\Nuovo\pippo.txt or Vecchio/Nuovo/pippo.txt becomes pippo.txt.
+        Dim pattern As String = "^.*[\\/]"
         Dim shortName As String = System.Text.RegularExpressions.Regex.Replace(_filePath, pattern, "")
 
         'convert the file name into a byte array

@@ -95,7 +95,7 @@ Public Class MainWindowJobsTests
     ''' Two windows, hearing on 7373 and 7374, both send to the test's air; what one sends reaches
     ''' the other once it is back to receive (the windows share the program's TX state). The file
     ''' dialogs' choices are set as SendFileDialog and ReceiveFileDialog set them, the file's path
-    ''' written the Windows way, which the file header's name is cut from.
+    ''' as the open dialog returns it here (with /), which the file header's name is cut from.
     ''' </summary>
     <Fact>
     Sub AFileSentByOneWindowIsReceivedByAnotherWithTheSameBytes()
@@ -114,7 +114,7 @@ Public Class MainWindowJobsTests
             Dim rx As New ReceiveFileForm(receiver) With {.OutputPath = folder, .PortName = "TX0ONE"}
             GetType(MainForm).GetField("ReceiveForm", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(receiver, rx)
             rx.StartReception()
-            Dim tx As New TransmitFileForm(sender) With {.FileName = source.Replace("/", "\"), .FileTitle = "RX0ONE"}
+            Dim tx As New TransmitFileForm(sender) With {.FileName = source, .FileTitle = "RX0ONE"}
             GetType(MainForm).GetField("ClipboardHelper", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(sender, tx)
             tx.BeginTransfer()
             Dim received As String = Path.Combine(folder, Path.GetFileName(source))
