@@ -373,13 +373,14 @@ Public Class LogBookForm
 
     End Sub
 
-    Private Sub dgvLogBook_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles LogBookGrid.CellValidated
+    Private Sub dgvLogBook_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles LogBookGrid.CellEndEdit
         Dim colName As String = LogBookGrid.Columns(e.ColumnIndex).Name
         Dim OrgInput As String = LogBookGrid.Item(e.ColumnIndex, e.RowIndex).FormattedValue.ToString
         Select Case colName
             Case "QSODATE"
                 ' Converts the displayed formats back to the stored yyyyMMdd and HHmmss once
-                ' validation has passed.
+                ' validation has passed and the edit is committed (Mono raises CellValidated
+                ' before the commit, CellEndEdit after it).
                 Dim parsedDate As DateTime = DateTime.ParseExact(OrgInput, "dd-MMM-yyyy", Nothing)
                 LogBookGrid.Item(e.ColumnIndex, e.RowIndex).Value = parsedDate.ToString("yyyyMMdd")
             Case "TIMEON"

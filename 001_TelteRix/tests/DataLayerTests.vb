@@ -26,6 +26,18 @@ Public Class DataLayerTests
         t.Start()
     End Sub
 
+    ' Types text into a cell of the grid as a user does, then leaves the cell; message boxes are closed.
+    Private Shared Sub EditCell(grid As DataGridView, row As Integer, column As String, text As String)
+        AnswerMessageBoxes(Sub()
+                               grid.CurrentCell = grid.Rows(row).Cells(column)
+                               grid.BeginEdit(True)
+                               grid.EditingControl.Text = text
+                               grid.CurrentCell = grid.Rows(row).Cells("COMMENT")
+                               ' An edit the grid kept (a failed commit) is dropped.
+                               grid.CancelEdit()
+                           End Sub)
+    End Sub
+
     Private Shared Sub AnswerMessageBoxYes()
         Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
@@ -87,12 +99,16 @@ Public Class DataLayerTests
         Assert.Equal(1, table.Rows.Count)
         f.AddNewButton.PerformClick()
         Assert.Equal("DL1ABC G4XYZ EDIT", String.Join(" ", table.Rows.Cast(Of Data.DataRow)().Select(Function(r) r("CALL"))))
-        table.Rows(2)("CALL") = "K1ABC"
-        f.LogBookGrid.CurrentCell = f.LogBookGrid.Rows(0).Cells("CALL")
+        EditCell(f.LogBookGrid, 2, "CALL", "k1abc")
+        EditCell(f.LogBookGrid, 2, "FREQ", "3.580000")
+        EditCell(f.LogBookGrid, 1, "QSODATE", "01-Jan-2024")
+        EditCell(f.LogBookGrid, 1, "TIMEON", "12:34:56")
+        f.LogBookGrid.CurrentCell = f.LogBookGrid.Rows(0).Cells("QSODATE")
         AnswerMessageBoxYes()
         f.DeleteButton.PerformClick()
         f.Close()
-        Assert.Equal("G4XYZ K1ABC", String.Join(" ", LogRows().Select(Function(r) r("CALL"))))
+        Assert.Equal("G4XYZ 20240101 123456 20m|K1ABC " & DateTime.UtcNow.ToString("yyyyMMdd") & " 3.580000 80m",
+                     String.Join("|", LogRows().Select(Function(r) r("CALL") & " " & r("QSO_DATE") & " " & If(r("CALL") = "G4XYZ", r("TIME_ON"), r("FREQ")) & " " & r("BAND"))))
     End Sub
 
     <Fact>
