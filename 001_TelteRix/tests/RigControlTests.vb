@@ -160,6 +160,32 @@ Public Class RigControlTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The main window polls an Icom rig: its first poll, before any reply, finds no band; the
+    ''' rig's frequency reply then shows on the Rig Control tab, and the window stays open.
+    ''' </summary>
+    <Fact>
+    Public Sub TheMainWindowShowsTheIcomRigsFrequencyAndKeepsRunning()
+        Using line As New RigLine(link:="/dev/ttyUSB95")
+            Dim main As MainForm = MainFormTests.OpenMain()
+            Dim s As New RigSettings
+            s.SetComPort(line.Port) : s.SetRadioType("IC-7300") : s.SetBaudRate("9600") : s.SetIcomAddress("94")
+            s.SaveSettings()
+            MainFormTests.Run(main, "InitRadioControl")
+            Dim until As DateTime = DateTime.Now.AddSeconds(10)
+            Do Until main.FrequencyLabel.Text = "14.074.000" OrElse DateTime.Now > until
+                Application.DoEvents()
+                ' The rig answers the frequency (03) and mode (04) queries: 14.074 MHz, USB.
+                Dim heard As String = line.Heard()
+                If heard.Contains("FE FE 94 E0 03 FD") Then line.Say("FE FE E0 94 03 00 40 07 14 00 FD", True)
+                If heard.Contains("FE FE 94 E0 04 FD") Then line.Say("FE FE E0 94 04 01 01 FD", True)
+            Loop
+            Assert.Equal("14.074.000", main.FrequencyLabel.Text)
+            Assert.True(main.Visible)
+            MainFormTests.CloseMain(main)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub RigDialogSavesAndTheNextLoadShowsIt()
         Using line As New RigLine()
