@@ -359,9 +359,9 @@ Partial Public NotInheritable Class MainForm
             End If
             Dim objRXDialog As New ComportSettings
             ActiveRadio.bPTTLock = False
-            ' Only names containing "com" or "none" are accepted. Any other saved name leaves the
-            ' previous PTT port in place.
-            If objRXDialog.GetComportName().ToLower.Contains("com") Or objRXDialog.GetComportName().ToLower.Contains("none") Then
+            ' Only names containing "com" or "none", or the /dev/tty names Mono lists as serial
+            ' ports, are accepted. Any other saved name leaves the previous PTT port in place.
+            If objRXDialog.GetComportName().ToLower.Contains("com") Or objRXDialog.GetComportName().ToLower.Contains("none") Or objRXDialog.GetComportName().StartsWith("/dev/tty") Then
                 ActiveRadio.strPTTPort = objRXDialog.GetComportName()
             End If
             ' PTT line slots are fixed: 0 is RTS, 1 is DTR, 2 is TXD. Each is 1 when that line

@@ -239,18 +239,42 @@ Public Class RigControlTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The serial PTT dialog, opened from the main window, saves the port and lines; Tune and TX
+    ''' then raise the chosen lines on that port (the pty shim's log) and RX drops them. With the
+    ''' port "None", no line moves.
+    ''' </summary>
     <Fact>
-    Public Sub SerialPttDialogSavesThePortAndLines()
+    Public Sub SerialPttDialogSavesThePortAndLinesThatTxKeys()
+        Dim log As String = Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("PTYSHIM_LOG", log)
         Using line As New RigLine(link:="/dev/ttyUSB99")
-            Using form As New SerialPortSetupForm
-                form.Show()
-                form.SerialPortComboBox.SelectedItem = line.Port
-                form.RtsAsPttCheckBox.Checked = True
-                form.DtrAsPttCheckBox.Checked = False
-                form.SaveButton.PerformClick()
-            End Using
-            Dim saved As New ComportSettings
-            Assert.Equal({line.Port, "True", "False"}, {saved.GetComportName(), saved.GetRtsAsPtt().ToString(), saved.GetDtrAsPtt().ToString()})
+            Dim main As MainForm = MainFormTests.OpenMain()
+            For Each port As String In {line.Port, "None"}
+                Dim dialog As New Windows.Forms.Timer With {.Interval = 50}
+                AddHandler dialog.Tick, Sub()
+                                            Dim form As SerialPortSetupForm = Application.OpenForms.OfType(Of SerialPortSetupForm)().FirstOrDefault()
+                                            If form Is Nothing Then Return
+                                            dialog.Stop()
+                                            form.SerialPortComboBox.SelectedItem = port
+                                            form.RtsAsPttCheckBox.Checked = True
+                                            form.DtrAsPttCheckBox.Checked = True
+                                            form.SaveButton.PerformClick()
+                                        End Sub
+                dialog.Start()
+                MainFormTests.Part(Of ToolStripMenuItem)(main, "TransformMenuItem").PerformClick()
+                Dim saved As New ComportSettings
+                Assert.Equal({port, "True", "True"}, {saved.GetComportName(), saved.GetRtsAsPtt().ToString(), saved.GetDtrAsPtt().ToString()})
+                For Each key As ToolStripButton In {main.NewToolButton, main.OpenToolButton}
+                    File.WriteAllText(log, "")
+                    key.PerformClick()
+                    Dim keyed As String() = Lines(log)
+                    key.PerformClick()
+                    Assert.Equal(If(port = "None", New String() {}, {"DTR 1", "RTS 1"}), keyed)
+                    Assert.Equal(If(port = "None", New String() {}, {"DTR 0", "DTR 1", "RTS 0", "RTS 1"}), Lines(log))
+                Next
+            Next
+            MainFormTests.CloseMain(main)
         End Using
     End Sub
 
@@ -316,6 +340,13 @@ Public Class RigControlTests
         Assert.Equal("378", lpt.GetAddressText())
         Assert.True(lpt.IsPortOpen())
     End Sub
+
+    ''' <summary>
+    ''' The line changes in the pty shim's log, without the device name, in order of name.
+    ''' </summary>
+    Private Shared Function Lines(log As String) As String()
+        Return File.ReadAllLines(log).Select(Function(l) l.Substring(l.IndexOf(" "c) + 1)).OrderBy(Function(l) l).ToArray()
+    End Function
 
     Private Shared Function Ctl(form As Form, name As String) As Object
         Return form.Controls.Find(name, True)(0)

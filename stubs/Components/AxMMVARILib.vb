@@ -6,6 +6,8 @@
 ' ports come from AXMMVARI_SEND_PORT and AXMMVARI_RECEIVE_PORT, both 7373 by default, so one instance
 ' hears itself and two instances with the ports set crosswise talk to each other. Values set are kept
 ' and read back; the views paint a plain background and report the audio frequency under the mouse.
+' While transmitting, the serial port in strPTTPort (unless "None") is open with the lines that
+' bPTTLines chooses held up (RTS, DTR, TXD as a break), as the control keys a transmitter.
 Imports System.Net
 Imports System.Net.Sockets
 
@@ -105,6 +107,7 @@ Namespace Global.AxMMVARILib
         Private receiver As UdpClient
         Private ReadOnly history As New List(Of KeyValuePair(Of DateTime, Byte))
         Private transmitting As Boolean
+        Private pttPort As IO.Ports.SerialPort
 
         Public ReadOnly dblSpeed As New IndexedValues(Of Double)
         Public ReadOnly strMode As New IndexedValues(Of String)
@@ -257,6 +260,7 @@ Namespace Global.AxMMVARILib
         Private Sub StartTransmit()
             If transmitting Then Return
             transmitting = True
+            KeyPttPort(True)
             RaiseEvent OnPTT(Me, New _DMMVARIEvents_OnPTTEvent(1))
             RaiseEvent OnTxState(Me, New _DMMVARIEvents_OnTxStateEvent(1))
         End Sub
@@ -266,6 +270,32 @@ Namespace Global.AxMMVARILib
             transmitting = False
             RaiseEvent OnTxState(Me, New _DMMVARIEvents_OnTxStateEvent(0))
             RaiseEvent OnPTT(Me, New _DMMVARIEvents_OnPTTEvent(0))
+            KeyPttPort(False)
+        End Sub
+
+        ''' <summary>
+        ''' Keying opens strPTTPort (unless it is "None") and holds up the lines bPTTLines chooses: 0 RTS,
+        ''' 1 DTR, 2 TXD (a break). Unkeying drops them and closes the port. A port that can't be opened
+        ''' keys nothing.
+        ''' </summary>
+        Private Sub KeyPttPort(ByVal keyed As Boolean)
+            If keyed Then
+                If String.IsNullOrEmpty(strPTTPort) OrElse strPTTPort = "None" Then Return
+                pttPort = New IO.Ports.SerialPort(strPTTPort) With {.RtsEnable = bPTTLines(0) = 1, .DtrEnable = bPTTLines(1) = 1}
+                Try
+                    pttPort.Open()
+                Catch ex As Exception When TypeOf ex Is IO.IOException OrElse TypeOf ex Is UnauthorizedAccessException
+                    pttPort = Nothing
+                    Return
+                End Try
+                pttPort.BreakState = bPTTLines(2) = 1
+            ElseIf pttPort IsNot Nothing Then
+                pttPort.BreakState = False
+                pttPort.RtsEnable = False
+                pttPort.DtrEnable = False
+                pttPort.Close()
+                pttPort = Nothing
+            End If
         End Sub
 
         ''' <summary>
