@@ -331,7 +331,7 @@ Partial Public NotInheritable Class MainForm
             RenderSettings.ReadLevel(levelText)
 
             AdvancedLabelThree.Text = levelText
-            BandComboBox.SelectedItem = levelText
+            If BandComboBox.Items.Contains(levelText) Then BandComboBox.SelectedItem = levelText
         Else
             FrequencyTimer.Tag = "f"
 

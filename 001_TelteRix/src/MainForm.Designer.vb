@@ -2409,7 +2409,7 @@ Partial Public NotInheritable Class MainForm
         AddHandler Me.OutputBox.KeyDown, New System.Windows.Forms.KeyEventHandler(AddressOf Me.HandleEditorKeyDown)
         AddHandler Me.OutputBox.KeyPress, New System.Windows.Forms.KeyPressEventHandler(AddressOf Me.HandleEditorKeyPress)
         AddHandler Me.CallsignTextBox.TextChanged, New System.EventHandler(AddressOf Me.OnCallsignChanged)
-        AddHandler Me.BandComboBox.SelectionChangeCommitted, New System.EventHandler(AddressOf Me.ApplyFrequencySelection)
+        AddHandler Me.BandComboBox.SelectedIndexChanged, New System.EventHandler(AddressOf Me.ApplyFrequencySelection)
         AddHandler Me.ExportButton.MouseDown, New System.Windows.Forms.MouseEventHandler(AddressOf Me.OnPanelButtonMouseDown1)
         AddHandler Me.StopButton.MouseDown, New System.Windows.Forms.MouseEventHandler(AddressOf Me.OnPanelButtonMouseDown2)
         AddHandler Me.PauseButton.MouseDown, New System.Windows.Forms.MouseEventHandler(AddressOf Me.OnPanelButtonMouseDown3)

@@ -192,9 +192,7 @@ Public Class MainWindowJobsTests
     <Fact>
     Sub ChangingTheBandMovesTheWaterfallDial()
         Dim main As MainForm = OpenMain()
-        ' A pick from the list, as Mono's combo box makes it: the index, then the commit.
         main.BandComboBox.SelectedIndex = 3
-        Run(main.BandComboBox, "OnSelectionChangeCommitted", EventArgs.Empty)
         Dim plan As New BandConfigStore
         Assert.Equal(Integer.Parse(plan.GetFrequency(3)) - If(plan.GetLsbEnabled(3), main.WaterfallView.wWidthFreq, 0), main.WaterfallView.dwFreqHz)
         CloseMain(main)
