@@ -60,6 +60,7 @@ Public NotInheritable Class AdifExportForm
                 myKeywords(mycount) = sr.ReadLine()
                 mycount += 1
             End While
+            sr.Close()
             Dim numberofKeywords As Integer = mycount
             Dim myFilePath As String = _saveDialog.FileName
             Dim logfile As New StreamWriter(myFilePath)
