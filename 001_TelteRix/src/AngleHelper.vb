@@ -277,6 +277,7 @@ Public Module AngleHelper
         ' CInt rounds to the nearest integer, so minutes are rounded: 10.2575 h gives 15.45 min,
         ' shown as 10:15.
         Dim m As Integer = CInt((hours - h) * 60.0)
+        If m = 60 Then h += 1 : m = 0
         Return h.ToString("00", CultureInfo.InvariantCulture) + ":" + m.ToString("00", CultureInfo.InvariantCulture)
     End Function
 
@@ -299,9 +300,9 @@ Public Module AngleHelper
                 End If
             End If
         ElseIf hours < 0.0 Then
-            ' Adds one day more than the whole days below zero, so that the hours end up
+            ' Rounds the day count up, so that the hours end up
             ' non-negative: -1 gives days = 1 and 23:00.
-            days = 1 + CInt(Math.Floor(hours / -24.0))
+            days = CInt(Math.Ceiling(hours / -24.0))
             hours += days * 24.0
             If showDay Then
                 If days <= 1 Then
@@ -314,6 +315,7 @@ Public Module AngleHelper
         ' Hours here are the folded value, not the argument.
         Dim h As Integer = CInt(Math.Floor(hours))
         Dim m As Integer = CInt((hours - h) * 60.0)
+        If m = 60 Then h += 1 : m = 0
         Return h.ToString("00", CultureInfo.InvariantCulture) + ":" + m.ToString("00", CultureInfo.InvariantCulture) + st
     End Function
 
@@ -347,6 +349,8 @@ Public Module AngleHelper
         ' gives 30.75 min, shown as 01:30:45.
         Dim m As Integer = CInt(Math.Floor((hours - h) * 60.0))
         Dim s As Integer = CInt((((hours - h) * 60.0) - m) * 60.0)
+        If s = 60 Then m += 1 : s = 0
+        If m = 60 Then h += 1 : m = 0
         Return h.ToString("00", CultureInfo.InvariantCulture) _
             + ":" + m.ToString("00", CultureInfo.InvariantCulture) _
             + ":" + s.ToString("00", CultureInfo.InvariantCulture)
@@ -369,7 +373,7 @@ Public Module AngleHelper
                 End If
             End If
         ElseIf hours < 0.0 Then
-            days = 1 + CInt(Math.Floor(hours / -24.0))
+            days = CInt(Math.Ceiling(hours / -24.0))
             hours += days * 24.0
             If showDay Then
                 If days <= 1 Then
@@ -383,6 +387,8 @@ Public Module AngleHelper
         Dim h As Integer = CInt(Math.Floor(hours))
         Dim m As Integer = CInt(Math.Floor((hours - h) * 60.0))
         Dim s As Integer = CInt((((hours - h) * 60.0) - m) * 60.0)
+        If s = 60 Then m += 1 : s = 0
+        If m = 60 Then h += 1 : m = 0
         Return h.ToString("00", CultureInfo.InvariantCulture) _
             + ":" + m.ToString("00", CultureInfo.InvariantCulture) _
             + ":" + s.ToString("00", CultureInfo.InvariantCulture) + st
@@ -439,7 +445,7 @@ Public Module AngleHelper
                 End If
             End If
         ElseIf hours < 0.0 Then
-            days = 1 + CInt(Math.Floor(hours / -24.0))
+            days = CInt(Math.Ceiling(hours / -24.0))
             hours += days * 24.0
             If showDay Then
                 If days <= 1 Then
@@ -591,7 +597,7 @@ Public Module AngleHelper
         p = pDegMin.Match(text)
         If p.Success Then
             ' "12 30" gives 12.5.
-            value = Convert.ToDouble(p.Groups("deg").Value, System.Globalization.CultureInfo.InvariantCulture) + Convert.ToDouble(p.Groups("min").Value, System.Globalization.CultureInfo.InvariantCulture) / 60.0
+            value = Convert.ToDouble(p.Groups("deg").Value, System.Globalization.CultureInfo.InvariantCulture) + If(p.Groups("deg").Value.StartsWith("-", StringComparison.Ordinal), -1.0, 1.0) * Convert.ToDouble(p.Groups("min").Value, System.Globalization.CultureInfo.InvariantCulture) / 60.0
             Return True
         End If
 
@@ -599,7 +605,7 @@ Public Module AngleHelper
         p = pDegMinSec.Match(text)
         If p.Success Then
             ' "12:30:36" gives 12 + 0.5 + 0.01 = 12.51.
-            value = Convert.ToDouble(p.Groups("deg").Value, System.Globalization.CultureInfo.InvariantCulture) + Convert.ToDouble(p.Groups("min").Value, System.Globalization.CultureInfo.InvariantCulture) / 60.0 + Convert.ToDouble(p.Groups("sec").Value, System.Globalization.CultureInfo.InvariantCulture) / 3600.0
+            value = Convert.ToDouble(p.Groups("deg").Value, System.Globalization.CultureInfo.InvariantCulture) + If(p.Groups("deg").Value.StartsWith("-", StringComparison.Ordinal), -1.0, 1.0) * (Convert.ToDouble(p.Groups("min").Value, System.Globalization.CultureInfo.InvariantCulture) / 60.0 + Convert.ToDouble(p.Groups("sec").Value, System.Globalization.CultureInfo.InvariantCulture) / 3600.0)
             Return True
         End If
 
