@@ -31,8 +31,7 @@ Public NotInheritable Class AppSettings
     Private wfLevel7Color As UInteger
     Private spectrumColor As UInteger
     Public Sub New()
-        ' One fixed file per user; the folder must exist for the fallback writer to create the
-        ' file.
+        ' One fixed file per user; the fallback writer creates the folder and the file.
         settingsPath = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\TelteRix\MMVariSettings.xml"
         Try
             ' ReadXml infers one table from the root's child elements, and Rows(0) is the single
@@ -94,6 +93,7 @@ Public NotInheritable Class AppSettings
                 System.IO.File.Delete(settingsPath)
             End If
             ' Errors from here on are not caught and propagate out of New.
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(settingsPath))
             Dim writer As XmlTextWriter = _
           New XmlTextWriter(settingsPath, System.Text.Encoding.UTF8)
             ' True writes standalone="yes" in the XML declaration.
