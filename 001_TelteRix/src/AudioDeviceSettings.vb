@@ -182,18 +182,15 @@ Public NotInheritable Class AudioDeviceSettings
     End Sub
     ''' <summary>
     ''' The scan stops at the first Nothing because the arrays are filled from index 0 with no gaps.
-    ''' VB string equality treats Nothing as empty, so a search for "" returns True on reaching an
-    ''' unused slot.
+    ''' Unused slots are checked before comparing, so a search for "" does not match an unused slot.
     ''' </summary>
     Private Function ContainsName(ByVal names() As String, ByVal name As String) As Boolean
         Dim entry As String
         For Each entry In names
-            If entry = name Then
+            If entry Is Nothing Then
+                Return False
+            ElseIf entry = name Then
                 Return True
-            Else
-                If entry Is Nothing Then
-                    Return False
-                End If
             End If
         Next
         Return False
@@ -335,9 +332,10 @@ Public NotInheritable Class AudioDeviceSettings
             End If
 
         Next
+        Dim rowCount As Integer = devCount
         devCount = 0
 
-        For y As Integer = 0 To inputDevices.Count - 1
+        For y As Integer = 0 To rowCount - 1
 
             If (String.CompareOrdinal(amaDevs(y, 0), (adapterName)) = 0) Then
                 inputEndpointNames(devCount) = amaDevs(y, 1)
