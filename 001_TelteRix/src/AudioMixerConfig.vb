@@ -85,11 +85,13 @@ Public NotInheritable Class AudioMixerConfig
             mixPlayNumber = "None"
             scRec = "None"
             scPlay = "None"
+            mixerRecLine = "None"
+            mixerPlayLine = "None"
         End Try
 
         If Not bProblem Then
 
-            If sWaveInString(0).Length > 0 Then
+            If Not String.IsNullOrEmpty(sWaveInString(0)) Then
                 ' mixRecNumber carries a device name here, not a number; FindSoundCard compares it
                 ' against names.
                 If FindSoundCard(sWaveInString, mixRecNumber) Then
@@ -370,6 +372,7 @@ Public NotInheritable Class AudioMixerConfig
     End Function
 
     Public Sub SetCaptureVolume(ByVal reclevel As Integer)
+        If mixers Is Nothing Then Exit Sub
         Dim theMixerLinesR As New WaveLib.AudioMixer.MixerLines
         Dim tRecMixerLineDetails As New WaveLib.AudioMixer.MixerDetail
         Dim tRecVolumeMax As Integer = 0
@@ -433,6 +436,7 @@ Public NotInheritable Class AudioMixerConfig
     End Function
 
     Public Sub SetPlaybackVolume(ByVal playlevel As Integer)
+        If mixers Is Nothing Then Exit Sub
         Dim theMixerLinesP As New WaveLib.AudioMixer.MixerLines
         Dim tPlayMixerLineDetails As New WaveLib.AudioMixer.MixerDetail
         Dim tPlayVolumeMax As Integer = 0
