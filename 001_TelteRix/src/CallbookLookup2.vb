@@ -77,7 +77,7 @@ Public NotInheritable Class CallbookLookup2
     'Whenever the web browser object completes its operations this method performs secondary actions
     Private Sub callbook_DocumentCompleted(ByVal sender As Object, ByVal e As WebBrowserDocumentCompletedEventArgs)
         ' Exceptions from either parser, such as an expected marker missing from the page, land in
-        ' the catch below, which clears LoggedIn only.
+        ' the catch below, which clears the login and ends any pending lookup.
         Try
             'Check if we are trying to log in still and have not yet completed
             If QRZState <> LoginState.QRZ_LOGGED Then
@@ -146,6 +146,10 @@ Public NotInheritable Class CallbookLookup2
             MessageBox.Show("Error processing callbook data! There may be a problem with the provider. If this error persists, then please turn off callsign lookups.", "Error processing data!", MessageBoxButtons.OK, MessageBoxIcon.Error)
             'Indicate that we are no longer logged in
             LoggedIn = False
+            If LookupInProgress Then
+                LookupInProgress = False
+                RaiseEvent LookupComplete("Error processing callbook data!")
+            End If
         End Try
     End Sub
 
@@ -334,27 +338,27 @@ Public NotInheritable Class CallbookLookup2
             tabstr = sort_sub_strings(workstr, "</table>")
             Dim tmp0 As String() = sort_sub_strings(tabstr(0), "<tr><td class=""dh"">Grid Square</td><td class=""di"">")
             If tmp0.Length > 1 Then
-                Dim tmp1 As String() = sort_sub_strings(tmp0(1), "</td></td>")
+                Dim tmp1 As String() = sort_sub_strings(tmp0(1), "</td></tr>")
                 callbook_grid_square = tmp1(0)
             End If
             tmp0 = sort_sub_strings(tabstr(0), "<tr><td class=""dh"">US State</td><td class=""di"">")
             If tmp0.Length > 1 Then
-                Dim tmp1 As String() = sort_sub_strings(tmp0(1), "</td></td>")
+                Dim tmp1 As String() = sort_sub_strings(tmp0(1), "</td></tr>")
                 callbook_state = tmp1(0)
             End If
             tmp0 = sort_sub_strings(tabstr(0), "<tr><td class=""dh"">ITU Zone</td><td class=""di"">")
             If tmp0.Length > 1 Then
-                Dim tmp1 As String() = sort_sub_strings(tmp0(1), "</td></td>")
+                Dim tmp1 As String() = sort_sub_strings(tmp0(1), "</td></tr>")
                 callbook_itu_zone = tmp1(0)
             End If
             tmp0 = sort_sub_strings(tabstr(0), "<tr><td class=""dh"">CQ Zone</td><td class=""di"">")
             If tmp0.Length > 1 Then
-                Dim tmp1 As String() = sort_sub_strings(tmp0(1), "</td></td>")
+                Dim tmp1 As String() = sort_sub_strings(tmp0(1), "</td></tr>")
                 callbook_cq_zone = tmp1(0)
             End If
             tmp0 = sort_sub_strings(tabstr(0), "<tr><td class=""dh"">US County</td><td class=""di"">")
             If tmp0.Length > 1 Then
-                Dim tmp1 As String() = sort_sub_strings(tmp0(1), "</td></td>")
+                Dim tmp1 As String() = sort_sub_strings(tmp0(1), "</td></tr>")
                 callbook_county = tmp1(0)
             End If
         End If
