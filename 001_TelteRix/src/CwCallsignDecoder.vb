@@ -115,8 +115,9 @@ Public NotInheritable Class CwCallsignDecoder
                         ' Reported in upper case only when both copies match ignoring case. Either
                         ' way the state returns to waiting for "DE ".
                         _confirmedCall = _secondCall.ToUpper()
-                        If _callsignFound IsNot Nothing Then
-                            _callsignFound.Invoke(_confirmedCall)
+                        Dim handler As CallsignHandler = _callsignFound
+                        If handler IsNot Nothing Then
+                            handler.Invoke(_confirmedCall)
                         End If
                     End If
                     _firstCall = ""
@@ -191,8 +192,9 @@ Public NotInheritable Class CwCallsignDecoder
     ''' is passed on as typed, not upper-cased.
     ''' </summary>
     Private Sub CheckCallsign(ByVal word As String)
-        If Not _paused AndAlso _callsignRegex.IsMatch(word) AndAlso (Not _gridRegex.IsMatch(word) And Not _shortWordRegex.IsMatch(word)) AndAlso _callsignFound IsNot Nothing Then
-            _callsignFound.Invoke(word)
+        Dim handler As CallsignHandler = _callsignFound
+        If Not _paused AndAlso _callsignRegex.IsMatch(word) AndAlso (Not _gridRegex.IsMatch(word) And Not _shortWordRegex.IsMatch(word)) AndAlso handler IsNot Nothing Then
+            handler.Invoke(word)
         End If
         _processing = False
     End Sub
