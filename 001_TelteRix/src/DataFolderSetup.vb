@@ -1,9 +1,9 @@
 Friend NotInheritable Class DataFolderSetup
 
     ''' <summary>
-    ''' File.Copy does not overwrite. Once any target exists the copy throws, the result is False,
-    ''' and files later in the list are not copied. CreateDirectory does nothing if the folder
-    ''' exists.
+    ''' File.Copy does not overwrite. ADIF2keywords.txt and schema.ini are copied only when missing;
+    ''' an existing logbook makes its copy throw and the result False. CreateDirectory does nothing
+    ''' if the folder exists.
     ''' </summary>
     Public Function InstallDataFiles() As Boolean
         Try
@@ -20,9 +20,9 @@ Friend NotInheritable Class DataFolderSetup
             Dim tmpPreferencesStore As New PreferencesStore
             Dim tmpRigSettings As New RigSettings
             Dim sourcePath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
-            System.IO.File.Copy(sourcePath & "\ADIF2keywords.txt", path & "\ADIF2keywords.txt")
+            If Not System.IO.File.Exists(path & "\ADIF2keywords.txt") Then System.IO.File.Copy(sourcePath & "\ADIF2keywords.txt", path & "\ADIF2keywords.txt")
             System.IO.File.Copy(sourcePath & "\logbook.mdb", path & "\logbook.mdb")
-            System.IO.File.Copy(sourcePath & "\schema.ini", path & "\schema.ini")
+            If Not System.IO.File.Exists(path & "\schema.ini") Then System.IO.File.Copy(sourcePath & "\schema.ini", path & "\schema.ini")
         Catch
             Return False
         End Try

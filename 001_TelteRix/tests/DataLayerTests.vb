@@ -182,6 +182,10 @@ Public Class DataLayerTests
         Assert.True({"ADIF2keywords.txt", "logbook.mdb", "schema.ini", "Preferences.xml", "Macros.xml"}.All(Function(n) File.Exists(Path.Combine(dataDir, n))))
         ' A second run finds the files there and reports it.
         Assert.False(New DataFolderSetup().InstallDataFiles())
+        ' A run after the logbook was deleted puts it back beside the files that are there.
+        File.Delete(Path.Combine(dataDir, "logbook.mdb"))
+        Assert.True(New DataFolderSetup().InstallDataFiles())
+        Assert.True(File.Exists(Path.Combine(dataDir, "logbook.mdb")))
     End Sub
 
 End Class
