@@ -295,7 +295,7 @@ Public NotInheritable Class FileTransferSession
 
                     If _receiveCount = 2 Then
                         _payloadLength = value - 32 - 5
-                        If _payloadLength <= 80 Then
+                        If _payloadLength >= 0 And _payloadLength <= 80 Then
                             _expectedLength = _payloadLength + 7
                         Else
                             _receivingPacket = False
@@ -414,7 +414,7 @@ Public NotInheritable Class FileTransferSession
                 ElseIf IsCommand(90) And IsPreviousSeq() Then
 
                     'resend the ack for the prev command
-                    SendPacket(BuildAck(CByte(_receiveSeq - 1)))
+                    SendPacket(BuildAck(CByte((_receiveSeq + 63) Mod 64)))
                 Else
 
                     'issue the error
@@ -447,7 +447,7 @@ Public NotInheritable Class FileTransferSession
                 ElseIf IsCommand(68) And IsPreviousSeq() Then
 
                     'the last data packet was received already: resend the ack
-                    SendPacket(BuildAck(CByte(_receiveSeq - 1)))
+                    SendPacket(BuildAck(CByte((_receiveSeq + 63) Mod 64)))
                 ElseIf IsCommand(90) And IsCurrentSeq() Then
 
                     'end of file: close the output file
@@ -465,7 +465,7 @@ Public NotInheritable Class FileTransferSession
                 ElseIf IsCommand(70) And IsPreviousSeq() Then
 
                     'the file header was received already: resend the ack
-                    SendPacket(BuildAck(CByte(_receiveSeq - 1)))
+                    SendPacket(BuildAck(CByte((_receiveSeq + 63) Mod 64)))
                 Else
                     'issue the error
                     SendPacket(BuildError("Protocol error!"))
@@ -547,7 +547,7 @@ Public NotInheritable Class FileTransferSession
 
                     _blockCount = CountBlocks(_filePath)
                     _inputStream = System.IO.File.OpenRead(_filePath)
-                    _sizeField = PadNumber(_blockCount.ToString(), 999.ToString().Length)
+                    _sizeField = PadNumber(Math.Min(_blockCount, 999).ToString(), 999.ToString().Length)
                     _endOfFile = False
 
                     'now ready to send the FILE header: set up the state machine handler
@@ -721,12 +721,12 @@ Public NotInheritable Class FileTransferSession
     End Sub
 
     'count the packets needed to send the file
-    Private Function CountBlocks(ByVal path As String) As Byte
+    Private Function CountBlocks(ByVal path As String) As Integer
 
         'get the file length
         _inputStream = System.IO.File.OpenRead(path)
         Dim length As Long = _inputStream.Length
-        Dim blocks As Byte = 0
+        Dim blocks As Integer = 0
         Dim done As Boolean = False
         Dim position As Long = 0
         While done = False
@@ -797,7 +797,7 @@ Public NotInheritable Class FileTransferSession
                 End If
 
             End While
-            blocks = CByte(blocks + 1)
+            blocks = blocks + 1
             If position = length Then
                 done = True
             End If
@@ -1133,9 +1133,9 @@ Public NotInheritable Class FileTransferSession
 
         'which direction?
         If _direction = 0 Then
-            If _receiveBuffer(2) = EncodeSeq(_receiveSeq) + 1 Then Return True
+            If _receiveBuffer(2) = EncodeSeq(CByte((_receiveSeq + 1) Mod 64)) Then Return True
         Else
-            If _receiveBuffer(2) = EncodeSeq(_sendSeq) + 1 Then Return True
+            If _receiveBuffer(2) = EncodeSeq(CByte((_sendSeq + 1) Mod 64)) Then Return True
 
         End If
         Return False
@@ -1153,9 +1153,9 @@ Public NotInheritable Class FileTransferSession
 
         'which direction?
         If _direction = 0 Then
-            If _receiveBuffer(2) = EncodeSeq(_receiveSeq) - 1 Then Return True
+            If _receiveBuffer(2) = EncodeSeq(CByte((_receiveSeq + 63) Mod 64)) Then Return True
         Else
-            If _receiveBuffer(2) = EncodeSeq(_sendSeq) - 1 Then Return True
+            If _receiveBuffer(2) = EncodeSeq(CByte((_sendSeq + 63) Mod 64)) Then Return True
         End If
         Return False
     End Function
@@ -1467,6 +1467,7 @@ Public NotInheritable Class FileTransferSession
         'convert the file name into a byte array
         Dim encoding As New System.Text.ASCIIEncoding
         Dim nameBytes As Byte() = encoding.GetBytes(shortName)
+        If nameBytes.Length > 80 - _sizeField.Length Then ReDim Preserve nameBytes(80 - _sizeField.Length - 1)
         'create the buffer to send
         Dim packet(6 + nameBytes.Length + _sizeField.Length) As Byte
 
