@@ -103,15 +103,15 @@ Public NotInheritable Class FskPortSettings
             FSKxmlWriter.Flush()
             FSKxmlWriter.Close()
 
-            ' Only port name and number are reread. The other fields keep values parsed before the
-            ' failure or their initializers. These match the written defaults except that
-            ' TinyFSKPolarity stays empty rather than "Low".
+            ' Only port name, number and TinyFSKPolarity are reread. The other fields keep values
+            ' parsed before the failure or their initializers. These match the written defaults.
             settingsDS = New System.Data.DataSet()
             settingsDS.ReadXml(settingsFilePath)
             settingsRow = settingsDS.Tables(0).Rows(0)
 
             _comPortName = settingsRow("comportName").ToString()
             _comPortNumber = settingsRow("comportNumber").ToString()
+            _TinyFSKPolarity = settingsRow("TinyFSKPolarity").ToString()
 
             Dim portfound As Boolean = False
             For i As Integer = 0 To _
