@@ -144,7 +144,7 @@ Public NotInheritable Class Geo
                 ' ArgumentException and leaves the previous value in place.
                 Dim val As String = reader.ReadElementString()
                 If isMaidenheadLocator(val) Then
-                    _value = val
+                    _value = val.ToUpper(CultureInfo.InvariantCulture)
                 Else
                     Throw New ArgumentException("Invalid locator format: " + ControlChars.Quote + val + ControlChars.Quote)
 
@@ -902,7 +902,7 @@ Public NotInheritable Class Geo
 
                     _degrees = CInt(Math.Floor(Math.Abs(value)))
                     _minutes = CInt(Math.Floor((Math.Abs(value) - _degrees) * 60))
-                    _seconds = CInt(((Math.Abs(value) - _degrees) * 60 - _minutes) * 60)
+                    _seconds = ((Math.Abs(value) - _degrees) * 60 - _minutes) * 60
 
                     _decimalDegrees = value
                 End If
