@@ -38,7 +38,7 @@ Friend Module GeoCalculator
         Dim lat2 As Double = AngleHelper.ToRadians(TargetLoc.GetLatitude().GetDegrees())
 
         'Spherical Law of Cosines Method
-        Dim dist As Double = System.Math.Acos(System.Math.Sin(lat1) * System.Math.Sin(lat2) + System.Math.Cos(lat1) * System.Math.Cos(lat2) * System.Math.Cos(dLon))
+        Dim dist As Double = System.Math.Acos(System.Math.Max(-1.0, System.Math.Min(1.0, System.Math.Sin(lat1) * System.Math.Sin(lat2) + System.Math.Cos(lat1) * System.Math.Cos(lat2) * System.Math.Cos(dLon))))
         ' Acos yields 0 to π, so dist is the short way round in radians and 2π minus it the long
         ' way.
         ComplementDistance = Radius * (6.283185307179586 - dist)
