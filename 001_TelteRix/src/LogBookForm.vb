@@ -63,8 +63,9 @@ Public Class LogBookForm
     Private Sub frmLogBook_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim prefs As New PreferencesStore
         LogBookGrid.EndEdit()
-        ' Moving off the current row commits its pending edit into the DataTable, so Update sees
-        ' it.
+        ' Ending the binding edit commits the current row's pending edit into the DataTable, so
+        ' Update sees it.
+        LogBookBinding.EndEdit()
         LogBookBinding.MoveNext()
         Repository.Update(Me.LogBookData)
         ' AcceptChanges runs after Update so the same changes are not sent again.
@@ -190,7 +191,7 @@ Public Class LogBookForm
                 End Try
             Case "FREQ"
                 Dim TypedValue As String = e.FormattedValue.ToString
-                Dim regFREQ As Regex = New Regex("\b[1-9][0-9]{0,2}\.[0-9]{6}|0\.[0-9]{6}\b")
+                Dim regFREQ As Regex = New Regex("^(?:[1-9][0-9]{0,2}|0)\.[0-9]{6}$")
                 If (regFREQ.IsMatch(TypedValue) = False) Or (TypedValue.Length > 10) Then
                     MessageBox.Show("Please enter the frequency in MHz.Hz format. (i.e. 14.070000)", "Error in frequency format", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     e.Cancel = True
@@ -313,20 +314,24 @@ Public Class LogBookForm
                         ' The caption sits above the top margin.
                         If mPrintHeader Then
 
+                            Using boldFont As New Font(LogBookGrid.Font, FontStyle.Bold)
                             'Write Caption 
-                            e.Graphics.DrawString(("TelteRix Logbook of " & (.GetCallsign)), New Font(LogBookGrid.Font, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top - e.Graphics.MeasureString(("TelteRix Logbook of " & (.GetCallsign)), New Font(LogBookGrid.Font, FontStyle.Bold), e.MarginBounds.Width).Height - 13)
+                            e.Graphics.DrawString(("TelteRix Logbook of " & (.GetCallsign)), boldFont, Brushes.Black, e.MarginBounds.Left, e.MarginBounds.Top - e.Graphics.MeasureString(("TelteRix Logbook of " & (.GetCallsign)), boldFont, e.MarginBounds.Width).Height - 13)
                             'Write Date
                             Dim RightAlign As String
                             RightAlign = DateTime.Now.ToLongDateString & " " & DateTime.Now.ToShortTimeString
                             Dim rtAln As Integer = 70
-                            e.Graphics.DrawString(RightAlign, New Font(LogBookGrid.Font, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left + (e.MarginBounds.Width + rtAln - e.Graphics.MeasureString(RightAlign, New Font(LogBookGrid.Font, FontStyle.Bold), e.MarginBounds.Width).Width), e.MarginBounds.Top - e.Graphics.MeasureString(("TelteRix Logbook of " & (.GetCallsign)), New Font(New Font(LogBookGrid.Font, FontStyle.Bold), FontStyle.Bold), e.MarginBounds.Width).Height - 13)
+                            e.Graphics.DrawString(RightAlign, boldFont, Brushes.Black, e.MarginBounds.Left + (e.MarginBounds.Width + rtAln - e.Graphics.MeasureString(RightAlign, boldFont, e.MarginBounds.Width).Width), e.MarginBounds.Top - e.Graphics.MeasureString(("TelteRix Logbook of " & (.GetCallsign)), boldFont, e.MarginBounds.Width).Height - 13)
+                            End Using
                             'Write Header
                             Tmptop = e.MarginBounds.Top
                             For Each DGCol As DataGridViewColumn In LogBookGrid.Columns
                                 If blnExcluded(DGCol.Index) = True Then
-                                    e.Graphics.FillRectangle(New SolidBrush(Drawing.Color.LightGray), New Rectangle(CInt(mPrintColumnLefts.Item(i)), Tmptop, CInt(mPrintColumnWidths.Item(i)), mHeaderHeight))
+                                    e.Graphics.FillRectangle(Brushes.LightGray, New Rectangle(CInt(mPrintColumnLefts.Item(i)), Tmptop, CInt(mPrintColumnWidths.Item(i)), mHeaderHeight))
                                     e.Graphics.DrawRectangle(Pens.Black, New Rectangle(CInt(mPrintColumnLefts.Item(i)), Tmptop, CInt(mPrintColumnWidths.Item(i)), mHeaderHeight))
-                                    e.Graphics.DrawString(DGCol.HeaderText, DGCol.InheritedStyle.Font, New SolidBrush(DGCol.InheritedStyle.ForeColor), New RectangleF(CInt(mPrintColumnLefts.Item(i)), Tmptop, CInt(mPrintColumnWidths.Item(i)), mHeaderHeight), mStringFormat)
+                                    Using headerBrush As New SolidBrush(DGCol.InheritedStyle.ForeColor)
+                                        e.Graphics.DrawString(DGCol.HeaderText, DGCol.InheritedStyle.Font, headerBrush, New RectangleF(CInt(mPrintColumnLefts.Item(i)), Tmptop, CInt(mPrintColumnWidths.Item(i)), mHeaderHeight), mStringFormat)
+                                    End Using
                                     i = i + 1
                                 End If
                             Next
@@ -339,7 +344,9 @@ Public Class LogBookForm
                             If blnExcluded(Cell.ColumnIndex) = True Then
                                 If Cell.Value IsNot Nothing Then
                                     CellValue = Cell.FormattedValue.ToString
-                                    e.Graphics.DrawString(CellValue, Cell.InheritedStyle.Font, New SolidBrush(Cell.InheritedStyle.ForeColor), New RectangleF(CInt(mPrintColumnLefts.Item(i)), Tmptop, CInt(mPrintColumnWidths.Item(i)), mDGLineHeight), mStringFormat)
+                                    Using cellBrush As New SolidBrush(Cell.InheritedStyle.ForeColor)
+                                        e.Graphics.DrawString(CellValue, Cell.InheritedStyle.Font, cellBrush, New RectangleF(CInt(mPrintColumnLefts.Item(i)), Tmptop, CInt(mPrintColumnWidths.Item(i)), mDGLineHeight), mStringFormat)
+                                    End Using
                                 End If
                                 e.Graphics.DrawRectangle(Pens.Black, New Rectangle(CInt(mPrintColumnLefts.Item(i)), Tmptop, CInt(mPrintColumnWidths.Item(i)), mDGLineHeight))
                                 i = i + 1
@@ -418,7 +425,7 @@ Public Class LogBookForm
                     tmpBand = "20m"
                 ElseIf IntFrequency >= 18068000 AndAlso IntFrequency <= 18168000 Then
                     tmpBand = "17m"
-                ElseIf IntFrequency >= 20100000 AndAlso IntFrequency <= 21450000 Then
+                ElseIf IntFrequency >= 21000000 AndAlso IntFrequency <= 21450000 Then
                     tmpBand = "15m"
                 ElseIf IntFrequency >= 24890000 AndAlso IntFrequency <= 24990000 Then
                     tmpBand = "12m"
@@ -479,6 +486,7 @@ Public Class LogBookForm
 
     Private Sub SaveToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveButton.Click
         LogBookGrid.EndEdit()
+        LogBookBinding.EndEdit()
         LogBookBinding.MoveNext()
         Repository.Update(Me.LogBookData)
         Me.LogBookData.GetTables()("LogBook").AcceptChanges()
@@ -557,11 +565,13 @@ Public Class LogBookForm
                     ADIFArray(AdifCount) = reader.ReadLine
                     AdifCount = AdifCount + 1
                 End While
+                reader.Close()
                 Dim iKeywordCount As Integer = AdifCount
                 Dim fName As String = SaveFileDialog1.FileName
                 ' The chosen file is created or overwritten. CheckFileExists is off so a new name
                 ' is accepted.
                 Dim objWriter As StreamWriter = New StreamWriter(fName)
+                Try
                 frmProgress.StatusLabel.Text = "Exporting selected entries to: " & System.IO.Path.GetFileName(fName)
                 frmProgress.OkButton.Enabled = False
                 frmProgress.Show()
@@ -662,7 +672,9 @@ Public Class LogBookForm
                     frmProgress.ExportProgress.Value = ProgressValue
                     frmProgress.Refresh()
                 Next
-                objWriter.Close()
+                Finally
+                    objWriter.Close()
+                End Try
                 frmProgress.ExportProgress.Value = 100
                 frmProgress.Refresh()
                 frmProgress.OkButton.Enabled = True
