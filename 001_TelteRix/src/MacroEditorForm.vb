@@ -49,11 +49,12 @@ Public NotInheritable Class MacroEditorForm
                 MessageBox.Show("You can only place a <TX> tag at the start of a macro.")
             Else
                 MacroTextBox.Text = MacroTextBox.Text.Insert(MacroTextBox.SelectionStart, tagParts(0))
+                cursorPos += tagParts(0).Length
             End If
             MacroTextBox.Focus()
             MacroTextBox.DeselectAll()
-            ' Assigning Text resets the caret, so it is put back just past the inserted tag.
-            MacroTextBox.SelectionStart = cursorPos + tagParts(0).Length
+            ' Assigning Text resets the caret, so it is put back, just past the tag if one was inserted.
+            MacroTextBox.SelectionStart = cursorPos
         End If
     End Sub
 
@@ -79,10 +80,11 @@ Public NotInheritable Class MacroEditorForm
     End Sub
 
     Private Sub btnButtonColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnButtonColor.Click
-        Me.cdButtonColor.ShowDialog() 'color picker
-        btnButtonColor.UseVisualStyleBackColor = False
-        btnButtonColor.BackColor = cdButtonColor.Color
-        cbDefaultlButtonColor.Checked = False
+        If Me.cdButtonColor.ShowDialog() = DialogResult.OK Then 'color picker
+            btnButtonColor.UseVisualStyleBackColor = False
+            btnButtonColor.BackColor = cdButtonColor.Color
+            cbDefaultlButtonColor.Checked = False
+        End If
     End Sub
 
     Private Sub cbDefaultlButtonColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbDefaultlButtonColor.Click
