@@ -34,6 +34,7 @@ Public NotInheritable Class MacroStore
 
             'Create brand new XML macros file.
             If IO.File.Exists(Me.xMacroFile) Then IO.File.Delete(Me.xMacroFile)
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(Me.xMacroFile))
 
             ' Text given to WriteString is escaped, so placeholders such as <CALL> are stored as
             ' escaped text and read back as plain text, not as elements.
