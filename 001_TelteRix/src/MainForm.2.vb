@@ -656,7 +656,8 @@ Partial Public NotInheritable Class MainForm
 
     Private Sub ChooseColor(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim prefs As New PreferencesStore()
-        ColorPicker.ShowDialog()
+        ColorPicker.Color = prefs.GetMcdEvenBackColor()
+        If ColorPicker.ShowDialog() <> DialogResult.OK Then Return
         prefs.SetMcdEvenBackColor(ColorPicker.Color)
         prefs.SavePreferences()
         If AutoFrequencyButton.Checked Then
@@ -846,6 +847,7 @@ Partial Public NotInheritable Class MainForm
         Dim iTempFt As Integer = Math.Ceiling(tSzef.Width)
         Dim szCS As SizeF = g.MeasureString("PA/N0CALL/QRP", FieldLabel14.Font)
         Dim iCS As Integer = Math.Ceiling(szCS.Width)
+        g.Dispose()
         ' The width for each text box is the panel width less the number column, the callsign
         ' column and three 2-pixel gaps. For example, 600 - (2 + 14 + 2 + 110 + 2 + 2) = 468.
         ' FieldLabel14's X is read here, before it is moved to 2 below.
@@ -935,6 +937,7 @@ Partial Public NotInheritable Class MainForm
         Dim iTempFt As Integer = Math.Ceiling(tSzef.Width)
         Dim szCS As SizeF = g.MeasureString("PA/N0CALL/QRP", FieldLabel14.Font)
         Dim iCS As Integer = Math.Ceiling(szCS.Width)
+        g.Dispose()
         Dim iRichSpacesForAdd As Integer = ReceiveSplitPanel.Panel2.ClientSize.Width - (FieldLabel14.Location.X + iTempFt + 2 + iCS + 2 + 2)
 
         FieldLabel14.Location = New Point(2, 1)
