@@ -17,6 +17,7 @@ Partial Public NotInheritable Class MainForm
         Dim Width As Integer = Math.Ceiling(SizeOne.Width)
         Dim SizeTwo As SizeF = g.MeasureString("PA/MELVERIO/QRP", Me.FieldLabel14.Font)
         Dim WidthCall As Integer = Math.Ceiling(SizeTwo.Width)
+        g.Dispose()
         ' The text column gets what is left of the panel after the number column, the call column
         ' and three 2-pixel gaps. With a 600-pixel panel, number width 16 and call width 120: 600
         ' - (2 + 16 + 2 + 120 + 2 + 2) = 456. It reads FieldLabel14's X as it stands before the
@@ -163,6 +164,7 @@ Partial Public NotInheritable Class MainForm
         Dim Width As Integer = Math.Ceiling(SizeOne.Width)
         Dim SizeTwo As SizeF = g.MeasureString("PA/MELVERIO/QRP", Me.FieldLabel14.Font)
         Dim WidthCall As Integer = Math.Ceiling(SizeTwo.Width)
+        g.Dispose()
         Dim WidthText As Integer = ReceiveSplitPanel.Panel2.ClientSize.Width - (Me.FieldLabel14.Location.X + Width + 2 + WidthCall + 2 + 2)
 
         FieldLabel14.Location = New Point(2, 1)
