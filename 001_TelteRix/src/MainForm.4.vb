@@ -1007,7 +1007,7 @@ Partial Public NotInheritable Class MainForm
                 sText = sText.Replace("<QTH>", DepthInput.Text)
             ElseIf sText.IndexOf("<STATE>") > -1 Then
                 sText = sText.Replace("<STATE>", LookupNameBox.Text)
-            ElseIf sText.IndexOf("<COUNTY") > -1 Then
+            ElseIf sText.IndexOf("<COUNTY>") > -1 Then
                 sText = sText.Replace("<COUNTY>", AddressBox.Text)
             ElseIf sText.IndexOf("<GRID>") > -1 Then
                 sText = sText.Replace("<GRID>", StateBox.Text)
@@ -1134,9 +1134,13 @@ Partial Public NotInheritable Class MainForm
                 Dim iStart As Integer = sText.IndexOf("<FILE:") + 6
                 Dim sBefore As String = sText.Substring(0, iStart - 6)
                 Dim sRest As String = sText.Substring(iStart, sText.Length - iStart)
-                ' The path runs up to the first '>' after "<FILE:", so the tag must be closed by
-                ' '>'.
+                ' The path runs up to the first '>' after "<FILE:". If there is no '>', only
+                ' "<FILE:" is dropped and the rest of the text is kept.
                 Dim iEnd As Integer = sRest.IndexOf(">")
+                If iEnd < 0 Then
+                    sText = sBefore & sRest
+                    Continue While
+                End If
                 Dim sPath As String = sRest.Substring(0, iEnd)
                 Dim sAfter As String = sRest.Substring(iEnd + 1, sRest.Length - iEnd - 1)
                 Dim sContent As String = ""

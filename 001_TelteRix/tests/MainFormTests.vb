@@ -227,6 +227,8 @@ Public Class MainFormTests
         Dim expanded As String = CStr(Run(main, "ExpandMacros", "<CALL> <RST> <TX><RX><CWID><CRLF><CR><LF><NOPE>"))
         Assert.Equal("DL1ABC 599 »¥≈" & vbCrLf & vbCr & vbLf & "<NOPE>", expanded)
         Assert.Equal("", CStr(Run(main, "ExpandMacros", "<FILE:" & Path.GetTempPath() & "missing.txt>")))
+        ' A tag left open stays as text: the county tag's start, and a file tag's path.
+        Assert.Equal("73 <COUNTY x", CStr(Run(main, "ExpandMacros", "73 <COUNTY <FILE:x")))
         CloseMain(main)
     End Sub
 
