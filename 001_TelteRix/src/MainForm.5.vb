@@ -212,7 +212,7 @@ Partial Public NotInheritable Class MainForm
         If IsLsbMode(AdvancedLabelTwo.Text) Then
             Dim offset As Integer = 0
 
-            If AdvancedLabelTwo.Text.IndexOf("RTTY") = -1 OrElse AdvancedLabelTwo.Text.IndexOf("rtty") = -1 Then
+            If AdvancedLabelTwo.Text.IndexOf("RTTY") = -1 AndAlso AdvancedLabelTwo.Text.IndexOf("rtty") = -1 Then
                 offset = Convert.ToInt32(ActiveRadio.get_wRxCenter(0)) - 80
             End If
 
@@ -224,7 +224,7 @@ Partial Public NotInheritable Class MainForm
 
             Dim offset As Integer = 0
 
-            If AdvancedLabelTwo.Text.IndexOf("RTTY") = -1 OrElse AdvancedLabelTwo.Text.IndexOf("rtty") = -1 Then
+            If AdvancedLabelTwo.Text.IndexOf("RTTY") = -1 AndAlso AdvancedLabelTwo.Text.IndexOf("rtty") = -1 Then
                 offset = Convert.ToInt32(ActiveRadio.get_wRxCenter(0)) + 80
             End If
 
@@ -930,7 +930,7 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
     Private Sub SpectrumMouseUp(ByVal sender As Object, ByVal e As AxMMVARILib._DXMMVViewEvents_OnLMouseUpEvent)
-        If WaterfallView.wMouseChannel = 0 Then
+        If SpectrumView.wMouseChannel = 0 Then
             WaterfallView.set_ColorWater(Convert.ToInt16(3), RGB(255, 255, 0))
             WaterfallView.set_ColorWater(Convert.ToInt16(4), RGB(0, 255, 0))
             SpectrumView.set_ColorFFT(Convert.ToInt16(4), RGB(0, 255, 255))
