@@ -290,6 +290,7 @@ Partial Public NotInheritable Class MainForm
         Dim Vertical As Double
         Horizontal = oGraphics.DpiX
         Vertical = oGraphics.DpiY
+        oGraphics.Dispose()
         Dim fontScale As Double
         ' Label widths were designed at 96 DPI. At 120 DPI the scale is 1.25, so a 100 px label
         ' becomes 125, rounded up so the text is not clipped.
@@ -929,7 +930,7 @@ Partial Public NotInheritable Class MainForm
     Private Sub ChooseTextColor(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim setting As New PreferencesStore
 
-        ColorPicker.ShowDialog()
+        If ColorPicker.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         LogBox.ForeColor = ColorPicker.Color
 
