@@ -88,6 +88,7 @@ Friend NotInheritable Class ParallelPort
                 controlValue = Inp32(controlAddress)
                 controlValue = controlValue And Not 4
                 controlValue = controlValue And Not 1
+                Out32(controlAddress, controlValue)
                 portOpen = True
             End If
         Catch

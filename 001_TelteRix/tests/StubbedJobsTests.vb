@@ -25,9 +25,11 @@ Public Class StubbedJobsTests
     Public Sub ParallelPortPttSetsAndClearsOnlyBitsZeroAndTwoOfTheControlRegister()
         Dim lpt As New TelteRix.ParallelPort()
         lpt.SetAddressText("378")
-        Out32(&H37A, &HF2)
+        ' PTT bits left up by an earlier run are dropped on open.
+        Out32(&H37A, &HF7)
         lpt.OpenPort()
         Assert.True(lpt.IsPortOpen())
+        Assert.Equal(&HF2S, Inp32(&H37A))
         lpt.SetOutputState(True)
         Assert.Equal(&HF7S, Inp32(&H37A))
         lpt.SetOutputState(False)
