@@ -17,6 +17,7 @@ Public NotInheritable Class PortAddressSettings
 			If System.IO.File.Exists(filePath) Then
 				System.IO.File.Delete(filePath)
 			End If
+			System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(filePath))
 			Dim writer As Xml.XmlTextWriter = New Xml.XmlTextWriter(filePath, System.Text.Encoding.UTF8)
 
 			writer.WriteStartDocument(True)
