@@ -364,9 +364,9 @@ Public NotInheritable Class PreferencesStore
                 _TransmittedTextColor = Color.FromName(_DR("TransmittedTextColor").ToString)
             End If
             Dim _fconverter As System.ComponentModel.TypeConverter = System.ComponentModel.TypeDescriptor.GetConverter(GetType(System.Drawing.Font))
-            _RxTextFont = _fconverter.ConvertFromString(_DR("RxWindowTextFont").ToString)
-            _TxTextFont = _fconverter.ConvertFromString(_DR("TxWindowTextFont").ToString)
-            _MCDTextFont = _fconverter.ConvertFromString(_DR("MCDTextFont").ToString)
+            _RxTextFont = _fconverter.ConvertFromInvariantString(_DR("RxWindowTextFont").ToString)
+            _TxTextFont = _fconverter.ConvertFromInvariantString(_DR("TxWindowTextFont").ToString)
+            _MCDTextFont = _fconverter.ConvertFromInvariantString(_DR("MCDTextFont").ToString)
             _SlidersRigControlSelectedIndex = Integer.Parse(_DR("SlidersRigControlSelectedIndex").ToString)
             _GrabCallsigns = Convert.ToBoolean(_DR("GrabCallsigns"))
             _CallbookLookup = Convert.ToBoolean(_DR("CallbookLookup"))

@@ -15,7 +15,12 @@ Public Class SettingsStoreTests
     Public Sub DamagedPreferencesAreReplacedByTheDefaults()
         Dim dataFolder As String = UseNewDataFolder()
         File.WriteAllText(Path.Combine(dataFolder, "Preferences.xml"), "<preferences><WindowLocationX>5</WindowLocationX></preferences>")
+        ' Under a culture whose list separator is ";" the default fonts still read whole.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
         Dim prefs As New TelteRix.PreferencesStore()
+        Threading.Thread.CurrentThread.CurrentCulture = culture
+        Assert.Equal(10, prefs.GetRxWindowTextFont().SizeInPoints)
         Assert.Equal("001", prefs.GetTxSerialNumber())
         prefs.SetTxSerialNumber("042")
         prefs.SavePreferences()
