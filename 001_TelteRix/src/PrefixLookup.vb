@@ -9,6 +9,7 @@ Friend NotInheritable Class PrefixLookup
         Dim dbReaderx As Global.Mono.Data.Sqlite.SqliteDataReader = Nothing
         Dim rtn(10) As String
 
+        Try
         dbcconn.Open()
         dbReaderx = dbcommandx.ExecuteReader()
         If dbReaderx.HasRows Then
@@ -25,7 +26,12 @@ Friend NotInheritable Class PrefixLookup
             rtn(9) = dbReaderx.GetValue(9).ToString
             rtn(10) = dbReaderx.GetValue(10).ToString
         End If
+        Finally
+            If dbReaderx IsNot Nothing Then dbReaderx.Dispose()
+            dbcommandx.Dispose()
         dbcconn.Close()
+            dbcconn.Dispose()
+        End Try
         Return rtn
 
 
