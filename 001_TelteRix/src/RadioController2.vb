@@ -265,7 +265,7 @@ Public NotInheritable Class RadioController2
 				Band = "20m"
 			ElseIf dblFrequency >= 18068000 And dblFrequency <= 18168000 Then
 				Band = "17m"
-			ElseIf dblFrequency >= 20100000 And dblFrequency <= 21450000 Then
+			ElseIf dblFrequency >= 21000000 And dblFrequency <= 21450000 Then
 				Band = "15m"
 			ElseIf dblFrequency >= 24890000 And dblFrequency <= 24990000 Then
 				Band = "12m"
@@ -471,6 +471,7 @@ Public NotInheritable Class RadioController2
 	''' touching bufferToFill when no complete slot is waiting.
 	''' </summary>
 	Private Function FillBuffer(ByRef bufferToFill() As Byte) As Boolean
+		SyncLock elecraftReceiveBufferLock
 		If elecraftReceiveBufferReadThroughs <> 0 Then
 			For counter As Integer = 0 To 344
 				bufferToFill(counter) = elecraftReceiveBuffers(elecraftReceiveBufferMiddle, counter)
@@ -484,6 +485,7 @@ Public NotInheritable Class RadioController2
 
 			Return True
 		End If
+		End SyncLock
 
 		Return False
 	End Function
