@@ -131,7 +131,7 @@ Public NotInheritable Class RadioController3
                     bandString = "20m"
                 Case 18068000 To 18168000 '17 meters 
                     bandString = "17m"
-                Case 20100000 To 21450000 '15 meters 
+                Case 21000000 To 21450000 '15 meters 
                     bandString = "15m"
                 Case 24890000 To 24990000 '12 meters 
                     bandString = "12m"
@@ -154,13 +154,15 @@ Public NotInheritable Class RadioController3
         Dim tmpfreq As String = ""
         Dim tmpmode As String = ""
         Dim ProcessedResponse As Boolean = False
-        Do While arriCount > 0
-            If DecodeFrame(tmpfreq, tmpmode) = True Then
-                msgRitFrequencyArray = tmpfreq
-                msgRitModeArray = tmpmode
-                ProcessedResponse = True
-            End If
-        Loop
+        SyncLock theSerialLockObject
+            Do While arriCount > 0
+                If DecodeFrame(tmpfreq, tmpmode) = True Then
+                    msgRitFrequencyArray = tmpfreq
+                    msgRitModeArray = tmpmode
+                    ProcessedResponse = True
+                End If
+            Loop
+        End SyncLock
         Return ProcessedResponse
     End Function
     Private Sub SendCmdReadFreq()
@@ -346,7 +348,6 @@ Public NotInheritable Class RadioController3
                             Else
                                 ritFreqWriteIndex = 0
                             End If
-                            i = numBytesRecvd
                         End If
                     End If
                 Next i
