@@ -205,7 +205,7 @@ Public Class RadioController5
             ElseIf intFrequency >= 18068000 AndAlso intFrequency <= 18168000 Then
                 rsResult = "17m"
 
-            ElseIf intFrequency >= 20100000 AndAlso intFrequency <= 21450000 Then
+            ElseIf intFrequency >= 21000000 AndAlso intFrequency <= 21450000 Then
                 rsResult = "15m"
             ElseIf intFrequency >= 24890000 AndAlso intFrequency <= 24990000 Then
                 rsResult = "12m"
@@ -267,6 +267,7 @@ Public Class RadioController5
         ' Drains every queued frame. A later frame of the same kind overwrites an earlier one, so
         ' the newest report wins.
         Do While mintCommandsReceived > 0
+            strReturnPrefix = ChrW(0)
             If ParseFrame(strReturnPrefix, strData) Then
                 If strReturnPrefix = "f"c Then
                     ' this is a frequency report from the radio
@@ -394,6 +395,7 @@ Public Class RadioController5
         ' pop from buffer, 9 is end of buffer
         Dim intCounter As Integer = 0
         ' An Integer used as a condition is True when non-zero, that is, when a frame is queued.
+        SyncLock bytRecvBuffer
         If mintCommandsReceived Then
             ' Copies up to the ';' or index 15, then also copies the byte at the stop position, so
             ' rbytData needs at least 16 elements.
@@ -411,6 +413,7 @@ Public Class RadioController5
             End If
             Return True
         End If
+        End SyncLock
         Return False
     End Function
 
@@ -471,6 +474,7 @@ Public Class RadioController5
         Dim bytBuffer(intNumberOfBytes - 1) As Byte
         mspMain.Read(bytBuffer, 0, intNumberOfBytes)
 
+        SyncLock bytRecvBuffer
         For intCounter = 0 To intNumberOfBytes - 1
             bytData = bytBuffer(intCounter)
             ' Tail equal to head with frames queued means all 10 slots hold unread frames.
@@ -492,12 +496,11 @@ Public Class RadioController5
                         mintHead = 0
                     End If
 
-                    ' Ends the loop at the first ';', so any bytes after it in this read are not
-                    ' stored.
-                    intCounter = intNumberOfBytes
+                    ' Any bytes after the ';' in this read go on into the next slot.
                 End If
             End If
         Next
+        End SyncLock
     End Sub
 
 End Class
