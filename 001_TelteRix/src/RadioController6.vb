@@ -26,6 +26,7 @@ Public NotInheritable Class RadioController6
     Private _writePos As Integer
     Private _readIndex As Integer
     Private _frameCount As Integer
+    Private ReadOnly _bufferLock As New Object
     Public Sub New()
         ' A threshold of 1 raises DataReceived for every arriving byte, so no reply waits for a
         ' larger batch.
@@ -177,7 +178,7 @@ Public NotInheritable Class RadioController6
                 band = "20m"
             ElseIf freq >= 18068000 And freq <= 18168000 Then
                 band = "17m"
-            ElseIf freq >= 20100000 And freq <= 21450000 Then
+            ElseIf freq >= 21000000 And freq <= 21450000 Then
                 band = "15m"
             ElseIf freq >= 24890000 And freq <= 24990000 Then
                 band = "12m"
@@ -220,7 +221,7 @@ Public NotInheritable Class RadioController6
         Dim found As Boolean = False
         ' Consumes every pending frame. If more than one frame matches, the last one wins.
         While _frameCount > 0
-            If TryParseFrame(frequencyHold, modeHold) Then
+            If TryParseFrame(frequencyHold, modeHold) AndAlso modeHold <> "" Then
                 _frequency = frequencyHold
                 _mode = modeHold
                 found = True
@@ -321,6 +322,7 @@ Public NotInheritable Class RadioController6
     'buffer routines
     Private Function ReadFrame(ByRef frame() As Byte) As Boolean
         Dim i As Integer = 0
+        SyncLock _bufferLock
         ' Any nonzero count is treated as True.
         If _frameCount Then
             ' Copies up to the terminator or up to index 39, then copies that last byte as well.
@@ -340,6 +342,7 @@ Public NotInheritable Class RadioController6
         Else
             Return False
         End If
+        End SyncLock
     End Function
 
     Public Function TryParseFrame(ByRef frequency As String, _
@@ -392,6 +395,7 @@ Public NotInheritable Class RadioController6
         Dim value As Byte
         Dim received(count - 1) As Byte
         _serialPort.Read(received, 0, count)
+        SyncLock _bufferLock
         For i As Integer = 0 To count - 1
             value = received(i)
             ' When the write slot has caught up with the read slot and frames are still pending,
@@ -408,9 +412,9 @@ Public NotInheritable Class RadioController6
                     Else
                         _writeIndex = 0
                     End If
-                    i = count
                 End If
             End If
         Next
+        End SyncLock
     End Sub
 End Class
