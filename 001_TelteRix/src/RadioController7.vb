@@ -190,7 +190,7 @@ Public NotInheritable Class RadioController7
                 myBand = "20m"
             ElseIf (myIntFrequency >= 18068000) And (myIntFrequency <= 18168000) Then
                 myBand = "17m"
-            ElseIf (myIntFrequency >= 20100000) And (myIntFrequency <= 21450000) Then
+            ElseIf (myIntFrequency >= 21000000) And (myIntFrequency <= 21450000) Then
                 myBand = "15m"
             ElseIf (myIntFrequency >= 24890000) And (myIntFrequency <= 24990000) Then
                 myBand = "12m"
@@ -410,18 +410,20 @@ Public NotInheritable Class RadioController7
         ' Take data from the current read row and issue it to the caller
         ' Increment the current row rotating forward (end rolls to start)
         ' decrement the row count
-        If dataSetCount = 0 Then
-            Return False ' Make sure there is at least one data row to use before continueing
-        End If
-        For loopCols As Integer = 0 To 18
-            bytDataRow(loopCols) = bytReceivedData(bytCurrentReadRow, loopCols)
-        Next
-        dataSetCount -= 1
-        If bytCurrentReadRow < 9 Then
-            bytCurrentReadRow += 1
-        Else
-            bytCurrentReadRow = 0
-        End If
+        SyncLock (ComSynchronizer)
+            If dataSetCount = 0 Then
+                Return False ' Make sure there is at least one data row to use before continueing
+            End If
+            For loopCols As Integer = 0 To 18
+                bytDataRow(loopCols) = bytReceivedData(bytCurrentReadRow, loopCols)
+            Next
+            dataSetCount -= 1
+            If bytCurrentReadRow < 9 Then
+                bytCurrentReadRow += 1
+            Else
+                bytCurrentReadRow = 0
+            End If
+        End SyncLock
         Return True
     End Function
     ''' <summary>
@@ -523,10 +525,8 @@ Public NotInheritable Class RadioController7
                             Else
                                 bytCurrentWriteRow = 0
                             End If
-                            ' Pushing the index past the bound ends the For loop. At most one row
-                            ' completes per event, and any bytes after it in this read are
-                            ' discarded.
-                            CurrentItem = CurrentQty
+                            ' Any bytes after the completed row in this read go into the next
+                            ' row.
                         End If
                     End If
                 Next
