@@ -17,6 +17,7 @@ Public NotInheritable Class RigAsciiController
     Private _bytePos As Integer
     Private _listPos As Integer
     Private _listCnt As Integer
+    Private ReadOnly _listLock As New Object
 
     Private comPort As New SerialPort
     Private xml As New RigSettings
@@ -47,7 +48,7 @@ Public NotInheritable Class RigAsciiController
     End Sub
 
     ''' <summary>
-    ''' Unlike the binary controller, this handler takes no lock and ignores PTT changes.
+    ''' This handler updates the ring under _listLock and ignores PTT changes.
     ''' </summary>
     Private Sub SerialEventHandler(ByVal sender As Object, ByVal e As SerialDataReceivedEventArgs)
         Dim RXbytes As Int32 = comPort.BytesToRead
@@ -57,6 +58,7 @@ Public NotInheritable Class RigAsciiController
         'read all the bytes that are in the buffer
         comPort.Read(bytes, 0, RXbytes)
 
+        SyncLock _listLock
         'one byte at time
         For intCount = 0 To RXbytes - 1
             ' Bytes arriving while the ring is full are lost.
@@ -92,6 +94,7 @@ Public NotInheritable Class RigAsciiController
             End If
 
         Next
+        End SyncLock
 
     End Sub
 
@@ -183,6 +186,7 @@ Public NotInheritable Class RigAsciiController
             If _CTSEnable = True Then
                 comPort.Handshake = Handshake.RequestToSend
             Else
+                comPort.Handshake = Handshake.None
                 comPort.RtsEnable = _RTSEnable
             End If
             comPort.Open()
@@ -283,7 +287,7 @@ Public NotInheritable Class RigAsciiController
                 freq = "20m"
             ElseIf (tmp >= 18068000) And (tmp <= 18168000) Then
                 freq = "17m"
-            ElseIf (tmp >= 20100000) And (tmp <= 21450000) Then
+            ElseIf (tmp >= 21000000) And (tmp <= 21450000) Then
                 freq = "15m"
             ElseIf (tmp >= 24890000) And (tmp <= 24990000) Then
                 freq = "12m"
@@ -463,6 +467,7 @@ Public NotInheritable Class RigAsciiController
         ' found. listArray must hold at least 40 bytes.
         Dim byteArrayCount As Integer = 0
 
+        SyncLock _listLock
         'get current line
         If _listCnt = 0 Then
             Return False
@@ -488,6 +493,7 @@ Public NotInheritable Class RigAsciiController
 
             Return True
         End If
+        End SyncLock
 
     End Function
 
