@@ -202,7 +202,7 @@ Public NotInheritable Class RigBinaryController
                 freq = "20m"
             ElseIf (tmp >= 18068000) And (tmp <= 18168000) Then
                 freq = "17m"
-            ElseIf (tmp >= 20100000) And (tmp <= 21450000) Then
+            ElseIf (tmp >= 21000000) And (tmp <= 21450000) Then
                 freq = "15m"
             ElseIf (tmp >= 24890000) And (tmp <= 24990000) Then
                 freq = "12m"
@@ -236,13 +236,15 @@ Public NotInheritable Class RigBinaryController
 
         ' Keeps only the newest frame, because each dequeue overwrites the cached frequency and
         ' mode. Returns False when the queue was already empty.
-        While _listCnt > 0
-            If TryDequeueFrequency(tmp, tmp1) = True Then
-                _frequency = tmp
-                _mode = tmp1
-                result = True
-            End If
-        End While
+        SyncLock synchObject
+            While _listCnt > 0
+                If TryDequeueFrequency(tmp, tmp1) = True Then
+                    _frequency = tmp
+                    _mode = tmp1
+                    result = True
+                End If
+            End While
+        End SyncLock
 
         Return result
 
@@ -527,8 +529,8 @@ Public NotInheritable Class RigBinaryController
                         'wait until we have 19 bytes
                         If _bytePos = 19 Then
                             ' Frames are delimited only by count: every 19 bytes close a slot,
-                            ' whatever they contain. Setting intCount past the end discards the
-                            ' rest of this chunk.
+                            ' whatever they contain. Any further bytes in this chunk go on into
+                            ' the next slot.
                             _bytePos = 0
 
                             'increment the count
@@ -538,9 +540,6 @@ Public NotInheritable Class RigBinaryController
                             Else
                                 _listIn = 0
                             End If
-
-                            'skip the rest of the bytes
-                            intCount = RXbytes
                         End If
                     End If
                 Next
