@@ -10,8 +10,8 @@ Public NotInheritable Class RigControlForm
 
     ''' <summary>
     ''' Copies every control into a new RigSettings, applies the polling-interval floors, validates
-    ''' the passband fields, and saves only if all of them pass. Every combo box must have a
-    ''' selected item here, because SelectedItem is dereferenced without a check.
+    ''' the passband fields, and saves only if all of them pass. Every combo box other than the
+    ''' port combo must have a selected item here, because SelectedItem is dereferenced without a check.
     ''' </summary>
     Sub save(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
@@ -20,6 +20,10 @@ Public NotInheritable Class RigControlForm
         Dim rg As New RigSettings
 
 
+        If _serialPortCombo.SelectedItem Is Nothing Then
+            MessageBox.Show("Please choose a serial port for Radio Control", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         rg.SetComPort(_serialPortCombo.SelectedItem.ToString)
         rg.SetBaudRate(_baudRateCombo.SelectedItem.ToString)
 
@@ -120,7 +124,8 @@ Public NotInheritable Class RigControlForm
     ''' </summary>
     Private Function isInt(ByVal s As String) As Boolean
         Dim t As New System.Text.RegularExpressions.Regex("^[1-9]+[0-9]*$")
-        Return t.IsMatch(s)
+        Dim n As Integer
+        Return t.IsMatch(s) AndAlso Integer.TryParse(s, n)
     End Function
 
     ''' <summary>

@@ -195,6 +195,10 @@ Public Class RigControlTests
                 Ctl(form, "cmbSerialPort").SelectedItem = line.Port
                 Ctl(form, "cmbBaudRate").SelectedItem = "4800"
                 Ctl(form, "cbPTTonRTS").Checked = True
+                ' A passband too long for a number is refused with a message.
+                Ctl(form, "txtUltraNarrow").Text = "99999999999"
+                Assert.Equal("Error;", AnswerMessageBoxes(Sub() Ctl(form, "btnSave").PerformClick()))
+                Ctl(form, "txtUltraNarrow").Text = "500"
                 Ctl(form, "btnSave").PerformClick()
             End Using
             Dim saved As New RigSettings
