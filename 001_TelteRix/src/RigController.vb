@@ -225,13 +225,13 @@ Public NotInheritable Class RigController
                 Band = "80m"
             ElseIf Frequency >= 7000000 And Frequency <= 7300000 Then
                 Band = "40m"
-            ElseIf Frequency >= 10000000 And Frequency <= 10150000 Then
+            ElseIf Frequency >= 10100000 And Frequency <= 10150000 Then
                 Band = "30m"
             ElseIf Frequency >= 14000000 And Frequency <= 14350000 Then
                 Band = "20m"
             ElseIf Frequency >= 18068000 And Frequency <= 18168000 Then
                 Band = "17m"
-            ElseIf Frequency >= 20100000 And Frequency <= 21450000 Then
+            ElseIf Frequency >= 21000000 And Frequency <= 21450000 Then
                 Band = "15m"
             ElseIf Frequency >= 24890000 And Frequency <= 24990000 Then
                 Band = "12m"
@@ -293,9 +293,9 @@ Public NotInheritable Class RigController
 
     'Read rig buffer and return any frequency data or mode information
     Private Function IsRigReturn() As Boolean
-        ' Consumes every waiting frame, and the last one wins. ParseFrame returns True for any
-        ' frame, not only IF replies, so a non-IF frame read last sets both stored values to empty
-        ' strings.
+        ' Consumes every waiting frame, and the last IF reply wins. ParseFrame returns True for any
+        ' frame, not only IF replies, so frames that yield an empty mode are skipped and leave the
+        ' stored values as they are.
         Dim Frequency As String = ""
         Dim Mode As String = ""
         Dim ReturnedFrequency As Boolean = False
@@ -303,7 +303,7 @@ Public NotInheritable Class RigController
         ' The loop ends because each ParseFrame call takes one frame through GetReadData, which
         ' lowers rotCount.
         While rotCount > 0
-            If ParseFrame(Frequency, Mode) = True Then
+            If ParseFrame(Frequency, Mode) = True AndAlso Mode <> "" Then
                 rotFrequency = Frequency
                 rotMode = Mode
                 ReturnedFrequency = True
@@ -465,7 +465,7 @@ Public NotInheritable Class RigController
 
             'Add the ending rig byte
             Data(ByteCount) = rotBuffer(rotReadIndex, ByteCount)
-            rotCount -= 1
+            System.Threading.Interlocked.Decrement(rotCount)
             ' The read slot wraps from 9 back to 0, mirroring the write index.
             If rotReadIndex < 9 Then
                 rotReadIndex += 1
@@ -563,17 +563,14 @@ Public NotInheritable Class RigController
             'Terminating byte is &H3B
             'If so then advance the write buffer
             If comBuffer = &H3B Then
-                ' Setting i to bytes ends the For loop, so anything after the first ';' in this
-                ' read is discarded.
+                ' Any bytes after this ';' in the same read go on into the next slot.
                 rotByteIndex = 0
-                rotCount += 1
+                System.Threading.Interlocked.Increment(rotCount)
                 If rotWriteIndex < 9 Then
                     rotWriteIndex += 1
                 Else
                     rotWriteIndex = 0
                 End If
-                'Avoid a run-on buffer, skip ahead to the terminating byte
-                i = bytes
             End If
         Next
     End Sub
