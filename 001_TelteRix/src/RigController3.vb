@@ -253,7 +253,7 @@ Public NotInheritable Class RigController3
                 returnvalue = "20m"
             ElseIf frequencyHz >= 18068000 AndAlso frequencyHz <= 18168000 Then
                 returnvalue = "17m"
-            ElseIf frequencyHz >= 20100000 AndAlso frequencyHz <= 21450000 Then
+            ElseIf frequencyHz >= 21000000 AndAlso frequencyHz <= 21450000 Then
                 returnvalue = "15m"
             ElseIf frequencyHz >= 24890000 AndAlso frequencyHz <= 24990000 Then
                 returnvalue = "12m"
@@ -539,7 +539,7 @@ Public NotInheritable Class RigController3
             Case "PSK"
                 bytCIVBytes(5) = &H12
             Case "PSK-R" '//PSK reverse
-                bytCIVBytes(5) = &H12
+                bytCIVBytes(5) = &H13
             Case "SSB"
                 bytCIVBytes(5) = &H50
         End Select
@@ -561,6 +561,7 @@ Public NotInheritable Class RigController3
     Private Function PopByteFromBuff(ByRef buffer() As Byte) As Boolean
         Dim positioncounter As Integer = 0
 
+        SyncLock Locker
         If _count <> 0 Then
             While VFOBuff(_head, positioncounter) <> 253 AndAlso positioncounter < 19
                 buffer(positioncounter) = VFOBuff(_head, positioncounter)
@@ -578,6 +579,7 @@ Public NotInheritable Class RigController3
             End If
             Return True
         End If
+        End SyncLock
 
         Return False
     End Function
