@@ -287,7 +287,7 @@ Public NotInheritable Class RigController4
                 ' 17m
                 band = "17m"
 
-            ElseIf frequencyValue >= 20100000 AndAlso frequencyValue <= 21450000 Then
+            ElseIf frequencyValue >= 21000000 AndAlso frequencyValue <= 21450000 Then
 
                 ' 15m
                 band = "15m"
@@ -452,14 +452,15 @@ Public NotInheritable Class RigController4
         position += 1
         frequencyValue = Integer.Parse(frequency)
         ' "X4" gives at least four hex digits, each sent as its character code; 4660 gives "1234",
-        ' so two header bytes, four digits and the terminator make the seven bytes written.
+        ' so two header bytes, four digits and the terminator make seven bytes; each further digit
+        ' adds one byte to what is written.
         Dim hexText As String = frequencyValue.ToString("X4")
         For index As Integer = 0 To hexText.Length - 1
             command(position) = CByte(AscW(hexText.Substring(index, 1)))
             position += 1
         Next
         command(position) = 13
-        serialPort.Write(command, 0, 7)
+        serialPort.Write(command, 0, position + 1)
     End Sub
 
     ' Purpose: Set mode on rig
@@ -526,6 +527,7 @@ Public NotInheritable Class RigController4
             ' frame needs at least 16 entries.
             frame(position) = buffer(readIndex, position)
 
+            SyncLock buffer
             ' Decrease counter
             bufferCount -= 1
 
@@ -537,6 +539,7 @@ Public NotInheritable Class RigController4
             Else
                 readIndex = 0
             End If
+            End SyncLock
 
             Return True
 
@@ -570,7 +573,7 @@ Public NotInheritable Class RigController4
                 ' The frequency payload is at most five bytes, positions 1 to 5; bytes 0x12 and
                 ' 0x34 give "1234", parsed as hex to 4660.
                 While frame(position) <> 13 AndAlso position < 6
-                    hexText &= frame(position).ToString("X")
+                    hexText &= frame(position).ToString("X2")
                     position += 1
                 End While
                 ' A terminator right after the type byte leaves hexText empty and Integer.Parse
@@ -629,6 +632,7 @@ Public NotInheritable Class RigController4
 
             receivedByte = received(i)
 
+            SyncLock buffer
             ' Prevents overwrite buffer in case of fault
             If readIndex <> writeIndex OrElse bufferCount <= 0 Then
 
@@ -650,13 +654,12 @@ Public NotInheritable Class RigController4
                         writeIndex = 0
                     End If
 
-                    ' Ends the loop after the first terminator, so bytes after it in this read are
-                    ' discarded.
-                    i = bytesToRead
+                    ' Bytes after the terminator in this read start filling the next slot.
 
                 End If
 
             End If
+            End SyncLock
         Next
     End Sub
 

@@ -114,7 +114,7 @@ Public Class RigControlTests
     <InlineData("FT-891", False, "FA;", "FA014074000;", "MD02;", "014074000 USB 20m", "FA014070000;MD02;MX1;MX0;")>
     <InlineData("TenTec Eagle", False, "?AF" & vbCr, "@AF14074000" & vbCr, "@RMM0" & vbCr, "14074000 USB 20m", "*AF14070000" & vbCr & "*RMM0" & vbCr & "*TK" & vbCr & "*TU" & vbCr)>
     <InlineData("TenTec Orion", True, "3F 41 0D", "40 41 00 D6 C0 90 0D", "40 52 4D 4D 30 0D", "14074000 USB 20m", "2A 41 44 36 42 30 46 2A 52 4D 4D 30 0D 2A 54 4B 0D 2A 54 55 0D")>
-    <InlineData("TenTec Omni VII", True, "3F 41 0D", "41 00 D6 C0 90 0D", "4D 31 31 0D", "14074000 USB 20m", "2A 41 44 36 42 30 46 2A 4D 31 31 0D 2A 04 00 0D 2A 00 00 0D")>
+    <InlineData("TenTec Omni VII", True, "3F 41 0D", "41 00 D6 C0 90 0D", "4D 31 31 0D", "14074000 USB 20m", "2A 41 44 36 42 30 46 30 0D 2A 4D 31 31 0D 2A 04 00 0D 2A 00 00 0D")>
     <InlineData("IC-7300", True, "FE FE 3A E0 03 FD", "FE FE E0 3A 03 00 40 07 14 00 FD", "FE FE E0 3A 04 01 01 FD", "0014074000 USB 20m", "FE FE 3A E0 00 00 00 07 14 00 FD FE FE 3A E0 01 01 02 FD FE FE 3A E0 1C 00 01 FD FE FE 3A E0 1C 00 00 FD")>
     <InlineData("FT-817", True, "00 00 00 00 03", "01 40 74 00 01", "", "014074000 USB 20m", "01 40 70 00 01 01 00 00 00 07 00 00 00 00 08 00 00 00 00 88")>
     <InlineData("FT-747", True, "00 00 00 00 10", "747", "", "14074000 USB 20m", "00 70 40 01 0A 00 00 00 01 0C 00 00 00 01 0F 00 00 00 00 0F")>
