@@ -274,6 +274,10 @@ Partial Public NotInheritable Class SerialPortController
                     CommCreationMode.OpenExisting, _
                     CommFileFlags.Overlapped, _
                     IntPtr.Zero)
+                If FileHandle = New IntPtr(-1) Then
+                    RS232_Serial_Port_open = False
+                    Return False
+                End If
                 ' Clears any bit state left from a previous session before the timer is started.
                 ResetState()
                 ' Choose Output Baud Rate
