@@ -193,7 +193,7 @@ Public NotInheritable Class SerialRigController
                 band = "20m"
             ElseIf tmpFreq >= 18068000 And tmpFreq <= 18168000 Then
                 band = "17m"
-            ElseIf tmpFreq >= 20100000 And tmpFreq <= 21450000 Then
+            ElseIf tmpFreq >= 21000000 And tmpFreq <= 21450000 Then
                 band = "15m"
             ElseIf tmpFreq >= 24890000 And tmpFreq <= 24990000 Then
                 band = "12m"
@@ -397,6 +397,7 @@ Public NotInheritable Class SerialRigController
     Private Function ft450dGetFromReceiveBuffer(ByRef returnBuffer() As Byte) As Boolean
         ' Copies one full 16-byte slot and advances the read position, wrapping from 9 to 0.
         ' returnBuffer needs at least 16 elements.
+        SyncLock blockUpdate
         If ft450dReceiveReadBufferCounter <> 0 Then
             For tmpBuff As Integer = 0 To 15
                 returnBuffer(tmpBuff) = ft450dReceiveByteBufferArray(ft450dReceiveReadBufferPosition, tmpBuff)
@@ -409,6 +410,7 @@ Public NotInheritable Class SerialRigController
             End If
             Return True
         End If
+        End SyncLock
         Return False
     End Function
     Public Function ReadResponse(ByRef frequency As String, ByRef mode As String) As Boolean
