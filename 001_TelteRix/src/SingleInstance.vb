@@ -12,6 +12,17 @@ Public NotInheritable Class SingleInstance
     ' --------------------------------------------------------------------------
 
     ' <summary>
+    ' Get the main module file name of a process, or Nothing when it cannot be read.
+    ' </summary>
+    Private Shared Function GetModuleFileName(ByVal process As System.Diagnostics.Process) As String
+        Try
+            Return process.MainModule.FileName
+        Catch ex As System.ComponentModel.Win32Exception
+            Return Nothing
+        End Try
+    End Function
+
+    ' <summary>
     ' Get the main window handle of the current application.
     ' </summary>
     Private Shared Function GetMainWindowHandle() As System.IntPtr
@@ -27,7 +38,7 @@ Public NotInheritable Class SingleInstance
                 this_process.ProcessName())
             ' If this is an other process.
             If (process.Id <> this_process.Id) AndAlso _
-                (process.MainModule.FileName = _
+                (GetModuleFileName(process) = _
                     this_process.MainModule.FileName) Then
                 ' Processes without a main window report a zero handle; such matches are skipped
                 ' and the search goes on.
