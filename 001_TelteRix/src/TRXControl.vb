@@ -17,6 +17,7 @@ Public NotInheritable Class RadioSerialPort
     Private recCur As Integer 'holds the position to write next received message
     Private iNrMessages As Integer
     Private iMesLength As Integer 'holds the length of the current message read in 
+    Private ReadOnly objRecvLock As New Object
 
     Public Sub New()
 
@@ -33,6 +34,7 @@ Public NotInheritable Class RadioSerialPort
         Dim i As Integer
         pobjCOMtrx.Read(InByte, 0, iBCount)
 
+        SyncLock objRecvLock
         For i = 0 To iBCount - 1
             b = InByte(i)
             If recIdx <> recCur OrElse iNrMessages <= 0 Then
@@ -48,10 +50,10 @@ Public NotInheritable Class RadioSerialPort
                     Else
                         recCur = 0
                     End If
-                    i = iBCount ' this will cause to exit the for loop
                 End If
             End If
         Next
+        End SyncLock
 
     End Sub
 
@@ -190,7 +192,7 @@ Public NotInheritable Class RadioSerialPort
                 sBand = "20m"
             ElseIf f >= 18068000 AndAlso f <= 18168000 Then
                 sBand = "17m"
-            ElseIf f >= 20100000 AndAlso f <= 21450000 Then
+            ElseIf f >= 21000000 AndAlso f <= 21450000 Then
                 sBand = "15m"
             ElseIf f >= 24890000 AndAlso f <= 24990000 Then
                 sBand = "12m"
@@ -301,7 +303,7 @@ Public NotInheritable Class RadioSerialPort
         Next lZ2
 
         sMsg(iIdx) = &H3B
-        pobjCOMtrx.Write(sMsg, 0, 11)
+        pobjCOMtrx.Write(sMsg, 0, iIdx + 1)
     End Sub
 
     Public Sub SetMode(ByVal sMode As String)
@@ -354,6 +356,7 @@ Public NotInheritable Class RadioSerialPort
 
         Dim i As Integer = 0
 
+        SyncLock objRecvLock
         If iNrMessages <> 0 Then
             While (arrRecv(recIdx, i) <> &H3B) AndAlso (i < 15)
                 arrRead(i) = arrRecv(recIdx, i)
@@ -370,6 +373,7 @@ Public NotInheritable Class RadioSerialPort
         Else
             Return False
         End If
+        End SyncLock
 
     End Function
 
@@ -474,7 +478,7 @@ Public Module Ellipsoids
         _ellipsoidTable.Add("grs75", New Ellipsoid("GRS 75 (IUGG 1975)", 6378140.0#, 0.0033528131778969143))
         _ellipsoidTable.Add("grs80", New Ellipsoid("GRS 80 (IUGG 1980)", 6378137.0#, 0.003352810681182319))
         _ellipsoidTable.Add("merit", New Ellipsoid("MERIT 1983", 6378137.0#, 0.0033528131778969143))
-        _ellipsoidTable.Add("intl", New Ellipsoid("Int’l 1924", 6378388.0#, 0.0#))
+        _ellipsoidTable.Add("intl", New Ellipsoid("Int’l 1924", 6378388.0#, 1.0# / 297.0#))
         _ellipsoidTable.Add("newintl", New Ellipsoid("New International (1967)", 6378157.5#, 0.003352896192983755))
         _ellipsoidTable.Add("iau76", New Ellipsoid("IAU 1976", 6378140.0#, 0.0033528131778969143))
         _ellipsoidTable.Add("apl4.9", New Ellipsoid("Appl. Physics. 1965", 6378137.0#, 0.003352891869237217))
@@ -488,7 +492,7 @@ Public Module Ellipsoids
         _ellipsoidTable.Add("maupertuis", New Ellipsoid("Maupertuis 1738", 6397300.0#, 0.0#))
         _ellipsoidTable.Add("plessis", New Ellipsoid("Plessis 1817 (France)", 6376523.0#, 0.003240010268875586))
         _ellipsoidTable.Add("helmert", New Ellipsoid("Helmert 1906", 6378200.0#, 0.003352329869259135))
-        _ellipsoidTable.Add("hayford", New Ellipsoid("International 1909 (Hayford)", 6378388.0#, 0.0#))
+        _ellipsoidTable.Add("hayford", New Ellipsoid("International 1909 (Hayford)", 6378388.0#, 1.0# / 297.0#))
         _ellipsoidTable.Add("lerch", New Ellipsoid("Lerch 1979", 6378139.0#, 0.0033528131778969143))
         _ellipsoidTable.Add("krassovsky", New Ellipsoid("Krassovsky 1940", 6378245.0#, 0.003352329869259135))
         _ellipsoidTable.Add("kaula", New Ellipsoid("Kaula 1961", 6378163.0#, 0.0033530042918454937))
