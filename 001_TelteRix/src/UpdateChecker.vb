@@ -25,7 +25,7 @@ Friend NotInheritable Class UpdateChecker
                                                       rv.mstrWebURL = ""
                                                       ' read version  
                                                       Try
-                                                          Dim reader As New XmlTextReader(xml_path)
+                                                          Using reader As New XmlTextReader(xml_path)
                                                           reader.DtdProcessing = DtdProcessing.Ignore
                                                           reader.MoveToContent()
                                                           Dim elementName As String = ""
@@ -59,6 +59,7 @@ Friend NotInheritable Class UpdateChecker
                                                           rv.modVersion = ver
                                                           rv.mstrWebURL = str_web_page
                                                           rv.mstrFileURL = file_setup
+                                                          End Using
                                                       Catch
                                                       End Try
                                                       If (Me.ShouldAbort()) Then
@@ -75,7 +76,7 @@ Friend NotInheritable Class UpdateChecker
                                                       Dim str_dl As String = ""
                                                       Try
                                                           Dim reqFTP As WebRequest = WebRequest.Create(rv.mstrFileURL)
-                                                          Dim resFTP As WebResponse = reqFTP.GetResponse()
+                                                          Using resFTP As WebResponse = reqFTP.GetResponse()
                                                           Dim fname As String = ""
                                                           Dim length As Integer = 0
                                                           For i As Integer = 0 To resFTP.Headers.Count - 1
@@ -89,7 +90,7 @@ Friend NotInheritable Class UpdateChecker
                                                                           For Each part As String In val.Split(";"c)
                                                                               Dim index As Integer = part.Split("="c).Length
                                                                               If (index = 2) AndAlso (part.Split("="c)(0).Trim().ToLower() = "filename") Then
-                                                                                  fname = part.Split("="c)(1).Trim(New [Char]() {" "c, Chr(34)}) 'Chr(34)= "
+                                                                                  fname = Path.GetFileName(part.Split("="c)(1).Trim(New [Char]() {" "c, Chr(34)})) 'Chr(34)= "
                                                                               End If
                                                                           Next
                                                                   End Select
@@ -110,16 +111,16 @@ Friend NotInheritable Class UpdateChecker
                                                               End Try
                                                               If (File.Exists(str_dl)) Then
                                                                   Dim name As String = Path.GetRandomFileName()
-                                                                  name.Replace("."c, "_"c)
+                                                                  name = name.Replace("."c, "_"c)
                                                                   name += ".exe"
                                                                   str_dl = Path.Combine(Path.GetTempPath(), name)
                                                               End If
                                                           End If
                                                           ' download file 
-                                                          Dim resStream As Stream = resFTP.GetResponseStream()
+                                                          Using resStream As Stream = resFTP.GetResponseStream()
                                                           Dim total As Integer = 0
                                                           Dim buf As [Byte]() = New [Byte](8191) {}
-                                                          Dim fs As New FileStream(str_dl, FileMode.CreateNew)
+                                                          Using fs As New FileStream(str_dl, FileMode.CreateNew)
                                                           While (length = 0) OrElse (total < length)
                                                               Dim want As Integer = 8192
                                                               If (length <> 0) AndAlso (total + want > length) Then
@@ -141,9 +142,12 @@ Friend NotInheritable Class UpdateChecker
                                                               End If
                                                           End While
                                                           fs.Close()
+                                                          End Using
                                                           resStream.Close()
+                                                          End Using
                                                           tmp.modDownloadPassed = False
                                                           tmp.modDownloadLocalFilePath = str_dl
+                                                          End Using
                                                       Catch
                                                           ' download fail  
                                                           If (str_dl.Length) > 0 Then
