@@ -212,11 +212,11 @@ Public NotInheritable Class VolumeControl
     Private Function match_string(ByVal list As String(), ByVal match_str As String) As Boolean
         For Each str As String In list
 
-            If str = match_str Then
-                Return True
-            End If
             If str Is Nothing Then
                 Return False
+            End If
+            If str = match_str Then
+                Return True
             End If
         Next
         Return False
