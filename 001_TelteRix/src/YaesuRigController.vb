@@ -57,15 +57,12 @@ Public NotInheritable Class YaesuRigController
                         'a semicolon ends the answer
                         If tmpByte = 59 Then
                             ftdx3000ReceiveWriteBufferCounter = 0
-                            ftdx3000ReceiveReadBufferCounter = ftdx3000ReceiveReadBufferCounter + 1
+                            System.Threading.Interlocked.Increment(ftdx3000ReceiveReadBufferCounter)
                             If ftdx3000ReceiveWriteBufferPosition < 9 Then
                                 ftdx3000ReceiveWriteBufferPosition = ftdx3000ReceiveWriteBufferPosition + 1
                             Else
                                 ftdx3000ReceiveWriteBufferPosition = 0
                             End If
-                            ' Pushing the loop variable past the end ends the loop, so bytes after
-                            ' the first semicolon in the same read are not stored.
-                            bytePosition = bytesToRead
                         End If
                     End If
                 Next
@@ -158,6 +155,7 @@ Public NotInheritable Class YaesuRigController
             If ftdx3000RtsHandshake = True Then
                 mySerialPort.Handshake = IO.Ports.Handshake.RequestToSend
             Else
+                mySerialPort.Handshake = IO.Ports.Handshake.None
                 mySerialPort.RtsEnable = ftdx3000RTS
             End If
 
@@ -226,7 +224,7 @@ Public NotInheritable Class YaesuRigController
                 band = "20m"
             ElseIf tmpFreq >= 18068000 And tmpFreq <= 18168000 Then
                 band = "17m"
-            ElseIf tmpFreq >= 20100000 And tmpFreq <= 21450000 Then
+            ElseIf tmpFreq >= 21000000 And tmpFreq <= 21450000 Then
                 band = "15m"
             ElseIf tmpFreq >= 24890000 And tmpFreq <= 24990000 Then
                 band = "12m"
@@ -417,7 +415,7 @@ Public NotInheritable Class YaesuRigController
             End While
             returnBuffer(tmpBuff) = ftdx3000ReceiveByteBufferArray(ftdx3000ReceiveReadBufferPosition, tmpBuff)
 
-            ftdx3000ReceiveReadBufferCounter = ftdx3000ReceiveReadBufferCounter - 1
+            System.Threading.Interlocked.Decrement(ftdx3000ReceiveReadBufferCounter)
             If ftdx3000ReceiveReadBufferPosition < 9 Then
                 ftdx3000ReceiveReadBufferPosition = ftdx3000ReceiveReadBufferPosition + 1
             Else
