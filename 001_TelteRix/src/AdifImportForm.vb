@@ -89,13 +89,13 @@ Public NotInheritable Class AdifImportForm
 				dBand = "80m"
 			ElseIf inFrequency >= 7000000 And inFrequency <= 7300000 Then
 				dBand = "40m"
-			ElseIf inFrequency >= 10000000 And inFrequency <= 10150000 Then
+			ElseIf inFrequency >= 10100000 And inFrequency <= 10150000 Then
 				dBand = "30m"
 			ElseIf inFrequency >= 14000000 And inFrequency <= 14350000 Then
 				dBand = "20m"
 			ElseIf inFrequency >= 18068000 And inFrequency <= 18168000 Then
 				dBand = "17m"
-			ElseIf inFrequency >= 20100000 And inFrequency <= 21450000 Then
+			ElseIf inFrequency >= 21000000 And inFrequency <= 21450000 Then
 				dBand = "15m"
 			ElseIf inFrequency >= 24890000 And inFrequency <= 24990000 Then
 				dBand = "12m"

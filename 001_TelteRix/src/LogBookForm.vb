@@ -419,7 +419,7 @@ Public Class LogBookForm
                     tmpBand = "80m"
                 ElseIf IntFrequency >= 7000000 AndAlso IntFrequency <= 7300000 Then
                     tmpBand = "40m"
-                ElseIf IntFrequency >= 10000000 AndAlso IntFrequency <= 10150000 Then
+                ElseIf IntFrequency >= 10100000 AndAlso IntFrequency <= 10150000 Then
                     tmpBand = "30m"
                 ElseIf IntFrequency >= 14000000 AndAlso IntFrequency <= 14350000 Then
                     tmpBand = "20m"

@@ -244,13 +244,13 @@ Public NotInheritable Class RadioController
                 band = "80m"
             ElseIf ifreq >= 7000000 AndAlso ifreq <= 7300000 Then
                 band = "40m"
-            ElseIf ifreq >= 10000000 AndAlso ifreq <= 10150000 Then
+            ElseIf ifreq >= 10100000 AndAlso ifreq <= 10150000 Then
                 band = "30m"
             ElseIf ifreq >= 14000000 AndAlso ifreq <= 14350000 Then
                 band = "20m"
             ElseIf ifreq >= 18068000 AndAlso ifreq <= 18168000 Then
                 band = "17m"
-            ElseIf ifreq >= 20100000 AndAlso ifreq <= 21450000 Then
+            ElseIf ifreq >= 21000000 AndAlso ifreq <= 21450000 Then
                 band = "15m"
             ElseIf ifreq >= 24890000 AndAlso ifreq <= 24990000 Then
                 band = "12m"

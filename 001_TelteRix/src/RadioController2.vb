@@ -259,7 +259,7 @@ Public NotInheritable Class RadioController2
 				Band = "80m"
 			ElseIf dblFrequency >= 7000000 And dblFrequency <= 7300000 Then
 				Band = "40m"
-			ElseIf dblFrequency >= 10000000 And dblFrequency <= 10150000 Then
+			ElseIf dblFrequency >= 10100000 And dblFrequency <= 10150000 Then
 				Band = "30m"
 			ElseIf dblFrequency >= 14000000 And dblFrequency <= 14350000 Then
 				Band = "20m"

@@ -125,7 +125,7 @@ Public NotInheritable Class RadioController3
                     bandString = "80m"
                 Case 7000000 To 7300000 '40 meters 
                     bandString = "40m"
-                Case 10000000 To 10150000 '30 meters 
+                Case 10100000 To 10150000 '30 meters 
                     bandString = "30m"
                 Case 14000000 To 14350000 '20 meters 
                     bandString = "20m"

@@ -231,13 +231,13 @@ Public NotInheritable Class RadioController4
                 iBand = "80m"
             ElseIf pBand >= 7000000 And pBand <= 7300000 Then
                 iBand = "40m"
-            ElseIf pBand >= 10000000 And pBand <= 10150000 Then
+            ElseIf pBand >= 10100000 And pBand <= 10150000 Then
                 iBand = "30m"
             ElseIf pBand >= 14000000 And pBand <= 14350000 Then
                 iBand = "20m"
             ElseIf pBand >= 18068000 And pBand <= 18168000 Then
                 iBand = "17m"
-            ElseIf pBand >= 20100000 And pBand <= 21450000 Then
+            ElseIf pBand >= 21000000 And pBand <= 21450000 Then
                 iBand = "15m"
             ElseIf pBand >= 24890000 And pBand <= 24990000 Then
                 iBand = "12m"

@@ -198,7 +198,7 @@ Public Class RadioController5
             ElseIf intFrequency >= 7000000 AndAlso intFrequency <= 7300000 Then
                 rsResult = "40m"
 
-            ElseIf intFrequency >= 10000000 AndAlso intFrequency <= 10150000 Then
+            ElseIf intFrequency >= 10100000 AndAlso intFrequency <= 10150000 Then
                 rsResult = "30m"
             ElseIf intFrequency >= 14000000 AndAlso intFrequency <= 14350000 Then
                 rsResult = "20m"

@@ -172,7 +172,7 @@ Public NotInheritable Class RadioController6
                 band = "80m"
             ElseIf freq >= 7000000 And freq <= 7300000 Then
                 band = "40m"
-            ElseIf freq >= 10000000 And freq <= 10150000 Then
+            ElseIf freq >= 10100000 And freq <= 10150000 Then
                 band = "30m"
             ElseIf freq >= 14000000 And freq <= 14350000 Then
                 band = "20m"

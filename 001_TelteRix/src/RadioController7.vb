@@ -184,7 +184,7 @@ Public NotInheritable Class RadioController7
                 myBand = "80m"
             ElseIf (myIntFrequency >= 7000000) And (myIntFrequency <= 7300000) Then
                 myBand = "40m"
-            ElseIf (myIntFrequency >= 10000000) And (myIntFrequency <= 10150000) Then
+            ElseIf (myIntFrequency >= 10100000) And (myIntFrequency <= 10150000) Then
                 myBand = "30m"
             ElseIf (myIntFrequency >= 14000000) And (myIntFrequency <= 14350000) Then
                 myBand = "20m"

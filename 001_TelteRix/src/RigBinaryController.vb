@@ -196,7 +196,7 @@ Public NotInheritable Class RigBinaryController
                 freq = "80m"
             ElseIf (tmp >= 7000000) And (tmp <= 7300000) Then
                 freq = "40m"
-            ElseIf (tmp >= 10000000) And (tmp <= 10150000) Then
+            ElseIf (tmp >= 10100000) And (tmp <= 10150000) Then
                 freq = "30m"
             ElseIf (tmp >= 14000000) And (tmp <= 14350000) Then
                 freq = "20m"

@@ -247,7 +247,7 @@ Public NotInheritable Class RigController3
                 returnvalue = "80m"
             ElseIf frequencyHz >= 7000000 AndAlso frequencyHz <= 7300000 Then
                 returnvalue = "40m"
-            ElseIf frequencyHz >= 10000000 AndAlso frequencyHz <= 10150000 Then
+            ElseIf frequencyHz >= 10100000 AndAlso frequencyHz <= 10150000 Then
                 returnvalue = "30m"
             ElseIf frequencyHz >= 14000000 AndAlso frequencyHz <= 14350000 Then
                 returnvalue = "20m"

@@ -272,7 +272,7 @@ Public NotInheritable Class RigController4
                 ' 40m
                 band = "40m"
 
-            ElseIf frequencyValue >= 10000000 AndAlso frequencyValue <= 10150000 Then
+            ElseIf frequencyValue >= 10100000 AndAlso frequencyValue <= 10150000 Then
 
                 ' 30m
                 band = "30m"

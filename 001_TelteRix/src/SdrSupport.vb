@@ -383,13 +383,13 @@ Public NotInheritable Class RadioPort2
                 retBand = "80m"
             ElseIf download >= 7000000 AndAlso download <= 7300000 Then
                 retBand = "40m"
-            ElseIf download >= 10000000 AndAlso download <= 10150000 Then
+            ElseIf download >= 10100000 AndAlso download <= 10150000 Then
                 retBand = "30m"
             ElseIf download >= 14000000 AndAlso download <= 14350000 Then
                 retBand = "20m"
             ElseIf download >= 18068000 AndAlso download <= 18168000 Then
                 retBand = "17m"
-            ElseIf download >= 20100000 AndAlso download <= 21450000 Then
+            ElseIf download >= 21000000 AndAlso download <= 21450000 Then
                 retBand = "15m"
             ElseIf download >= 24890000 AndAlso download <= 24990000 Then
                 retBand = "12m"
@@ -832,13 +832,13 @@ Public NotInheritable Class KenwoodRadioPort
                 retBand = "80m"
             ElseIf download >= 7000000 AndAlso download <= 7300000 Then
                 retBand = "40m"
-            ElseIf download >= 10000000 AndAlso download <= 10150000 Then
+            ElseIf download >= 10100000 AndAlso download <= 10150000 Then
                 retBand = "30m"
             ElseIf download >= 14000000 AndAlso download <= 14350000 Then
                 retBand = "20m"
             ElseIf download >= 18068000 AndAlso download <= 18168000 Then
                 retBand = "17m"
-            ElseIf download >= 20100000 AndAlso download <= 21450000 Then
+            ElseIf download >= 21000000 AndAlso download <= 21450000 Then
                 retBand = "15m"
             ElseIf download >= 24890000 AndAlso download <= 24990000 Then
                 retBand = "12m"

@@ -186,7 +186,7 @@ Public NotInheritable Class RadioSerialPort
                 sBand = "80m"
             ElseIf f >= 7000000 AndAlso f <= 7300000 Then
                 sBand = "40m"
-            ElseIf f >= 10000000 AndAlso f <= 10150000 Then
+            ElseIf f >= 10100000 AndAlso f <= 10150000 Then
                 sBand = "30m"
             ElseIf f >= 14000000 AndAlso f <= 14350000 Then
                 sBand = "20m"

@@ -218,7 +218,7 @@ Public NotInheritable Class YaesuRigController
                 band = "80m"
             ElseIf tmpFreq >= 7000000 And tmpFreq <= 7300000 Then
                 band = "40m"
-            ElseIf tmpFreq >= 10000000 And tmpFreq <= 10150000 Then
+            ElseIf tmpFreq >= 10100000 And tmpFreq <= 10150000 Then
                 band = "30m"
             ElseIf tmpFreq >= 14000000 And tmpFreq <= 14350000 Then
                 band = "20m"
