@@ -81,9 +81,6 @@ Public NotInheritable Class RadioController2
 							Else
 								elecraftReceiveBufferStart = 0
 							End If
-							' Ends this batch. The rest of this read is dropped, so the next slot
-							' starts with the next DataReceived batch.
-							serialDataLoopCounter = receivedBytes
 						End If
 					End If
 				Next

@@ -319,6 +319,7 @@ Public NotInheritable Class RadioController4
         While ReadFullCount > 0
             ' Each TryParseFrame call consumes one frame, which lowers ReadFullCount and ends the
             ' loop.
+            cc = ChrW(0)
             If TryParseFrame(cc, rr) = True Then
                 If cc = "f"c Then
                     iComPrevFreq = rr
@@ -405,9 +406,9 @@ Public NotInheritable Class RadioController4
         Next
 
         jData(I) = 13
-        ' The seven bytes are "*A", four hex digits and CR. X4 pads to at least four digits, e.g.
-        ' 7000 gives "1B58".
-        mySerialPort.Write(jData, 0, 7)
+        ' "*A", the hex digits and CR are written. X4 pads to at least four digits, e.g. 7000 gives
+        ' "1B58".
+        mySerialPort.Write(jData, 0, I + 1)
 
     End Sub
 
@@ -474,7 +475,7 @@ Public NotInheritable Class RadioController4
 
             frameBuffer(iframe) = iComRecBuffer(ReadOffset, iframe)  ' Add <CR> to the frame
 
-            ReadFullCount = ReadFullCount - 1     ' Adjust ReadFullCount    
+            System.Threading.Interlocked.Decrement(ReadFullCount)     ' Adjust ReadFullCount    
             ' Slots wrap after index 9, matching the ten rows of iComRecBuffer.
             If ReadOffset < 9 Then
                 ReadOffset = ReadOffset + 1
@@ -521,13 +522,12 @@ Public NotInheritable Class RadioController4
                 ' A CR makes the frame readable and moves writing to the next slot.
                 If (inData = 13) Then                               ' If we just read a <CR>
                     ReadEmptyCount = 0
-                    ReadFullCount = ReadFullCount + 1
+                    System.Threading.Interlocked.Increment(ReadFullCount)
                     If WriteOffset < 9 Then
                         WriteOffset = WriteOffset + 1
                     Else
                         WriteOffset = 0
                     End If
-                    index = BytesToRead
                 End If
             End If
         Next
@@ -559,7 +559,7 @@ Public NotInheritable Class RadioController4
                 'read each character until <cr>
                 While iComFrame(I) <> 13 And I < 7
 
-                    hexString = hexString + iComFrame(I).ToString("X")
+                    hexString = hexString + iComFrame(I).ToString("X2")
 
                     I = I + 1
                 End While

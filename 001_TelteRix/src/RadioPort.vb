@@ -388,7 +388,7 @@ Public NotInheritable Class RadioPort
             For i As Integer = 0 To 15
                 frame(i) = frameBuffer(readSlot, i)
             Next
-            frameCount -= 1
+            System.Threading.Interlocked.Decrement(frameCount)
             If readSlot < 9 Then
                 readSlot += 1
             Else
@@ -450,11 +450,8 @@ Public NotInheritable Class RadioPort
                         writeOffset += 1
                         If writeOffset = 16 Then
                             writeOffset = 0
-                            frameCount += 1
+                            System.Threading.Interlocked.Increment(frameCount)
                             If writeSlot < 9 Then writeSlot += 1 Else writeSlot = 0
-                            ' Ends the loop once a frame completes, so the rest of this read is
-                            ' lost and each event adds at most one frame.
-                            x = length
                         End If
                     End If
                 Next

@@ -76,8 +76,8 @@ Public NotInheritable Class RigAsciiController
 
                 'wait for semicolon - 59 is end of string 
                 If firstByte = 59 Then
-                    ' The terminator is stored in the slot and closes it. The rest of this chunk
-                    ' is discarded, so a second reply in the same read is lost.
+                    ' The terminator is stored in the slot and closes it. Any bytes after it in
+                    ' this chunk go on into the next slot.
                     _bytePos = 0
 
                     'increment the count
@@ -87,9 +87,6 @@ Public NotInheritable Class RigAsciiController
                     Else
                         _listIn = 0
                     End If
-
-                    'skip the rest of the bytes
-                    intCount = RXbytes
                 End If
             End If
 
@@ -347,9 +344,9 @@ Public NotInheritable Class RigAsciiController
         Dim tmp1 As String = ""
         Dim result As Boolean = False
 
-        ' result is True whenever a frame was dequeued, even one without the expected prefix.
+        ' Frames without the IF prefix give an empty mode and leave the stored values as they are.
         While _listCnt > 0
-            If TryDequeueFrequency(tmp, tmp1) = True Then
+            If TryDequeueFrequency(tmp, tmp1) = True AndAlso tmp1 <> "" Then
                 _frequency = tmp
                 _mode = tmp1
                 result = True

@@ -375,6 +375,7 @@ Public NotInheritable Class RigController4
         ' Drains every queued reply; when several of one kind are queued the last wins. True means
         ' at least one frequency or mode reply was seen.
         While bufferCount > 0
+            replyType = ChrW(0)
             If ParseFrame(replyType, replyValue) Then
                 If replyType = "f"c Then
                     currentFrequency = replyValue

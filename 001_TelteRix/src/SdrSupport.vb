@@ -444,6 +444,7 @@ Public NotInheritable Class RadioPort2
         ' The loop ends because each TryParseFrame call with packets above zero removes one frame.
         ' For freq and for mode, the last matching frame wins.
         Do While packets > 0
+            incomingCh = ChrW(0)
             If TryParseFrame(incomingCh, incomingStr) Then
                 If incomingCh = "f"c Then
                     freq = incomingStr
@@ -576,7 +577,7 @@ Public NotInheritable Class RadioPort2
                 cnt += 1
             Loop
             ret(cnt) = buf(tail, cnt)
-            packets -= 1
+            System.Threading.Interlocked.Decrement(packets)
             If tail < 9 Then tail += 1 Else tail = 0
             Return True
         Else
@@ -656,12 +657,8 @@ Public NotInheritable Class RadioPort2
                 ' packets and peekPacket cannot see it.
                 If readByte = 13 Then
                     tailx = 0
-                    packets += 1
-                    ' The assignment below ends this read once a frame completes, so one event
-                    ' queues at most one frame and the rest of the read is dropped.
+                    System.Threading.Interlocked.Increment(packets)
                     If head < 9 Then head += 1 Else head = 0
-                    'i=n forces exit from for next loop
-                    i = bytesAvail
                 End If
             End If
         Next
@@ -890,7 +887,7 @@ Public NotInheritable Class KenwoodRadioPort
         Do While packets > 0
             ' Each matching frame sets both freq and mode, so the last reply drained supplies
             ' both.
-            If TryParseFrame(incomingStrFrq, incomingStrMd) Then
+            If TryParseFrame(incomingStrFrq, incomingStrMd) AndAlso incomingStrMd <> "" Then
                 freq = incomingStrFrq
                 mode = incomingStrMd
                 retFlag = True
@@ -1066,7 +1063,7 @@ Public NotInheritable Class KenwoodRadioPort
                 cnt += 1
             Loop
             ret(cnt) = buf(tail, cnt)
-            packets -= 1
+            System.Threading.Interlocked.Decrement(packets)
             If tail < 9 Then tail += 1 Else tail = 0
             Return True
         Else
@@ -1153,7 +1150,7 @@ Public NotInheritable Class KenwoodRadioPort
                 If tailx < 41 Then tailx += 1
                 If readByte = 59 Then
                     tailx = 0
-                    packets += 1
+                    System.Threading.Interlocked.Increment(packets)
                     If head < 9 Then head += 1 Else head = 0
                 End If
             End If

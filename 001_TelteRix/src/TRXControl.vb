@@ -135,6 +135,7 @@ Public NotInheritable Class RadioSerialPort
             If bRTS Then
                 pobjCOMtrx.Handshake = IO.Ports.Handshake.RequestToSend
             Else
+                pobjCOMtrx.Handshake = IO.Ports.Handshake.None
                 pobjCOMtrx.RtsEnable = bRST
             End If
 

@@ -113,7 +113,7 @@ Public Class RigControlTests
     <InlineData("FT-2000", False, "FA;", "FA14074000;", "MD02;", "14074000 USB 20m", "FA14070000;MD02;MX1;MX0;")>
     <InlineData("FT-891", False, "FA;", "FA014074000;", "MD02;", "014074000 USB 20m", "FA014070000;MD02;MX1;MX0;")>
     <InlineData("TenTec Eagle", False, "?AF" & vbCr, "@AF14074000" & vbCr, "@RMM0" & vbCr, "14074000 USB 20m", "*AF14070000" & vbCr & "*RMM0" & vbCr & "*TK" & vbCr & "*TU" & vbCr)>
-    <InlineData("TenTec Orion", True, "3F 41 0D", "40 41 00 D6 C0 90 0D", "40 52 4D 4D 30 0D", "14074000 USB 20m", "2A 41 44 36 42 30 46 2A 52 4D 4D 30 0D 2A 54 4B 0D 2A 54 55 0D")>
+    <InlineData("TenTec Orion", True, "3F 41 0D", "40 41 00 D6 C0 90 0D", "40 52 4D 4D 30 0D", "14074000 USB 20m", "2A 41 44 36 42 30 46 30 0D 2A 52 4D 4D 30 0D 2A 54 4B 0D 2A 54 55 0D")>
     <InlineData("TenTec Omni VII", True, "3F 41 0D", "41 00 D6 C0 90 0D", "4D 31 31 0D", "14074000 USB 20m", "2A 41 44 36 42 30 46 30 0D 2A 4D 31 31 0D 2A 04 00 0D 2A 00 00 0D")>
     <InlineData("IC-7300", True, "FE FE 3A E0 03 FD", "FE FE E0 3A 03 00 40 07 14 00 FD", "FE FE E0 3A 04 01 01 FD", "0014074000 USB 20m", "FE FE 3A E0 00 00 00 07 14 00 FD FE FE 3A E0 01 01 02 FD FE FE 3A E0 1C 00 01 FD FE FE 3A E0 1C 00 00 FD")>
     <InlineData("FT-817", True, "00 00 00 00 03", "01 40 74 00 01", "", "014074000 USB 20m", "01 40 70 00 01 01 00 00 00 07 00 00 00 00 08 00 00 00 00 88")>
@@ -328,6 +328,23 @@ Public Class RigControlTests
             Assert.StartsWith("0014074000 ", rig.Poll())
             rig.Say("FE FE E0 3A 03 00 50 FD", True)
             Assert.StartsWith("0014074000 ", rig.Poll())
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Text drivers: two replies in one read are both queued, the later one wins, and the rig's
+    ''' error reply "?;" after them leaves the reading as it is.
+    ''' </summary>
+    <Theory>
+    <InlineData("TS-2000", "IF00014074000     +00000000002" & "0000000;IF00007074000     +00000000001" & "0000000;?;", "00007074000 LSB 40m")>
+    <InlineData("Kenwood", "IF00014074000     +00000000002" & "0000000;IF00007074000     +00000000001" & "0000000;?;", "00007074000 LSB 40m")>
+    <InlineData("TS-590", "IF00014074000     +00000000002" & "0000000;IF00007074000     +00000000001" & "0000000;?;", "00007074000 LSB 40m")>
+    <InlineData("Elecraft K3", "FA00007074000;MD1;?;", "00007074000 LSB 40m")>
+    Public Sub RepliesInOneReadAreAllTakenAndAnErrorReplyLeavesThem(type As String, replies As String, shown As String)
+        Using rig As New RigLine(type)
+            rig.Poll()
+            rig.Say(replies)
+            Assert.Equal(shown, rig.Poll())
         End Using
     End Sub
 
