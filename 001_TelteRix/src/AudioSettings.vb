@@ -20,8 +20,7 @@ Public NotInheritable Class AudioSettings
     Private inputChannel As Integer
 
     Sub New()
-        ' The folder must already exist, because the writer in the Catch creates only the file and
-        ' not its folder.
+        ' The writer in the Catch creates the folder and the file.
         settingsPath = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\TelteRix\AudioSettings.xml"
 
         ' Attempt to read the xml, if not catch and create the xml
@@ -60,6 +59,7 @@ Public NotInheritable Class AudioSettings
             End If
 
             ' Element names must match the column names used in the constructor and in Save.
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(settingsPath))
             Dim writer As New Xml.XmlTextWriter(settingsPath, System.Text.Encoding.UTF8)
             writer.WriteStartDocument(True)
             writer.WriteStartElement("AudioSettings")

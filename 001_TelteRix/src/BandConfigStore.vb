@@ -34,6 +34,7 @@ Public NotInheritable Class BandConfigStore
 
             If IO.File.Exists(Me.xBandFile) Then IO.File.Delete(Me.xBandFile)
 
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(Me.xBandFile))
             Dim xTextWriter As New System.Xml.XmlTextWriter(Me.xBandFile, System.Text.Encoding.UTF8)
             xTextWriter.WriteStartDocument(True)
             xTextWriter.WriteStartElement("bands")

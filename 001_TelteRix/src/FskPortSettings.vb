@@ -65,6 +65,7 @@ Public NotInheritable Class FskPortSettings
 
             ' Element names must match the column names read in the Try and written by Save.
             ' ReadXml turns each child of the root into a column of the single row.
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(settingsFilePath))
             Dim FSKxmlWriter As New XmlTextWriter(settingsFilePath, System.Text.Encoding.UTF8)
             FSKxmlWriter.WriteStartDocument(True)
             FSKxmlWriter.WriteStartElement("FSKPortSettings")

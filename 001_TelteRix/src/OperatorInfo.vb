@@ -69,6 +69,7 @@ Public NotInheritable Class OperatorInfo
 
             ' Element names must match the columns read in the Try and written by Save. ReadXml
             ' turns each child of the root into a column of one row.
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(settingsFilePath))
             Dim FSKxmlWriter As New XmlTextWriter(settingsFilePath, System.Text.Encoding.UTF8)
             FSKxmlWriter.WriteStartDocument(True)
             FSKxmlWriter.WriteStartElement("OperatorInfo")

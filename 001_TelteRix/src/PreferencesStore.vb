@@ -167,6 +167,7 @@ Public NotInheritable Class PreferencesStore
         Catch
             ' The damaged file is removed before the default file is written at the same path.
             If IO.File.Exists(_PrefsFilePath) = True Then IO.File.Delete(_PrefsFilePath)
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(_PrefsFilePath))
             Dim _xmlWriter As New Xml.XmlTextWriter(_PrefsFilePath, System.Text.Encoding.UTF8)
             ' True writes standalone="yes" in the XML declaration.
             _xmlWriter.WriteStartDocument(True)

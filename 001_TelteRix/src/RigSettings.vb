@@ -81,6 +81,7 @@ Public NotInheritable Class RigSettings
             If File.Exists(strFileName) Then
                 File.Delete(strFileName)
             End If
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(strFileName))
             Dim xmlWriter As New XmlTextWriter(strFileName, System.Text.Encoding.UTF8)
             ' True writes standalone="yes" in the declaration.
             xmlWriter.WriteStartDocument(True)

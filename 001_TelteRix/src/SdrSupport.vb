@@ -49,6 +49,7 @@ Public NotInheritable Class ComportSettings
         Catch
             If File.Exists(path) Then File.Delete(path)
             ' Defaults are no port, with RTS and DTR as PTT on and TXD as PTT and FSK off.
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(path))
             Dim xmlTextWriter As New XmlTextWriter(path, Encoding.UTF8)
             xmlTextWriter.WriteStartDocument(True)
             xmlTextWriter.WriteStartElement("ComportSettings")
