@@ -64,6 +64,7 @@ Public NotInheritable Class AdifExportForm
             Dim numberofKeywords As Integer = mycount
             Dim myFilePath As String = _saveDialog.FileName
             Dim logfile As New StreamWriter(myFilePath)
+            Try
             Dim verstring As String = ""
             If New Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase().IsNetworkDeployed Then
                 verstring = "Version " & System.Deployment.Application.ApplicationDeployment.CurrentDeployment.CurrentVersion.ToString
@@ -166,7 +167,9 @@ Public NotInheritable Class AdifExportForm
             End If
             _closeButton.Enabled = True
 
-            logfile.Close()
+            Finally
+                logfile.Close()
+            End Try
 
 
         Else

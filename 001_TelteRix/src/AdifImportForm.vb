@@ -175,6 +175,7 @@ Public NotInheritable Class AdifImportForm
 
 			dFreqKeywordCount += 1
 		End While
+		keywordReader.Close()
 
 		Dim keywordCount As Integer = dFreqKeywordCount
 

@@ -126,6 +126,7 @@ Friend Class QrzClient
         ' Load is outside any Try, so a reply that is not XML raises to the caller. Lookup's outer
         ' Try catches it.
         objData.Load(webResp.GetResponseStream())
+        webResp.Close()
         Dim nsmgr As New Xml.XmlNamespaceManager(objData.NameTable)
         nsmgr.AddNamespace("ns", strnamespace)
         Dim nodes As System.Xml.XmlNode = objData.DocumentElement.SelectSingleNode("/ns:QRZDatabase/ns:Session", nsmgr)
@@ -196,6 +197,7 @@ Friend Class QrzClient
             webReq = Net.WebRequest.Create(strBaseUrl & strVersion & "/?s=" & strSessionKey & ";callsign=" & sCallsign)
             webResp = webReq.GetResponse()
             objData.Load(webResp.GetResponseStream())
+            webResp.Close()
             Dim nsmgr As New Xml.XmlNamespaceManager(objData.NameTable)
             nsmgr.AddNamespace("ns", strnamespace)
             Dim nodes As System.Xml.XmlNode = objData.DocumentElement.SelectSingleNode("/ns:QRZDatabase/ns:Session", nsmgr)
@@ -210,6 +212,7 @@ Friend Class QrzClient
                 webReq = Net.WebRequest.Create(strBaseUrl & strVersion & "/?s=" & strSessionKey & ";callsign=" & sCallsign)
                 webResp = webReq.GetResponse()
                 objData.Load(webResp.GetResponseStream())
+                webResp.Close()
                 nsmgr = New Xml.XmlNamespaceManager(objData.NameTable)
                 nsmgr.AddNamespace("ns", strnamespace)
 
