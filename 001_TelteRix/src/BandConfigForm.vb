@@ -273,7 +273,8 @@ Public Class BandConfigForm
         ' but "0", "07074000", "7074.5", "-7074000", " 7074000" and an empty box all fail. The
         ' error message describes this rule to the user.
         Dim aRegex As New Regex("^[1-9]+[0-9]*$")
-        Return aRegex.IsMatch(str)
+        Dim n As Integer
+        Return aRegex.IsMatch(str) AndAlso Integer.TryParse(str, n)
     End Function
 
 End Class

@@ -352,7 +352,8 @@ Partial Public Class MainForm
     Private Sub ChooseColors(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim ctlPrefs As New PreferencesStore
 
-        Me.ColorPicker.ShowDialog()
+        Me.ColorPicker.Color = ctlPrefs.GetMcdColor()
+        If Me.ColorPicker.ShowDialog() <> DialogResult.OK Then Return
         ctlPrefs.SetMcdColor(Me.ColorPicker.Color)
         ctlPrefs.SavePreferences()
         If AutoFrequencyButton.Checked Then
