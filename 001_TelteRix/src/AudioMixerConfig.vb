@@ -129,7 +129,7 @@ Public NotInheritable Class AudioMixerConfig
                 End If
             End If
 
-            If sWaveOutString(0).Length > 0 Then
+            If Not String.IsNullOrEmpty(sWaveOutString(0)) Then
                 If FindSoundCard(sWaveOutString, mixPlayNumber) Then
                     soundCardPlay = mixPlayNumber
                     SelectPlaybackDevice(mixPlayNumber)
@@ -217,10 +217,10 @@ Public NotInheritable Class AudioMixerConfig
     Private Function FindSoundCard(ByVal sNameList() As String, ByVal sName As String) As Boolean
 
         For Each sNameCurr As String In sNameList
-            If sNameCurr = sName Then
-                Return True
-            ElseIf sNameCurr Is Nothing Then
+            If sNameCurr Is Nothing Then
                 Return False
+            ElseIf sNameCurr = sName Then
+                Return True
             End If
         Next
         Return False
