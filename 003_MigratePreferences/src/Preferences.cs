@@ -75,12 +75,12 @@ namespace MigratePreferences
             // "Microsoft Sans Serif, 10pt".
             TypeConverter fontConverter = TypeDescriptor.GetConverter(typeof(Font));
             
-            try { m_RxWindowTextFont = (Font)fontConverter.ConvertFromString(preferences_dr["RxWindowTextFont"].ToString()); }
-            catch { m_RxWindowTextFont = (Font)fontConverter.ConvertFromString("Microsoft Sans Serif, 10pt"); }
-            try { m_TxWindowTextFont = (Font)fontConverter.ConvertFromString(preferences_dr["TxWindowTextFont"].ToString()); }
-            catch { m_TxWindowTextFont = (Font)fontConverter.ConvertFromString("Microsoft Sans Serif, 10pt"); }
-            try { m_MCDTextFont = (Font)fontConverter.ConvertFromString(preferences_dr["MCDTextFont"].ToString()); }
-            catch { m_MCDTextFont = (Font)fontConverter.ConvertFromString("Microsoft Sans Serif, 8pt"); }
+            try { m_RxWindowTextFont = (Font)fontConverter.ConvertFromInvariantString(preferences_dr["RxWindowTextFont"].ToString()); }
+            catch { m_RxWindowTextFont = (Font)fontConverter.ConvertFromInvariantString("Microsoft Sans Serif, 10pt"); }
+            try { m_TxWindowTextFont = (Font)fontConverter.ConvertFromInvariantString(preferences_dr["TxWindowTextFont"].ToString()); }
+            catch { m_TxWindowTextFont = (Font)fontConverter.ConvertFromInvariantString("Microsoft Sans Serif, 10pt"); }
+            try { m_MCDTextFont = (Font)fontConverter.ConvertFromInvariantString(preferences_dr["MCDTextFont"].ToString()); }
+            catch { m_MCDTextFont = (Font)fontConverter.ConvertFromInvariantString("Microsoft Sans Serif, 8pt"); }
 
             try { m_SlidersRigControlSelectedIndex = int.Parse(preferences_dr["SlidersRigControlSelectedIndex"].ToString()); }
             catch { m_SlidersRigControlSelectedIndex = 1; }
@@ -286,9 +286,9 @@ namespace MigratePreferences
             preferences_ds.Tables[0].Rows[0]["TransmittedTextColor"] = m_TransmittedTextColor.Name;   
 
             TypeConverter fontConverter = TypeDescriptor.GetConverter(typeof(Font));
-            preferences_ds.Tables[0].Rows[0]["RxWindowTextFont"] = fontConverter.ConvertToString(m_RxWindowTextFont);
-            preferences_ds.Tables[0].Rows[0]["TxWindowTextFont"] = fontConverter.ConvertToString(m_TxWindowTextFont);
-            preferences_ds.Tables[0].Rows[0]["MCDTextFont"] = fontConverter.ConvertToString(m_MCDTextFont);           
+            preferences_ds.Tables[0].Rows[0]["RxWindowTextFont"] = fontConverter.ConvertToInvariantString(m_RxWindowTextFont);
+            preferences_ds.Tables[0].Rows[0]["TxWindowTextFont"] = fontConverter.ConvertToInvariantString(m_TxWindowTextFont);
+            preferences_ds.Tables[0].Rows[0]["MCDTextFont"] = fontConverter.ConvertToInvariantString(m_MCDTextFont);           
 
             preferences_ds.Tables[0].Rows[0]["SlidersRigControlSelectedIndex"] = m_SlidersRigControlSelectedIndex.ToString();
             // bool.ToString writes "True" or "False", which Convert.ToBoolean reads back.
