@@ -8,7 +8,7 @@ Imports System.Text.RegularExpressions
 Imports System.Text.Encoding
 Imports System.Media
 Imports CoreAudioApi
-Imports WaveLibMixer
+Imports WaveLib.AudioMixer
 
 Partial Public NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
