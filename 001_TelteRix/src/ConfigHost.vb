@@ -24,24 +24,24 @@ Public NotInheritable Class ConfigHost
     End Function
 
     ''' <summary>
-    ''' Recording device names; eso gives how many.
+    ''' Recording device names; GetRecordingDeviceCount gives how many.
     ''' </summary>
-    Public Function esr() As String()
+    Public Function GetRecordingDevices() As String()
         Return recordingNames
     End Function
 
-    Public Function eso() As Integer
+    Public Function GetRecordingDeviceCount() As Integer
         Return recordingNames.Length
     End Function
 
     ''' <summary>
-    ''' Playback device names; esp gives how many.
+    ''' Playback device names; GetPlaybackDeviceCount gives how many.
     ''' </summary>
-    Public Function ess() As String()
+    Public Function GetPlaybackDevices() As String()
         Return playbackNames
     End Function
 
-    Public Function esp() As Integer
+    Public Function GetPlaybackDeviceCount() As Integer
         Return playbackNames.Length
     End Function
 

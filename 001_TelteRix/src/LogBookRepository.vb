@@ -139,7 +139,7 @@ Public NotInheritable Class LogBookRepository
     ''' <summary>
     ''' Inserts one QSO from the entry panel; the values go to the columns in the order of command 3.
     ''' </summary>
-    Public Function __ncf947357128205464b87503a(ByVal name As String, ByVal qth As String, ByVal mode As String, ByVal comment As String, ByVal band As String, ByVal qsoDate As String, ByVal timeOn As String, ByVal [call] As String, ByVal rstRcvd As String, ByVal rstSent As String, ByVal txPwr As String, ByVal freq As String, ByVal gridsquare As String, ByVal iota As String, ByVal srxString As String, ByVal stxString As String, ByVal state As String, ByVal cnty As String, ByVal notes As String, ByVal cqz As String, ByVal ituz As String, ByVal qslVia As String, ByVal country As String) As Integer
+    Public Function InsertQso(ByVal name As String, ByVal qth As String, ByVal mode As String, ByVal comment As String, ByVal band As String, ByVal qsoDate As String, ByVal timeOn As String, ByVal [call] As String, ByVal rstRcvd As String, ByVal rstSent As String, ByVal txPwr As String, ByVal freq As String, ByVal gridsquare As String, ByVal iota As String, ByVal srxString As String, ByVal stxString As String, ByVal state As String, ByVal cnty As String, ByVal notes As String, ByVal cqz As String, ByVal ituz As String, ByVal qslVia As String, ByVal country As String) As Integer
         Dim values() As String = {name, qth, mode, comment, band, qsoDate, timeOn, [call], rstRcvd, rstSent, txPwr, freq, gridsquare, iota, srxString, stxString, state, cnty, notes, cqz, ituz, qslVia, country}
         For i As Integer = 0 To 22
             Me.GetCommands()(3).Parameters(i).Value = values(i)

@@ -655,7 +655,7 @@ Partial Public NotInheritable Class MainForm
         ' The country is cut to 50 characters before it is used by both the log repository and the
         ' ADIF record.
         Dim country As String = Strings.Left(LookupCountry(CallsignTextBox.Text), 50)
-        LogBookForm.GetInstance().Repository.__ncf947357128205464b87503a(OperatorNameBox.Text, DepthInput.Text, mode, ReplaceInput.Text, BandComboBox.SelectedItem.ToString(), qsoDate, qsoTime, CallsignTextBox.Text, HeightInput.Text, WidthInput.Text, NoteInput.Text, frequency, StateBox.Text, TimeInput.Text, UrlInput.Text, PasswordInput.Text, LookupNameBox.Text, AddressBox.Text, CommentInput.Text, GridSquareBox.Text, DateInput.Text, KeywordInput.Text, country)
+        LogBookForm.GetInstance().Repository.InsertQso(OperatorNameBox.Text, DepthInput.Text, mode, ReplaceInput.Text, BandComboBox.SelectedItem.ToString(), qsoDate, qsoTime, CallsignTextBox.Text, HeightInput.Text, WidthInput.Text, NoteInput.Text, frequency, StateBox.Text, TimeInput.Text, UrlInput.Text, PasswordInput.Text, LookupNameBox.Text, AddressBox.Text, CommentInput.Text, GridSquareBox.Text, DateInput.Text, KeywordInput.Text, country)
         Dim logPath As String = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\TelteRix\TelteRix.adi"
         Dim writer As StreamWriter
         Dim fileLength As Long

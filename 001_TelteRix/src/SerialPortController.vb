@@ -119,12 +119,12 @@ Partial Public NotInheritable Class SerialPortController
 
 #Region "Public Sub's & Functions"
     Public Sub New()
-        BitTimer.bhf(ProtocolMode.Divisor)   ' divisor of the clock
+        BitTimer.SetMode(ProtocolMode.Divisor)   ' divisor of the clock
         ' Same value Connect uses for 45 baud, which is also the default BaudRate.
-        BitTimer.bhb(11)
-        BitTimer.bhd(1)           ' number of segments
-        BitTimer.bgz(Nothing)     ' stream list
-        BitTimer.bgn(New System.EventHandler(AddressOf OnTimerTick)) ' call back address
+        BitTimer.SetPeriod(11)
+        BitTimer.SetSegments(1)           ' number of segments
+        BitTimer.SetStreams(Nothing)     ' stream list
+        BitTimer.SetHandler(New System.EventHandler(AddressOf OnTimerTick)) ' call back address
     End Sub
 
     Public Function GetPortName() As String
@@ -284,13 +284,13 @@ Partial Public NotInheritable Class SerialPortController
                 If BaudRate = 45 Then
                     ' Only 45, 75 and 100 change this value; any other rate keeps the one already
                     ' set.
-                    BitTimer.bhb(11)
+                    BitTimer.SetPeriod(11)
                 ElseIf BaudRate = 75 Then
-                    BitTimer.bhb(7)
+                    BitTimer.SetPeriod(7)
                 ElseIf BaudRate = 100 Then
-                    BitTimer.bhb(5)
+                    BitTimer.SetPeriod(5)
                 End If
-                BitTimer.bgq()  'intialize next event process
+                BitTimer.StartClock()  'intialize next event process
                 RS232_Serial_Port_open = True
             ElseIf UsesSerialPort Then
                 m_sp.PortName = PortName
@@ -483,7 +483,7 @@ Partial Public NotInheritable Class SerialPortController
     Public Sub Disconnect()
         If UsesNativeHandle Then
             ' Disconnect is the step that stops the timer and releases the handle in native mode.
-            BitTimer.bgr()  'Stop timer
+            BitTimer.StopClock()  'Stop timer
             CloseHandle(FileHandle)  'release port
         ElseIf UsesSerialPort Then
             m_sp.DiscardInBuffer()

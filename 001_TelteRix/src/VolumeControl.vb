@@ -81,10 +81,10 @@ Public NotInheritable Class VolumeControl
 
         ' The raw arrays are replaced by what ConfigHost returns. The loops rely on rec_raw_count
         ' and play_raw_count not exceeding those lengths.
-        rec_raw_devices = AXLP.esr()
-        rec_raw_count = AXLP.eso()
-        play_raw_devices = AXLP.ess()
-        play_raw_count = AXLP.esp()
+        rec_raw_devices = AXLP.GetRecordingDevices()
+        rec_raw_count = AXLP.GetRecordingDeviceCount()
+        play_raw_devices = AXLP.GetPlaybackDevices()
+        play_raw_count = AXLP.GetPlaybackDeviceCount()
         load_recording_devices()
         LoadPlaybackDevices()
         If (rec_audio_dev_count > 0) Then

@@ -81,7 +81,7 @@ Public Class DataLayerTests
     <Fact>
     Public Sub LoggingAQsoWritesALogBookRow()
         Dim repo As New LogBookRepository()
-        repo.__ncf947357128205464b87503a("Hans", "Berlin", "PSK31", "cmt", "20m", "20240101", "120000", "DL1ABC", "599", "579", "50", "14.070000", "JO62", "EU-001", "001", "002", "BE", "Mitte", "note", "14", "28", "DL0QSL", "Germany")
+        repo.InsertQso("Hans", "Berlin", "PSK31", "cmt", "20m", "20240101", "120000", "DL1ABC", "599", "579", "50", "14.070000", "JO62", "EU-001", "001", "002", "BE", "Mitte", "note", "14", "28", "DL0QSL", "Germany")
         Dim row As Data.DataRow = LogRows().Single()
         Assert.Equal("DL1ABC|Hans|Berlin|PSK31|579|DL0QSL|Germany", String.Join("|", {row("CALL"), row("NAME"), row("QTH"), row("MODE"), row("RST_SENT"), row("QSL_VIA"), row("COUNTRY")}))
         Assert.Equal(1, repo.CountByCallsign("DL1ABC"))
