@@ -14,52 +14,52 @@ Partial Public Class MainForm
     Private Sub LoadCallbookData()
         ' Retrieve station's data from callbook
         Try
-            OperatorNameBox.Text = ConfigSource.GetFirstName()
+            OperatorNameBox.Text = Qrz.GetFirstName()
 
             Dim tmpCountry() As String
             Dim tmpName As String
 
-            If ConfigSource.GetCountry().ToLower = "usa" Or ConfigSource.GetCountry().ToLower = "canada" Then
+            If Qrz.GetCountry().ToLower = "usa" Or Qrz.GetCountry().ToLower = "canada" Then
                 ' USA and Canada
-                If ConfigSource.GetAddress2() <> "" Then
-                    tmpCountry = ConfigSource.GetAddress2().Split(CChar(","))
+                If Qrz.GetAddress2() <> "" Then
+                    tmpCountry = Qrz.GetAddress2().Split(CChar(","))
                     If tmpCountry.Length > 1 Then
                         DepthInput.Text = tmpCountry(0) & ", " & tmpCountry(1).Split(CChar(" "))(1)
                     Else
                         DepthInput.Text = tmpCountry(0)
                     End If
-                ElseIf ConfigSource.GetAddress1() <> "" Then
-                    tmpCountry = ConfigSource.GetAddress1().Split(CChar(","))
+                ElseIf Qrz.GetAddress1() <> "" Then
+                    tmpCountry = Qrz.GetAddress1().Split(CChar(","))
                     If tmpCountry.Length > 1 Then
                         DepthInput.Text = tmpCountry(0) & ", " & tmpCountry(1).Split(CChar(" "))(1)
                     Else
                         DepthInput.Text = tmpCountry(0)
                     End If
                 Else
-                    DepthInput.Text = ConfigSource.GetCountry()
+                    DepthInput.Text = Qrz.GetCountry()
                 End If
             Else ' Rest of the world
-                If ConfigSource.GetAddress2() <> "" Then
-                    DepthInput.Text = ConfigSource.GetAddress2()
-                ElseIf ConfigSource.GetAddress1() <> "" Then
-                    DepthInput.Text = ConfigSource.GetAddress1()
+                If Qrz.GetAddress2() <> "" Then
+                    DepthInput.Text = Qrz.GetAddress2()
+                ElseIf Qrz.GetAddress1() <> "" Then
+                    DepthInput.Text = Qrz.GetAddress1()
                 Else
-                    DepthInput.Text = ConfigSource.GetCountry()
+                    DepthInput.Text = Qrz.GetCountry()
                 End If
             End If
 
-            tmpName = ScratchBuffer.ResolveName(ConfigSource.GetState())
+            tmpName = StateNames.ResolveName(Qrz.GetState())
 
             If tmpName <> "" Then
                 LookupNameBox.Text = tmpName
             Else
-                LookupNameBox.Text = ConfigSource.GetState()
+                LookupNameBox.Text = Qrz.GetState()
             End If
 
-            AddressBox.Text = ConfigSource.GetCounty()
-            StateBox.Text = ConfigSource.GetGrid()
-            GridSquareBox.Text = ConfigSource.GetCqZone()
-            DateInput.Text = ConfigSource.GetItuZone()
+            AddressBox.Text = Qrz.GetCounty()
+            StateBox.Text = Qrz.GetGrid()
+            GridSquareBox.Text = Qrz.GetCqZone()
+            DateInput.Text = Qrz.GetItuZone()
             StatusLabel.Text = ""
         Catch
             MessageBox.Show("Unable to retrieve callbook data for this station", "Problem accessing callbook data!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -75,8 +75,8 @@ Partial Public Class MainForm
         CallsignTextBox.Text = tmpCallsign
 
         If AutoLookupMenuItem.Checked And CallsignTextBox.Text <> "" Then
-            If ConfigSource.GetSessionKey() <> "" Then
-                ConfigSource.Lookup(CallsignTextBox.Text)
+            If Qrz.GetSessionKey() <> "" Then
+                Qrz.Lookup(CallsignTextBox.Text)
                 LoadCallbookData()
             End If
         End If
@@ -93,18 +93,18 @@ Partial Public Class MainForm
         Dim strRigMode As String
         Dim strRigVersion As String
 
-        If PrimaryModel.IsPaused() And AutoFrequencyButton.Checked Then
+        If RxCallDecoder.IsPaused() And AutoFrequencyButton.Checked Then
             strRigFrequency = GetBandFrequency()
             strRigMode = GetModemMode()
             strRigVersion = GetAppVersion()
             LoadLock.WaitOne()
-            UserPreferences.AddSeenCallsign("CALL" & vbNullChar & varCommand.ToUpper() & vbNullChar & "MODE" & _
+            PskReporter.AddSeenCallsign("CALL" & vbNullChar & varCommand.ToUpper() & vbNullChar & "MODE" & _
                 vbNullChar & strRigMode & vbNullChar & "FREQ" & vbNullChar & strRigFrequency & vbNullChar & _
                 vbNullChar, "STATION_CALLSIGN" & vbNullChar & objOCM.GetCallsign().ToUpper() & vbNullChar & _
                 "MY_GRIDSQUARE" & vbNullChar & objOCM.GetGrid() & vbNullChar & _
                 "PROGRAMID" & vbNullChar & "TelteRix" & vbNullChar & "PROGRAMVERSION" & _
                 vbNullChar & strRigVersion & vbNullChar & vbNullChar, 1)
-            UserPreferences.TickleReporter()
+            PskReporter.TickleReporter()
             LoadLock.Release()
         End If
     End Sub
@@ -190,17 +190,17 @@ Partial Public Class MainForm
         ElseIf (ActiveRadio.strMode(0).ToLower.Contains("bpsk")) OrElse (ActiveRadio.strMode(0).ToLower.Contains("mfsk")) OrElse (ActiveRadio.strMode(0).ToLower.Contains("qpsk")) Then
             Dim ctlOCM As New OperatorInfo
             Dim dlgIsSending As Boolean = False
-            If ClipboardHelper IsNot Nothing Then
-                dlgIsSending = ClipboardHelper.Visible
+            If TransmitFileDialog IsNot Nothing Then
+                dlgIsSending = TransmitFileDialog.Visible
             End If
 
-            If ClipboardHelper Is Nothing Or (Not dlgIsSending) Then
+            If TransmitFileDialog Is Nothing Or (Not dlgIsSending) Then
                 If FileOpenDialog.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-                    ClipboardHelper = New TransmitFileForm(Me)
-                    ClipboardHelper.FileName = Me.FileOpenDialog.FileName
-                    ClipboardHelper.FileComment = ctlOCM.GetCallsign()
-                    ClipboardHelper.FileTitle = Me.CallsignTextBox.Text
-                    ClipboardHelper.BeginTransfer()
+                    TransmitFileDialog = New TransmitFileForm(Me)
+                    TransmitFileDialog.FileName = Me.FileOpenDialog.FileName
+                    TransmitFileDialog.FileComment = ctlOCM.GetCallsign()
+                    TransmitFileDialog.FileTitle = Me.CallsignTextBox.Text
+                    TransmitFileDialog.BeginTransfer()
                 End If
             End If
         Else
@@ -249,7 +249,7 @@ Partial Public Class MainForm
 
     Private Sub CancelUpdateCheck(ByVal sender As System.Object, ByVal e As System.EventArgs)
         IsBusy = False
-        Me.ViewHost.StartUpdateCheck()
+        Me.UpdateCheck.StartUpdateCheck()
     End Sub
 
     Public Function CheckForUpdates(ByVal sender As UpdateInfo) As Boolean
@@ -287,8 +287,8 @@ Partial Public Class MainForm
                               MessageBoxIcon.Question))
 
         If (r = True) Then
-            Theme = New DownloadProgressForm(Me)
-            Theme.Show()
+            DownloadProgress = New DownloadProgressForm(Me)
+            DownloadProgress.Show()
         End If
 
         Return r
@@ -296,9 +296,9 @@ Partial Public Class MainForm
 
     Public Sub HandleInstallerDownload(ByVal sender As DownloadState)
         ' Close the downloading new version form
-        If (Theme IsNot Nothing) Then
-            Theme.Close()
-            Theme = Nothing
+        If (DownloadProgress IsNot Nothing) Then
+            DownloadProgress.Close()
+            DownloadProgress = Nothing
         End If
 
         If (sender.modDownloadPassed = True) Then
@@ -346,7 +346,7 @@ Partial Public Class MainForm
     End Sub
 
     Public Sub SetDownloadProgress(ByVal progressPercentage As Int32)
-        Theme.SetProgress(progressPercentage)
+        DownloadProgress.SetProgress(progressPercentage)
     End Sub
 
     Private Sub ChooseColors(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -362,7 +362,7 @@ Partial Public Class MainForm
     End Sub
 
     Public Sub CancelDownload()
-        Me.ViewHost.StopUpdateCheck()
+        Me.UpdateCheck.StopUpdateCheck()
     End Sub
 
     Private Function BuildCallsignTooltip(ByVal varCallsign As String) As String
@@ -384,7 +384,7 @@ Partial Public Class MainForm
                 Dim tmpCall() As String = strCallsign.Split(CChar("/"))
                 strCallsign = tmpCall(0)
             End If
-            arrCallDetails = ExportQueue.FindPrefix(strCallsign)
+            arrCallDetails = PrefixFinder.FindPrefix(strCallsign)
         End If
 
         If Not arrCallDetails Is Nothing Then

@@ -568,54 +568,54 @@ Partial Public NotInheritable Class MainForm
     Public Sub DispatchCharacter(ByVal ChannelID As Integer, ByVal Text As String, ByVal Mode As Integer)
         Select Case ChannelID
             Case 1
-                SlotModel1.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder1.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendCharToChannel1(Text)
             Case 2
-                SlotModel2.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder2.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendCharToChannel2(Text)
             Case 3
-                SlotModel3.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder3.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendCharToChannel3(Text)
             Case 4
-                SlotModel4.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder4.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendCharToChannel4(Text)
             Case 5
-                SlotModel5.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder5.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendCharToChannel5(Text)
             Case 6
-                SlotModel6.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder6.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendCharToChannel6(Text)
             Case 7
-                SlotModel7.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder7.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendCharToChannel7(Text)
             Case 8
-                SlotModel8.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder8.ProcessCharacter(System.Convert.ToChar(Text))
                 ' Channels 8 to 16 go to AppendKeyToPane1 to 9, not to an AppendCharToChannel
                 ' method.
                 AppendKeyToPane1(Text)
             Case 9
-                SlotModel9.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder9.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendKeyToPane2(Text)
             Case 10
-                SlotModel10.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder10.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendKeyToPane3(Text)
             Case 11
-                SlotModel11.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder11.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendKeyToPane4(Text)
             Case 12
-                SlotModel12.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder12.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendKeyToPane5(Text)
             Case 13
-                SlotModel13.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder13.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendKeyToPane6(Text)
             Case 14
-                SlotModel14.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder14.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendKeyToPane7(Text)
             Case 15
-                SlotModel15.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder15.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendKeyToPane8(Text)
             Case 16
-                SlotModel16.ProcessCharacter(System.Convert.ToChar(Text))
+                ChannelDecoder16.ProcessCharacter(System.Convert.ToChar(Text))
                 AppendKeyToPane9(Text)
         End Select
     End Sub

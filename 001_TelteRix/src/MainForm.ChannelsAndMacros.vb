@@ -374,7 +374,7 @@ Partial Public NotInheritable Class MainForm
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
             ' Runs only while the frame is expanded and ReportMenuItem is checked.
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         ' Focus goes back to the transmit box so typing continues there.
@@ -388,7 +388,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -401,7 +401,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -414,7 +414,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -427,7 +427,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -440,7 +440,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -453,7 +453,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -466,7 +466,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -479,7 +479,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -492,7 +492,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -505,7 +505,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -518,7 +518,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -531,7 +531,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -544,7 +544,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -557,7 +557,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -570,7 +570,7 @@ Partial Public NotInheritable Class MainForm
 
         'Call Frame ***
         If bFrameCollapsed2 = False AndAlso ReportMenuItem.Checked = True Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
 
         OutputBox.Focus()
@@ -707,23 +707,23 @@ Partial Public NotInheritable Class MainForm
         ApplyDisplayStyle()
 
         ' The primary model and all sixteen slot models are reset together.
-        PrimaryModel.Reset()
-        SlotModel1.Reset()
-        SlotModel2.Reset()
-        SlotModel3.Reset()
-        SlotModel4.Reset()
-        SlotModel5.Reset()
-        SlotModel6.Reset()
-        SlotModel7.Reset()
-        SlotModel8.Reset()
-        SlotModel9.Reset()
-        SlotModel10.Reset()
-        SlotModel11.Reset()
-        SlotModel12.Reset()
-        SlotModel13.Reset()
-        SlotModel14.Reset()
-        SlotModel15.Reset()
-        SlotModel16.Reset()
+        RxCallDecoder.Reset()
+        ChannelDecoder1.Reset()
+        ChannelDecoder2.Reset()
+        ChannelDecoder3.Reset()
+        ChannelDecoder4.Reset()
+        ChannelDecoder5.Reset()
+        ChannelDecoder6.Reset()
+        ChannelDecoder7.Reset()
+        ChannelDecoder8.Reset()
+        ChannelDecoder9.Reset()
+        ChannelDecoder10.Reset()
+        ChannelDecoder11.Reset()
+        ChannelDecoder12.Reset()
+        ChannelDecoder13.Reset()
+        ChannelDecoder14.Reset()
+        ChannelDecoder15.Reset()
+        ChannelDecoder16.Reset()
 
     End Sub
 
@@ -812,10 +812,10 @@ Partial Public NotInheritable Class MainForm
 
             ' Other mouse buttons do nothing.
             If e.Button = MouseButtons.Right Then
-                IndexHelper.SetMacroId(i + j)
+                MacroEditor.SetMacroId(i + j)
                 ' The dialog is modal, so the button labels below are refreshed only after editing
                 ' ends.
-                IndexHelper.ShowDialog()
+                MacroEditor.ShowDialog()
                 ' "shift" lasts for one edit only: afterwards the first bank is shown again and
                 ' the flag is cleared.
                 If AutoSaveCheck.Tag.ToString = "shift" Then
@@ -1091,23 +1091,23 @@ Partial Public NotInheritable Class MainForm
                 If Not ReceiveSplitPanel.Panel2Collapsed Then
                     ClearDisplayFields()
                     ApplyDisplayStyle()
-                    PrimaryModel.Reset()
-                    SlotModel1.Reset()
-                    SlotModel2.Reset()
-                    SlotModel3.Reset()
-                    SlotModel4.Reset()
-                    SlotModel5.Reset()
-                    SlotModel6.Reset()
-                    SlotModel7.Reset()
-                    SlotModel8.Reset()
-                    SlotModel9.Reset()
-                    SlotModel10.Reset()
-                    SlotModel11.Reset()
-                    SlotModel12.Reset()
-                    SlotModel13.Reset()
-                    SlotModel14.Reset()
-                    SlotModel15.Reset()
-                    SlotModel16.Reset()
+                    RxCallDecoder.Reset()
+                    ChannelDecoder1.Reset()
+                    ChannelDecoder2.Reset()
+                    ChannelDecoder3.Reset()
+                    ChannelDecoder4.Reset()
+                    ChannelDecoder5.Reset()
+                    ChannelDecoder6.Reset()
+                    ChannelDecoder7.Reset()
+                    ChannelDecoder8.Reset()
+                    ChannelDecoder9.Reset()
+                    ChannelDecoder10.Reset()
+                    ChannelDecoder11.Reset()
+                    ChannelDecoder12.Reset()
+                    ChannelDecoder13.Reset()
+                    ChannelDecoder14.Reset()
+                    ChannelDecoder15.Reset()
+                    ChannelDecoder16.Reset()
                 End If
                 IsInitialized = False
                 sText = sText.Replace("<MULTICLEAR>", "")

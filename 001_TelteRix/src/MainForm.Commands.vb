@@ -225,49 +225,49 @@ Partial Public NotInheritable Class MainForm
         If CopyToolButton.Checked Then
             ' A connection is attempted only when the reporting button is checked; "4739" is the
             ' port passed with the host name.
-            If Not UserPreferences.InitializeReporter("report.pskreporter.info", "4739") Then
+            If Not PskReporter.InitializeReporter("report.pskreporter.info", "4739") Then
                 MessageBox.Show("Unable to connect to PSK Reporter!", "PSK Reporter Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ' On failure the button is unchecked and every model is told reporting is off
                 ' before returning. The models therefore never stay enabled without a connection.
                 CopyToolButton.Checked = False
-                PrimaryModel.SetPaused(CopyToolButton.Checked)
-                SlotModel1.SetPaused(CopyToolButton.Checked)
-                SlotModel2.SetPaused(CopyToolButton.Checked)
-                SlotModel3.SetPaused(CopyToolButton.Checked)
-                SlotModel4.SetPaused(CopyToolButton.Checked)
-                SlotModel5.SetPaused(CopyToolButton.Checked)
-                SlotModel6.SetPaused(CopyToolButton.Checked)
-                SlotModel7.SetPaused(CopyToolButton.Checked)
-                SlotModel8.SetPaused(CopyToolButton.Checked)
-                SlotModel9.SetPaused(CopyToolButton.Checked)
-                SlotModel10.SetPaused(CopyToolButton.Checked)
-                SlotModel11.SetPaused(CopyToolButton.Checked)
-                SlotModel12.SetPaused(CopyToolButton.Checked)
-                SlotModel13.SetPaused(CopyToolButton.Checked)
-                SlotModel14.SetPaused(CopyToolButton.Checked)
-                SlotModel15.SetPaused(CopyToolButton.Checked)
-                SlotModel16.SetPaused(CopyToolButton.Checked)
+                RxCallDecoder.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder1.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder2.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder3.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder4.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder5.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder6.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder7.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder8.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder9.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder10.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder11.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder12.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder13.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder14.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder15.SetPaused(CopyToolButton.Checked)
+                ChannelDecoder16.SetPaused(CopyToolButton.Checked)
                 Return
             End If
             ' All seventeen models receive the button's state so they stay in step with it. A new
             ' slot model must be added here, in the failure branch above and in HideReporterPanel.
-            PrimaryModel.SetPaused(CopyToolButton.Checked)
-            SlotModel1.SetPaused(CopyToolButton.Checked)
-            SlotModel2.SetPaused(CopyToolButton.Checked)
-            SlotModel3.SetPaused(CopyToolButton.Checked)
-            SlotModel4.SetPaused(CopyToolButton.Checked)
-            SlotModel5.SetPaused(CopyToolButton.Checked)
-            SlotModel6.SetPaused(CopyToolButton.Checked)
-            SlotModel7.SetPaused(CopyToolButton.Checked)
-            SlotModel8.SetPaused(CopyToolButton.Checked)
-            SlotModel9.SetPaused(CopyToolButton.Checked)
-            SlotModel10.SetPaused(CopyToolButton.Checked)
-            SlotModel11.SetPaused(CopyToolButton.Checked)
-            SlotModel12.SetPaused(CopyToolButton.Checked)
-            SlotModel13.SetPaused(CopyToolButton.Checked)
-            SlotModel14.SetPaused(CopyToolButton.Checked)
-            SlotModel15.SetPaused(CopyToolButton.Checked)
-            SlotModel16.SetPaused(CopyToolButton.Checked)
+            RxCallDecoder.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder1.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder2.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder3.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder4.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder5.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder6.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder7.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder8.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder9.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder10.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder11.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder12.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder13.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder14.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder15.SetPaused(CopyToolButton.Checked)
+            ChannelDecoder16.SetPaused(CopyToolButton.Checked)
         End If
 
     End Sub
@@ -288,24 +288,24 @@ Partial Public NotInheritable Class MainForm
         ' CopyToolButton.Checked is not cleared here, so reopening the panel connects again with
         ' the same choice.
         If CopyToolButton.Checked = True Then
-            PrimaryModel.SetPaused(False)
-            SlotModel1.SetPaused(False)
-            SlotModel2.SetPaused(False)
-            SlotModel3.SetPaused(False)
-            SlotModel4.SetPaused(False)
-            SlotModel5.SetPaused(False)
-            SlotModel6.SetPaused(False)
-            SlotModel7.SetPaused(False)
-            SlotModel8.SetPaused(False)
-            SlotModel9.SetPaused(False)
-            SlotModel10.SetPaused(False)
-            SlotModel11.SetPaused(False)
-            SlotModel12.SetPaused(False)
-            SlotModel13.SetPaused(False)
-            SlotModel14.SetPaused(False)
-            SlotModel15.SetPaused(False)
-            SlotModel16.SetPaused(False)
-            UserPreferences.UninitializeReporter()
+            RxCallDecoder.SetPaused(False)
+            ChannelDecoder1.SetPaused(False)
+            ChannelDecoder2.SetPaused(False)
+            ChannelDecoder3.SetPaused(False)
+            ChannelDecoder4.SetPaused(False)
+            ChannelDecoder5.SetPaused(False)
+            ChannelDecoder6.SetPaused(False)
+            ChannelDecoder7.SetPaused(False)
+            ChannelDecoder8.SetPaused(False)
+            ChannelDecoder9.SetPaused(False)
+            ChannelDecoder10.SetPaused(False)
+            ChannelDecoder11.SetPaused(False)
+            ChannelDecoder12.SetPaused(False)
+            ChannelDecoder13.SetPaused(False)
+            ChannelDecoder14.SetPaused(False)
+            ChannelDecoder15.SetPaused(False)
+            ChannelDecoder16.SetPaused(False)
+            PskReporter.UninitializeReporter()
         End If
 
     End Sub
@@ -347,20 +347,20 @@ Partial Public NotInheritable Class MainForm
 
         ' A tone entry sets both displays to 0 and returns before the LSB flags are cleared, so on
         ' that path those flags keep their previous values.
-        If LayoutCalculator.GetToneEnabled(BandComboBox.SelectedIndex) Then
+        If BandPlan.GetToneEnabled(BandComboBox.SelectedIndex) Then
             WaterfallView.dwFreqHz = 0
             SpectrumView.dwFreqHz = 0
             Return
         End If
-        If Not LayoutCalculator.GetLsbEnabled(BandComboBox.SelectedIndex) Then
+        If Not BandPlan.GetLsbEnabled(BandComboBox.SelectedIndex) Then
             ' Integer.Parse throws if the band plan returns text that is not a whole number.
-            WaterfallView.dwFreqHz = Integer.Parse(LayoutCalculator.GetFrequency(BandComboBox.SelectedIndex))
-            SpectrumView.dwFreqHz = Integer.Parse(LayoutCalculator.GetFrequency(BandComboBox.SelectedIndex))
+            WaterfallView.dwFreqHz = Integer.Parse(BandPlan.GetFrequency(BandComboBox.SelectedIndex))
+            SpectrumView.dwFreqHz = Integer.Parse(BandPlan.GetFrequency(BandComboBox.SelectedIndex))
         Else
             ' For an LSB entry each display starts one display width below the radio frequency.
             ' For example, 14070000 with a width of 3000 gives 14067000.
-            WaterfallView.dwFreqHz = Integer.Parse(LayoutCalculator.GetFrequency(BandComboBox.SelectedIndex)) - WaterfallView.wWidthFreq
-            SpectrumView.dwFreqHz = Integer.Parse(LayoutCalculator.GetFrequency(BandComboBox.SelectedIndex)) - SpectrumView.wWidthFreq
+            WaterfallView.dwFreqHz = Integer.Parse(BandPlan.GetFrequency(BandComboBox.SelectedIndex)) - WaterfallView.wWidthFreq
+            SpectrumView.dwFreqHz = Integer.Parse(BandPlan.GetFrequency(BandComboBox.SelectedIndex)) - SpectrumView.wWidthFreq
         End If
         WaterfallView.bLSB = False
         SpectrumView.bLSB = False
@@ -387,7 +387,7 @@ Partial Public NotInheritable Class MainForm
         FlushPendingText()
         RefreshCallsign()
         If ReportMenuItem.Checked Then
-            DefaultModel.SubmitWord(CallsignTextBox.Text)
+            LogSearchDecoder.SubmitWord(CallsignTextBox.Text)
         End If
     End Sub
 

@@ -18,7 +18,7 @@ Partial Public NotInheritable Class MainForm
         Dim inputLine As String = settings.GetInputLine
         Dim outputLine As String = settings.GetOutputLine
 
-        Dim volume As New VolumeControl(inputDevice, outputDevice, inputLine, outputLine, BlobStore)
+        Dim volume As New VolumeControl(inputDevice, outputDevice, inputLine, outputLine, AudioDevices)
 
         settings.SetInputDevice(inputDevice)
         settings.SetOutputDevice(outputDevice)
@@ -39,7 +39,7 @@ Partial Public NotInheritable Class MainForm
         Dim inputLine As String = settings.GetInputLine
         Dim outputLine As String = settings.GetOutputLine
 
-        Dim volume As New VolumeControl(inputDevice, outputDevice, inputLine, outputLine, BlobStore)
+        Dim volume As New VolumeControl(inputDevice, outputDevice, inputLine, outputLine, AudioDevices)
 
         settings.SetInputDevice(inputDevice)
         settings.SetOutputDevice(outputDevice)
@@ -66,7 +66,7 @@ Partial Public NotInheritable Class MainForm
             Dim inputLine As String = settings.GetInputLine
             Dim outputLine As String = settings.GetOutputLine
 
-            Dim volume As New VolumeControl(inputDevice, outputDevice, inputLine, outputLine, BlobStore)
+            Dim volume As New VolumeControl(inputDevice, outputDevice, inputLine, outputLine, AudioDevices)
 
             settings.SetInputDevice(inputDevice)
             settings.SetOutputDevice(outputDevice)
@@ -125,7 +125,7 @@ Partial Public NotInheritable Class MainForm
         ' went through; otherwise only the carrier moves.
         If AdvancedLabelTwo.Text.IndexOf("RTTY") = -1 Then
             If TrySetCarrier(rigSettings.GetRttyFilter) Then
-                RenderSettings.SendControl("RTTY")
+                CatControl.SendControl("RTTY")
             End If
         Else
             TrySetCarrier(rigSettings.GetRttyFilter)
@@ -184,14 +184,14 @@ Partial Public NotInheritable Class MainForm
             ' frequency and center above are kept anyway, so the next call still restores them.
             If Not target <= 0 Then
 
-                RenderSettings.SendCommand(target.ToString)
+                CatControl.SendCommand(target.ToString)
 
                 ActiveRadio.set_wRxCarrier(0, Short.Parse(carrier))
             End If
         Else
             ' Restore branch: sends the saved dial frequency and puts the carrier back on the
             ' saved center.
-            RenderSettings.SendCommand(RowHeight.ToString)
+            CatControl.SendCommand(RowHeight.ToString)
             ActiveRadio.set_wRxCarrier(0, CShort(ColumnWidth))
             RowHeight = 0
             ColumnWidth = 0
@@ -234,7 +234,7 @@ Partial Public NotInheritable Class MainForm
 
         If target > 0 Then
 
-            RenderSettings.SendCommand(target.ToString)
+            CatControl.SendCommand(target.ToString)
 
             ActiveRadio.set_wRxCarrier(0, Short.Parse(carrier))
 
@@ -258,7 +258,7 @@ Partial Public NotInheritable Class MainForm
         If CType(FrequencyTimer.Tag, String) = "f" Then
             FrequencyTimer.Tag = "m"
 
-            If RenderSettings.ReadResponse(frequencyText) Then
+            If CatControl.ReadResponse(frequencyText) Then
                 Dim frequency As Integer = 0
 
                 ' Leading zeros are dropped before parsing. A value that fails to parse leaves
@@ -328,14 +328,14 @@ Partial Public NotInheritable Class MainForm
                 FrequencyLabel.Text = formatted
 
             End If
-            RenderSettings.ReadLevel(levelText)
+            CatControl.ReadLevel(levelText)
 
             AdvancedLabelThree.Text = levelText
             If BandComboBox.Items.Contains(levelText) Then BandComboBox.SelectedItem = levelText
         Else
             FrequencyTimer.Tag = "f"
 
-            RenderSettings.ReadSetting(modeText)
+            CatControl.ReadSetting(modeText)
             AdvancedLabelTwo.Text = modeText
         End If
     End Sub
@@ -460,7 +460,7 @@ Partial Public NotInheritable Class MainForm
 
     ''' <summary>
     ''' In the RTTY path (IsDragging set and RTTY in the status), keying starts LoadWorker unless it
-    ''' is still running, and releasing unkeys PixelSurface. Otherwise HitTester follows the keying
+    ''' is still running, and releasing unkeys FskPort. Otherwise LptPort follows the keying
     ''' only when IsDirty is set.
     ''' </summary>
     Private Sub OnPttChanged(ByVal sender As Object, ByVal e As AxMMVARILib._DMMVARIEvents_OnPTTEvent)
@@ -470,22 +470,22 @@ Partial Public NotInheritable Class MainForm
                 If Not LoadWorker.IsBusy Then
                     IsCancelled = False
                     LoadWorker.RunWorkerAsync()
-                    RenderSettings.BeginPolling()
+                    CatControl.BeginPolling()
                 End If
             Else
-                PixelSurface.SetKeyed(False)
-                RenderSettings.EndPolling()
+                FskPort.SetKeyed(False)
+                CatControl.EndPolling()
 
             End If
         Else
             If e.wTX = 1 Then
                 If IsDirty Then
-                    HitTester.SetOutputState(True)
+                    LptPort.SetOutputState(True)
                 End If
-                RenderSettings.BeginPolling()
+                CatControl.BeginPolling()
             Else
                 If IsDirty Then
-                    HitTester.SetOutputState(False)
+                    LptPort.SetOutputState(False)
                 End If
             End If
         End If
@@ -519,8 +519,8 @@ Partial Public NotInheritable Class MainForm
 
         If ReceiveForm IsNot Nothing AndAlso ReceiveForm.Visible Then
             ReceiveForm.SendNextByte()
-        ElseIf ClipboardHelper IsNot Nothing AndAlso ClipboardHelper.Visible Then
-            ClipboardHelper.SendNextByte()
+        ElseIf TransmitFileDialog IsNot Nothing AndAlso TransmitFileDialog.Visible Then
+            TransmitFileDialog.SendNextByte()
         ElseIf PendingCount < ActiveCount Then
             Dim ch As Char = SharedCharBuffer(PendingCount)
             PendingCount += 1
@@ -538,9 +538,9 @@ Partial Public NotInheritable Class MainForm
     ''' ErrorCount; SendByte signals _transmitDone once the character is handed off.
     ''' </summary>
     Private Sub SendRttyQueue(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
-        PixelSurface.SetKeyed(True)
+        FskPort.SetKeyed(True)
         Dim character As Integer = -1
-        While Not IsCancelled AndAlso PixelSurface.IsKeyed() AndAlso character <> 0
+        While Not IsCancelled AndAlso FskPort.IsKeyed() AndAlso character <> 0
             character = -1
             SyncLock SyncRoot
                 If ErrorCount < RetryCount Then
@@ -549,15 +549,15 @@ Partial Public NotInheritable Class MainForm
                 End If
             End SyncLock
             If character > 0 Then
-                PixelSurface.SendByte(CByte(character))
-                PixelSurface._transmitDone.WaitOne()
+                FskPort.SendByte(CByte(character))
+                FskPort._transmitDone.WaitOne()
                 LoadWorker.ReportProgress(ErrorCount)
             ElseIf character = -1 Then
                 Threading.Thread.Sleep(10)
             End If
         End While
-        If PixelSurface.IsKeyed() Then
-            PixelSurface.SetKeyed(False)
+        If FskPort.IsKeyed() Then
+            FskPort.SetKeyed(False)
         End If
     End Sub
     Private Sub OnRttyCharacterSent(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
@@ -566,7 +566,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
     Private Sub OnRttyTransmitDone(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         IsRunning = True
-        RenderSettings.EndPolling()
+        CatControl.EndPolling()
         StatusLabelTwo.BackColor = Color.LimeGreen
         StatusLabelTwo.Text = "RX"
         NewToolButton.Text = "Tune"
@@ -630,15 +630,15 @@ Partial Public NotInheritable Class MainForm
                 DispatchCharacter(e.nIndex, e.strChar, carrier)
             End If
 
-            If (FileFilterItem.Checked Or (PrimaryModel.IsPaused And AutoFrequencyButton.Checked)) And (e.nIndex = 0) Then
-                PrimaryModel.ProcessCharacter(Convert.ToChar(e.strChar))
+            If (FileFilterItem.Checked Or (RxCallDecoder.IsPaused And AutoFrequencyButton.Checked)) And (e.nIndex = 0) Then
+                RxCallDecoder.ProcessCharacter(Convert.ToChar(e.strChar))
             End If
         End If
 
         If e.nIndex = 0 Then
             Dim transmitVisible As Boolean = False
-            If Not ClipboardHelper Is Nothing Then
-                transmitVisible = ClipboardHelper.Visible
+            If Not TransmitFileDialog Is Nothing Then
+                transmitVisible = TransmitFileDialog.Visible
             End If
 
             Dim receiveVisible As Boolean = False
@@ -656,7 +656,7 @@ Partial Public NotInheritable Class MainForm
             Else
                 If transmitVisible Then
                     If IsRunning Then
-                        ClipboardHelper.PushByte(CByte(e.wChar And &HFF))
+                        TransmitFileDialog.PushByte(CByte(e.wChar And &HFF))
                     End If
 
                 End If
@@ -767,7 +767,7 @@ Partial Public NotInheritable Class MainForm
         ' states 2 and 4 are ignored.
         Select Case e.wState
             Case 0
-                RenderSettings.EndPolling()
+                CatControl.EndPolling()
                 StatusLabelTwo.BackColor = Color.LimeGreen
                 StatusLabelTwo.Text = "RX"
                 OpenToolButton.Text = "TX"
@@ -1033,16 +1033,16 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     ''' <summary>
-    ''' The RTTY path keys through LoadWorker and PixelSurface and updates the labels itself. Any
+    ''' The RTTY path keys through LoadWorker and FskPort and updates the labels itself. Any
     ''' other mode only sets bTX on the control, and the labels follow from OnTxStateChanged.
     ''' </summary>
     Public Sub StartTransmit()
         If IsDragging And StatusFrameLabel.Text.Contains("RTTY") And Not IsLoaded Then
-            If Not PixelSurface.IsKeyed AndAlso Not LoadWorker.IsBusy Then
+            If Not FskPort.IsKeyed AndAlso Not LoadWorker.IsBusy Then
                 IsCancelled = False
                 LoadWorker.RunWorkerAsync()
                 IsRunning = False
-                RenderSettings.BeginPolling()
+                CatControl.BeginPolling()
                 StatusLabelTwo.BackColor = Color.Red
                 StatusLabelTwo.Text = "TX"
                 NewToolButton.Text = "Stop"
@@ -1056,11 +1056,11 @@ Partial Public NotInheritable Class MainForm
     End Sub
     Public Sub StopTransmit()
         If IsDragging And StatusFrameLabel.Text.Contains("RTTY") And Not IsLoaded Then
-            If PixelSurface.IsKeyed Then
+            If FskPort.IsKeyed Then
 
-                PixelSurface.SetKeyed(False)
+                FskPort.SetKeyed(False)
                 IsRunning = True
-                RenderSettings.EndPolling()
+                CatControl.EndPolling()
                 StatusLabelTwo.BackColor = Color.LimeGreen
                 StatusLabelTwo.Text = "RX"
                 OutputBox.AppendText("¥")

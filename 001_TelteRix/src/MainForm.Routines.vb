@@ -310,14 +310,14 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Private Sub LoadSoundSettings()
         Dim ASO As New AudioSettings
-        Me.BlobStore = New ConfigHost
+        Me.AudioDevices = New ConfigHost
         Dim ASOresult As String
         Dim curASIO As String = ASO.GetInputDevice()
         Dim curCh As String = ASO.GetOutputDevice()
         Dim curBuf As String = ASO.GetInputLine()
         Dim curSID As String = ASO.GetOutputLine()
 
-        Dim ASOdlg As New VolumeControl(curASIO, curCh, curBuf, curSID, Me.BlobStore)
+        Dim ASOdlg As New VolumeControl(curASIO, curCh, curBuf, curSID, Me.AudioDevices)
         ASO.SetInputDevice(curASIO)
         ASO.SetOutputDevice(curCh)
         ASO.SetInputLine(curBuf)
@@ -352,10 +352,10 @@ Partial Public NotInheritable Class MainForm
         If ((IsDragging) AndAlso (StatusFrameLabel.Text.Contains("RTTY"))) Then
             ActiveRadio.strPTTPort = "None"
         Else
-            If (PixelSurface.IsOpen()) Then
-                PixelSurface.SetKeyed(False)
-                PixelSurface.Disconnect()
-                RenderSettings.EndPolling()
+            If (FskPort.IsOpen()) Then
+                FskPort.SetKeyed(False)
+                FskPort.Disconnect()
+                CatControl.EndPolling()
             End If
             Dim objRXDialog As New ComportSettings
             ActiveRadio.bPTTLock = False
@@ -403,7 +403,7 @@ Partial Public NotInheritable Class MainForm
             CfgRadio.SetPollingInterval("600")
         End If
 
-        If RenderSettings.OpenRig() = False Then
+        If CatControl.OpenRig() = False Then
             If CfgRadio.GetComPort() <> "None" Then
                 MessageBox.Show("The CAT com port is unavailable for radio control at this time.", _
              "Initializing Radio Control", _
@@ -412,13 +412,13 @@ Partial Public NotInheritable Class MainForm
                 FrequencyTimer.Enabled = False
             End If
         Else
-            If RenderSettings.QueryRigStatus() = False Then
+            If CatControl.QueryRigStatus() = False Then
                 MessageBox.Show("Unable to start CAT! Perhaps the com port is used by a different application.", _
              "Initializing Radio Control", _
              MessageBoxButtons.OK, _
              MessageBoxIcon.Exclamation)
                 FrequencyTimer.Enabled = False
-                RenderSettings.ResetRig()
+                CatControl.ResetRig()
                 Exit Sub
             Else
                 ' This reads the interval after the adjustment above, so slow links poll no faster
@@ -452,90 +452,90 @@ Partial Public NotInheritable Class MainForm
         ' Sixteen decoders are created, and each reports its callsign to one fixed label. Some go
         ' through SetLabelText helpers and others through inline handlers that also call
         ' SendCallMessage.
-        SlotModel1 = New CwCallsignDecoder
-        SlotModel2 = New CwCallsignDecoder
-        SlotModel3 = New CwCallsignDecoder
-        SlotModel4 = New CwCallsignDecoder
-        SlotModel5 = New CwCallsignDecoder
-        SlotModel6 = New CwCallsignDecoder
-        SlotModel7 = New CwCallsignDecoder
-        SlotModel8 = New CwCallsignDecoder
-        SlotModel9 = New CwCallsignDecoder
-        SlotModel10 = New CwCallsignDecoder
-        SlotModel11 = New CwCallsignDecoder
-        SlotModel12 = New CwCallsignDecoder
-        SlotModel13 = New CwCallsignDecoder
-        SlotModel14 = New CwCallsignDecoder
-        SlotModel15 = New CwCallsignDecoder
-        SlotModel16 = New CwCallsignDecoder
-        SlotModel1.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText1))
-        SlotModel2.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText2))
-        SlotModel3.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
+        ChannelDecoder1 = New CwCallsignDecoder
+        ChannelDecoder2 = New CwCallsignDecoder
+        ChannelDecoder3 = New CwCallsignDecoder
+        ChannelDecoder4 = New CwCallsignDecoder
+        ChannelDecoder5 = New CwCallsignDecoder
+        ChannelDecoder6 = New CwCallsignDecoder
+        ChannelDecoder7 = New CwCallsignDecoder
+        ChannelDecoder8 = New CwCallsignDecoder
+        ChannelDecoder9 = New CwCallsignDecoder
+        ChannelDecoder10 = New CwCallsignDecoder
+        ChannelDecoder11 = New CwCallsignDecoder
+        ChannelDecoder12 = New CwCallsignDecoder
+        ChannelDecoder13 = New CwCallsignDecoder
+        ChannelDecoder14 = New CwCallsignDecoder
+        ChannelDecoder15 = New CwCallsignDecoder
+        ChannelDecoder16 = New CwCallsignDecoder
+        ChannelDecoder1.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText1))
+        ChannelDecoder2.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText2))
+        ChannelDecoder3.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
                                                                                 SendCallMessage(callsign)
                                                                                 CallLabel.Text = callsign.ToUpper()
                                                                             End Sub))
-        SlotModel4.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
+        ChannelDecoder4.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
                                                                                 SendCallMessage(callsign)
                                                                                 FieldLabel4.Text = callsign.ToUpper()
                                                                             End Sub))
-        SlotModel5.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText3))
-        SlotModel6.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText4))
-        SlotModel7.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText5))
-        SlotModel8.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText6))
-        SlotModel9.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText7))
-        SlotModel10.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
+        ChannelDecoder5.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText3))
+        ChannelDecoder6.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText4))
+        ChannelDecoder7.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText5))
+        ChannelDecoder8.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText6))
+        ChannelDecoder9.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText7))
+        ChannelDecoder10.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
                                                                                  SendCallMessage(callsign)
                                                                                  ItemLabel12.Text = callsign.ToUpper()
                                                                              End Sub))
-        SlotModel11.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
+        ChannelDecoder11.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
                                                                                  SendCallMessage(callsign)
                                                                                  ItemLabel14.Text = callsign.ToUpper()
                                                                              End Sub))
-        SlotModel12.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText8))
-        SlotModel13.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
+        ChannelDecoder12.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText8))
+        ChannelDecoder13.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
                                                                                  SendCallMessage(callsign)
                                                                                  ElevationLabel.Text = callsign.ToUpper()
                                                                              End Sub))
-        SlotModel14.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
+        ChannelDecoder14.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(callsign As String)
                                                                                  SendCallMessage(callsign)
                                                                                  ItemLabel9.Text = callsign.ToUpper()
                                                                              End Sub))
-        SlotModel15.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText9))
-        SlotModel16.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText10))
+        ChannelDecoder15.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText9))
+        ChannelDecoder16.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(AddressOf SetLabelText10))
     End Sub
     Private Sub ApplyPortSettings()
-        If (PixelSurface.IsOpen()) Then
-            PixelSurface.SetKeyed(False)
-            PixelSurface.Disconnect()
-            RenderSettings.EndPolling()
+        If (FskPort.IsOpen()) Then
+            FskPort.SetKeyed(False)
+            FskPort.Disconnect()
+            CatControl.EndPolling()
         End If
         Dim objPortDialog As New FskPortSettings
         IsDragging = objPortDialog.GetPortName().ToLower() <> "none"
-        PixelSurface.SetPortName(objPortDialog.GetPortName())
+        FskPort.SetPortName(objPortDialog.GetPortName())
         If FontCombo.SelectedItem IsNot Nothing Then
             ' Only 45, 75 and 100 are passed on as the FSK rate. Anything else, including a PSK or
             ' MFSK speed or no selection, falls back to 45.
             If DirectCast(FontCombo.SelectedItem, Integer) = 45 Or DirectCast(FontCombo.SelectedItem, Integer) = 75 Or DirectCast(FontCombo.SelectedItem, Integer) = 100 Then
-                PixelSurface.SetBaudRate(DirectCast(FontCombo.SelectedItem, Integer))
+                FskPort.SetBaudRate(DirectCast(FontCombo.SelectedItem, Integer))
             Else
-                PixelSurface.SetBaudRate(45)
+                FskPort.SetBaudRate(45)
             End If
         Else
-            PixelSurface.SetBaudRate(45)
+            FskPort.SetBaudRate(45)
         End If
-        PixelSurface.SetDtrLine(objPortDialog.GetFskSignal())
-        PixelSurface.SetRtsLine(objPortDialog.GetPttSignal())
-        PixelSurface.SetInvertDtr(objPortDialog.GetInvertFsk())
-        PixelSurface.SetInvertRts(objPortDialog.GetInvertPtt())
-        PixelSurface.SetUsesNativeHandle(objPortDialog.GetSoftFsk())
-        PixelSurface.SetUsesSerialPort(objPortDialog.GetTinyFsk())
-        PixelSurface.SetPttLevel(objPortDialog.GetTinyFskPolarity())
+        FskPort.SetDtrLine(objPortDialog.GetFskSignal())
+        FskPort.SetRtsLine(objPortDialog.GetPttSignal())
+        FskPort.SetInvertDtr(objPortDialog.GetInvertFsk())
+        FskPort.SetInvertRts(objPortDialog.GetInvertPtt())
+        FskPort.SetUsesNativeHandle(objPortDialog.GetSoftFsk())
+        FskPort.SetUsesSerialPort(objPortDialog.GetTinyFsk())
+        FskPort.SetPttLevel(objPortDialog.GetTinyFskPolarity())
         IsLoaded = objPortDialog.GetFskAvFeedback()
         ' This repeats the PTT override from ApplyPttSettings, so it holds whichever of the two
         ' runs last.
         If IsDragging AndAlso StatusFrameLabel.Text.Contains("RTTY") Then
             ActiveRadio.strPTTPort = "None"
-            PixelSurface.Connect()
+            FskPort.Connect()
         End If
     End Sub
     Private Sub HideLogPanel()
@@ -625,7 +625,7 @@ Partial Public NotInheritable Class MainForm
                 parts = prefix.Split("/"c)
                 prefix = parts(0)
             End If
-            result = ExportQueue.FindPrefix(prefix)
+            result = PrefixFinder.FindPrefix(prefix)
         End If
         ' Element 2 of the lookup result holds the country name. A missing or empty entry gives
         ' "".
@@ -649,7 +649,7 @@ Partial Public NotInheritable Class MainForm
         Else
             ' Without live CAT data, the frequency comes from the selected band entry in the same
             ' digit format.
-            bandFrequency = LayoutCalculator.GetFrequency(BandComboBox.SelectedIndex)
+            bandFrequency = BandPlan.GetFrequency(BandComboBox.SelectedIndex)
             frequency = bandFrequency.Substring(0, bandFrequency.Length - 6) & "." & bandFrequency.Substring(bandFrequency.Length - 6, 6)
         End If
         ' The country is cut to 50 characters before it is used by both the log repository and the
@@ -876,11 +876,11 @@ Partial Public NotInheritable Class MainForm
         End If
     End Sub
     Private Sub OnSettingsClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If HitTester.IsPortOpen() Then
-            HitTester.SetOutputState(False)
-            HitTester.ClosePort()
+        If LptPort.IsPortOpen() Then
+            LptPort.SetOutputState(False)
+            LptPort.ClosePort()
         End If
-        PlaybackController.ShowDialog()
+        LptPortDialog.ShowDialog()
         ' Preferences are reloaded after the dialog closes, so changes take effect without a
         ' restart.
         LoadPreferences()
@@ -888,10 +888,10 @@ Partial Public NotInheritable Class MainForm
     Private Sub LoadPreferences()
 
         Dim SC As New PortAddressSettings
-        HitTester.SetAddressText(SC.GetAddress())
-        HitTester.OpenPort()
+        LptPort.SetAddressText(SC.GetAddress())
+        LptPort.OpenPort()
         ' IsDirty takes the value that cgs() returns after the reload.
-        IsDirty = HitTester.IsPortOpen()
+        IsDirty = LptPort.IsPortOpen()
 
     End Sub
 #End Region

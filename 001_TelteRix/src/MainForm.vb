@@ -360,29 +360,29 @@ Partial Public NotInheritable Class MainForm
     ''' These helper fields start as Nothing. Any code that uses one must create it first or check
     ''' for Nothing.
     ''' </summary>
-    Private ClipboardHelper As TransmitFileForm
-    Private CommandDispatcher As PrefixImportForm
-    Private ExportQueue As PrefixLookup
-    Private ThumbnailCache As BandConfigForm
-    Private CanvasRenderer As FskPortSettingsForm
-    Private PlaybackController As PortSettingsForm
-    Private NodeIndex As SampleFrequencyForm
-    Private MeasureHelper As TxOffsetForm
-    Private LayoutCalculator As BandConfigStore
-    Private PrimaryModel As CwCallsignDecoder
-    Private UserPreferences As PskReporterNative
-    Private IndexHelper As MacroEditorForm
-    Private ScriptHost As OperatorInfoForm
-    Private HistoryStack As RigControlForm
-    Private ImageDecoder As SerialPortSetupForm
+    Private TransmitFileDialog As TransmitFileForm
+    Private PrefixImportDialog As PrefixImportForm
+    Private PrefixFinder As PrefixLookup
+    Private BandPlanDialog As BandConfigForm
+    Private FskPortDialog As FskPortSettingsForm
+    Private LptPortDialog As PortSettingsForm
+    Private SampleFrequencyDialog As SampleFrequencyForm
+    Private TxOffsetDialog As TxOffsetForm
+    Private BandPlan As BandConfigStore
+    Private RxCallDecoder As CwCallsignDecoder
+    Private PskReporter As PskReporterNative
+    Private MacroEditor As MacroEditorForm
+    Private OperatorInfoDialog As OperatorInfoForm
+    Private RigControlDialog As RigControlForm
+    Private SerialPttDialog As SerialPortSetupForm
     Private PreviewPlayer As AxMMVARILib.AxMMVARI
-    Private BlobStore As ConfigHost
+    Private AudioDevices As ConfigHost
     ''' <summary>
-    ''' ReadOnly means ViewHost can only be assigned inside New. It is created after
+    ''' ReadOnly means UpdateCheck can only be assigned inside New. It is created after
     ''' InitializeComponent and the style changes, so the checker always receives a fully built
     ''' form.
     ''' </summary>
-    Private ReadOnly ViewHost As UpdateChecker
+    Private ReadOnly UpdateCheck As UpdateChecker
     ''' <summary>
     ''' Integer fields start at 0 and Boolean fields at False until code sets them.
     ''' </summary>
@@ -390,25 +390,25 @@ Partial Public NotInheritable Class MainForm
     Private IsInitialized As Boolean
     Private ActiveIndex As Integer
     ''' <summary>
-    ''' Unlike DefaultModel, these sixteen slots are not created here and stay Nothing until
+    ''' Unlike LogSearchDecoder, these sixteen slots are not created here and stay Nothing until
     ''' assigned.
     ''' </summary>
-    Private SlotModel1 As CwCallsignDecoder
-    Private SlotModel2 As CwCallsignDecoder
-    Private SlotModel3 As CwCallsignDecoder
-    Private SlotModel4 As CwCallsignDecoder
-    Private SlotModel5 As CwCallsignDecoder
-    Private SlotModel6 As CwCallsignDecoder
-    Private SlotModel7 As CwCallsignDecoder
-    Private SlotModel8 As CwCallsignDecoder
-    Private SlotModel9 As CwCallsignDecoder
-    Private SlotModel10 As CwCallsignDecoder
-    Private SlotModel11 As CwCallsignDecoder
-    Private SlotModel12 As CwCallsignDecoder
-    Private SlotModel13 As CwCallsignDecoder
-    Private SlotModel14 As CwCallsignDecoder
-    Private SlotModel15 As CwCallsignDecoder
-    Private SlotModel16 As CwCallsignDecoder
+    Private ChannelDecoder1 As CwCallsignDecoder
+    Private ChannelDecoder2 As CwCallsignDecoder
+    Private ChannelDecoder3 As CwCallsignDecoder
+    Private ChannelDecoder4 As CwCallsignDecoder
+    Private ChannelDecoder5 As CwCallsignDecoder
+    Private ChannelDecoder6 As CwCallsignDecoder
+    Private ChannelDecoder7 As CwCallsignDecoder
+    Private ChannelDecoder8 As CwCallsignDecoder
+    Private ChannelDecoder9 As CwCallsignDecoder
+    Private ChannelDecoder10 As CwCallsignDecoder
+    Private ChannelDecoder11 As CwCallsignDecoder
+    Private ChannelDecoder12 As CwCallsignDecoder
+    Private ChannelDecoder13 As CwCallsignDecoder
+    Private ChannelDecoder14 As CwCallsignDecoder
+    Private ChannelDecoder15 As CwCallsignDecoder
+    Private ChannelDecoder16 As CwCallsignDecoder
     Private ZoomLevel As Double
     Private HighlightColor As System.Drawing.Color
     Private BorderColor As System.Drawing.Color
@@ -422,7 +422,7 @@ Partial Public NotInheritable Class MainForm
     Private IsDragging As Boolean
     Private IsLoaded As Boolean
     Private IsDirty As Boolean
-    Private Theme As DownloadProgressForm
+    Private DownloadProgress As DownloadProgressForm
     Private IsBusy As Boolean
     Private bFrameCollapsed2 As Boolean
 
@@ -439,10 +439,10 @@ Partial Public NotInheritable Class MainForm
     ''' These initializers run every time a MainForm is constructed, after the base constructor and
     ''' before the body of New. Their objects already exist when InitializeComponent runs.
     ''' </summary>
-    Private Logger As New SplashForm()
-    Private ConfigSource As New QrzClient()
-    Private ScratchBuffer As New NameLookup()
-    Private DefaultModel As New CwCallsignDecoder()
+    Private Splash As New SplashForm()
+    Private Qrz As New QrzClient()
+    Private StateNames As New NameLookup()
+    Private LogSearchDecoder As New CwCallsignDecoder()
     ''' <summary>
     ''' The backdrop starts as black.
     ''' </summary>
@@ -457,7 +457,7 @@ Partial Public NotInheritable Class MainForm
     Private TabWidth As Short = 154
     Private FontSize As Integer = 97
     Private ReplaceText As String = ""
-    Private RenderSettings As New RigController2()
+    Private CatControl As New RigController2()
     Private CurrentPath As String = ""
     Private RetryLimit As Integer = 22
     Private TimeoutMs As Integer = 1500
@@ -466,15 +466,15 @@ Partial Public NotInheritable Class MainForm
     ''' </summary>
     Private ColumnWidths(6) As Integer
     Private DelayMs As Integer = 3500
-    Private PixelSurface As New SerialPortController()
-    Private HitTester As New ParallelPort()
+    Private FskPort As New SerialPortController()
+    Private LptPort As New ParallelPort()
 
     Public Sub New()
 
         ' The splash is shown before InitializeComponent so it is on screen while the layout is
-        ' built. Logger can be used here because field initializers run before the first statement
+        ' built. Splash can be used here because field initializers run before the first statement
         ' of New.
-        Logger.ShowOver(Me)
+        Splash.ShowOver(Me)
 
         ' この呼び出しは、Windows フォーム デザイナで必要です。
         InitializeComponent()
@@ -491,7 +491,7 @@ Partial Public NotInheritable Class MainForm
         Me.UpdateStyles()
 
         ' InitializeComponent() 呼び出しの後で初期化を追加します。
-        ViewHost = New UpdateChecker(Me)
+        UpdateCheck = New UpdateChecker(Me)
 
     End Sub
 

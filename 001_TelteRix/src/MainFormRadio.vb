@@ -14,16 +14,16 @@ Partial Public NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
 
     Private Sub SaveStateOnClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
-        ViewHost.StopUpdateCheck()
-        If PrimaryModel.IsPaused() Then
-            UserPreferences.UninitializeReporter()
+        UpdateCheck.StopUpdateCheck()
+        If RxCallDecoder.IsPaused() Then
+            PskReporter.UninitializeReporter()
         End If
 
         ' An RTTY transmission is dropped back to receive before any settings are read or ports
         ' closed.
-        If PixelSurface.IsKeyed() Then
-            PixelSurface.SetKeyed(False)
-            RenderSettings.EndPolling()
+        If FskPort.IsKeyed() Then
+            FskPort.SetKeyed(False)
+            CatControl.EndPolling()
         End If
 
         ' This only requests cancellation and does not wait for the worker to stop.
@@ -151,36 +151,36 @@ Partial Public NotInheritable Class MainForm
 
         sett.SavePreferences()
 
-        RenderSettings.ResetRig()
+        CatControl.ResetRig()
 
         ' Transmit and PTT are released before each port is closed, so the rig is not left keyed
         ' on exit.
-        If PixelSurface.IsOpen() = True Then
-            PixelSurface.SetKeyed(False)
-            PixelSurface.Disconnect()
+        If FskPort.IsOpen() = True Then
+            FskPort.SetKeyed(False)
+            FskPort.Disconnect()
         End If
 
-        If HitTester.IsPortOpen() = True Then
-            HitTester.SetOutputState(False)
-            HitTester.ClosePort()
+        If LptPort.IsPortOpen() = True Then
+            LptPort.SetOutputState(False)
+            LptPort.ClosePort()
         End If
 
     End Sub
 
     Private Sub InitializeRadioSession(ByVal sender As Object, ByVal e As System.EventArgs)
-        ExportQueue = New PrefixLookup
-        ThumbnailCache = New BandConfigForm
-        CanvasRenderer = New FskPortSettingsForm
-        PlaybackController = New PortSettingsForm
-        NodeIndex = New SampleFrequencyForm
-        MeasureHelper = New TxOffsetForm
-        LayoutCalculator = New BandConfigStore
-        PrimaryModel = New CwCallsignDecoder
-        UserPreferences = New PskReporterNative
-        IndexHelper = New MacroEditorForm
-        ScriptHost = New OperatorInfoForm
-        HistoryStack = New RigControlForm
-        ImageDecoder = New SerialPortSetupForm
+        PrefixFinder = New PrefixLookup
+        BandPlanDialog = New BandConfigForm
+        FskPortDialog = New FskPortSettingsForm
+        LptPortDialog = New PortSettingsForm
+        SampleFrequencyDialog = New SampleFrequencyForm
+        TxOffsetDialog = New TxOffsetForm
+        BandPlan = New BandConfigStore
+        RxCallDecoder = New CwCallsignDecoder
+        PskReporter = New PskReporterNative
+        MacroEditor = New MacroEditorForm
+        OperatorInfoDialog = New OperatorInfoForm
+        RigControlDialog = New RigControlForm
+        SerialPttDialog = New SerialPortSetupForm
 
         Me.FollowCarrierButton.Tag = "0"
 
@@ -204,7 +204,7 @@ Partial Public NotInheritable Class MainForm
         HideToolbarItem.Checked = sett.GetCheckForUpdates
         If sett.GetCheckForUpdates Then
             IsBusy = True
-            ViewHost.StartUpdateCheck()
+            UpdateCheck.StartUpdateCheck()
         End If
 
         'form size/pos
@@ -309,25 +309,25 @@ Partial Public NotInheritable Class MainForm
 
         ' Refresh repaints the progress label right away, because each step below blocks the UI
         ' thread until it finishes.
-        Logger.StatusLabel.Text = "Initializing audio..."
-        Logger.Refresh()
+        Splash.StatusLabel.Text = "Initializing audio..."
+        Splash.Refresh()
         LoadSoundSettings()
 
 
-        Logger.StatusLabel.Text = "Initializing DSP..."
-        Logger.Refresh()
+        Splash.StatusLabel.Text = "Initializing DSP..."
+        Splash.Refresh()
         ApplyRadioState()
 
 
-        Logger.StatusLabel.Text = "Initializing PTT and FSK..."
-        Logger.Refresh()
+        Splash.StatusLabel.Text = "Initializing PTT and FSK..."
+        Splash.Refresh()
         ApplyPttSettings()
 
         ApplyPortSettings()
         LoadPreferences()
 
-        Logger.StatusLabel.Text = "Loading macros..."
-        Logger.Refresh()
+        Splash.StatusLabel.Text = "Loading macros..."
+        Splash.Refresh()
 
         ' Bank 12 is the set sent by Shift+F-keys. The Tag "shift" records that this bank is
         ' showing.
@@ -339,8 +339,8 @@ Partial Public NotInheritable Class MainForm
             ShowPageBank(0)
         End If
 
-        Logger.StatusLabel.Text = "Initializing Radio Control..."
-        Logger.Refresh()
+        Splash.StatusLabel.Text = "Initializing Radio Control..."
+        Splash.Refresh()
         InitRadioControl()
 
         BandComboBox.SelectedIndex = 5
@@ -357,12 +357,12 @@ Partial Public NotInheritable Class MainForm
         If sett.GetCallbookLookup Then
             'login to qrz.com
             If pref.GetQrzUsername() <> "" And pref.GetQrzPassword() <> "" Then
-                Logger.StatusLabel.Text = "Logging into QRZ.com XML service..."
-                Logger.Refresh()
-                ConfigSource.SetUsername(pref.GetQrzUsername())
-                ConfigSource.SetPassword(pref.GetQrzPassword())
+                Splash.StatusLabel.Text = "Logging into QRZ.com XML service..."
+                Splash.Refresh()
+                Qrz.SetUsername(pref.GetQrzUsername())
+                Qrz.SetPassword(pref.GetQrzPassword())
 
-                If ConfigSource.Login() Then
+                If Qrz.Login() Then
                     StatusLabel.Text = "QRZ XML login success!"
                 Else
                     StatusLabel.Text = "QRZ XML login failed!"
@@ -375,8 +375,8 @@ Partial Public NotInheritable Class MainForm
 
         If sett.GetOpenLogOnStartup Then
             'open logbook
-            Logger.StatusLabel.Text = "Loading logbook..."
-            Logger.Refresh()
+            Splash.StatusLabel.Text = "Loading logbook..."
+            Splash.Refresh()
             LogBookForm.GetInstance().SetCurrentCallsign("")
             LogBookForm.GetInstance().Show()
             LogBookForm.GetInstance().Repository.Fill(LogBookForm.GetInstance().LogBookData.GetLogBookTable())
@@ -397,70 +397,70 @@ Partial Public NotInheritable Class MainForm
         CopyToolButton.Checked = sett.GetPskReporter
         If AutoFrequencyButton.Checked Then
             If CopyToolButton.Checked Then
-                If UserPreferences.InitializeReporter("report.pskreporter.info", "4739") = False Then
+                If PskReporter.InitializeReporter("report.pskreporter.info", "4739") = False Then
                     MessageBox.Show("Unable to connect to PSK Reporter!", "PSK Reporter Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     CopyToolButton.Checked = False
                     ' SetPaused carries the reporter state to the primary model and all sixteen
                     ' slot models. Here it is False because the connection failed.
                     ' SaveStateOnClose calls UninitializeReporter only when
-                    ' PrimaryModel.IsPaused() is true, so the flag must match whether the reporter
+                    ' RxCallDecoder.IsPaused() is true, so the flag must match whether the reporter
                     ' was initialized.
-                    PrimaryModel.SetPaused(CopyToolButton.Checked)
-                    SlotModel1.SetPaused(CopyToolButton.Checked)
-                    SlotModel2.SetPaused(CopyToolButton.Checked)
-                    SlotModel3.SetPaused(CopyToolButton.Checked)
-                    SlotModel4.SetPaused(CopyToolButton.Checked)
-                    SlotModel5.SetPaused(CopyToolButton.Checked)
-                    SlotModel6.SetPaused(CopyToolButton.Checked)
-                    SlotModel7.SetPaused(CopyToolButton.Checked)
-                    SlotModel8.SetPaused(CopyToolButton.Checked)
-                    SlotModel9.SetPaused(CopyToolButton.Checked)
-                    SlotModel10.SetPaused(CopyToolButton.Checked)
-                    SlotModel11.SetPaused(CopyToolButton.Checked)
-                    SlotModel12.SetPaused(CopyToolButton.Checked)
-                    SlotModel13.SetPaused(CopyToolButton.Checked)
-                    SlotModel14.SetPaused(CopyToolButton.Checked)
-                    SlotModel15.SetPaused(CopyToolButton.Checked)
-                    SlotModel16.SetPaused(CopyToolButton.Checked)
+                    RxCallDecoder.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder1.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder2.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder3.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder4.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder5.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder6.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder7.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder8.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder9.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder10.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder11.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder12.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder13.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder14.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder15.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder16.SetPaused(CopyToolButton.Checked)
                 Else
                     ' The connection succeeded, so every model is set to True, matching
                     ' CopyToolButton.
-                    PrimaryModel.SetPaused(CopyToolButton.Checked)
-                    SlotModel1.SetPaused(CopyToolButton.Checked)
-                    SlotModel2.SetPaused(CopyToolButton.Checked)
-                    SlotModel3.SetPaused(CopyToolButton.Checked)
-                    SlotModel4.SetPaused(CopyToolButton.Checked)
-                    SlotModel5.SetPaused(CopyToolButton.Checked)
-                    SlotModel6.SetPaused(CopyToolButton.Checked)
-                    SlotModel7.SetPaused(CopyToolButton.Checked)
-                    SlotModel8.SetPaused(CopyToolButton.Checked)
-                    SlotModel9.SetPaused(CopyToolButton.Checked)
-                    SlotModel10.SetPaused(CopyToolButton.Checked)
-                    SlotModel11.SetPaused(CopyToolButton.Checked)
-                    SlotModel12.SetPaused(CopyToolButton.Checked)
-                    SlotModel13.SetPaused(CopyToolButton.Checked)
-                    SlotModel14.SetPaused(CopyToolButton.Checked)
-                    SlotModel15.SetPaused(CopyToolButton.Checked)
-                    SlotModel16.SetPaused(CopyToolButton.Checked)
+                    RxCallDecoder.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder1.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder2.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder3.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder4.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder5.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder6.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder7.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder8.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder9.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder10.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder11.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder12.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder13.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder14.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder15.SetPaused(CopyToolButton.Checked)
+                    ChannelDecoder16.SetPaused(CopyToolButton.Checked)
                 End If
             End If
         End If
 
 
-        Logger.StatusLabel.Text = "...Done!"
-        Logger.Refresh()
-        Logger.CloseAndEnableOwner()
+        Splash.StatusLabel.Text = "...Done!"
+        Splash.Refresh()
+        Splash.CloseAndEnableOwner()
 
         ' The form stays hidden with layout suspended through all the steps above, and is shown
         ' once, fully configured.
         Me.ResumeLayout()
         Me.Visible = True
 
-        PrimaryModel.AddCallsignHandler(AddressOf AddCallsign)
+        RxCallDecoder.AddCallsignHandler(AddressOf AddCallsign)
 
         ' When a decoded callsign is already in the log, the log window is opened and filtered to
         ' that callsign. Focus then goes back to the TX box so typing is not interrupted.
-        DefaultModel.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(eti As String)
+        LogSearchDecoder.AddCallsignHandler(New CwCallsignDecoder.CallsignHandler(Sub(eti As String)
                                                                                   If LogBookForm.GetInstance().TrySelectCallsign(eti) Then
                                                                                       LogoBox.Visible = True
                                                                                       If LogBookForm.GetInstance().Visible = False Then
@@ -741,14 +741,14 @@ Partial Public NotInheritable Class MainForm
             Return True ' We processed the key; don't pass it on.
         ElseIf key = Keys.Escape Then ' escape key
             If IsDragging And StatusFrameLabel.Text.Contains("RTTY") And IsLoaded = False Then
-                If PixelSurface.IsKeyed() Then
-                    If PixelSurface.HasPendingByte() Then
-                        PixelSurface.ReleaseKey()
+                If FskPort.IsKeyed() Then
+                    If FskPort.HasPendingByte() Then
+                        FskPort.ReleaseKey()
                     Else
-                        PixelSurface.SetKeyed(False)
+                        FskPort.SetKeyed(False)
                         IsRunning = True
                     End If
-                    RenderSettings.EndPolling()
+                    CatControl.EndPolling()
                     StatusLabelTwo.BackColor = Color.LimeGreen
                     StatusLabelTwo.Text = "RX"
                     NewToolButton.Text = "Tune"
@@ -774,7 +774,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub ShowQrzLogin(ByVal sender As Object, ByVal e As System.EventArgs)
-        ScriptHost.ShowDialog()
+        OperatorInfoDialog.ShowDialog()
         If AutoLookupMenuItem.Checked Then
             Dim pref As New OperatorInfo
             If pref.GetQrzUsername() = "" Or pref.GetQrzPassword() = "" Then
@@ -782,10 +782,10 @@ Partial Public NotInheritable Class MainForm
                 Exit Sub
             End If
 
-            ConfigSource.SetUsername(pref.GetQrzUsername())
-            ConfigSource.SetPassword(pref.GetQrzPassword())
+            Qrz.SetUsername(pref.GetQrzUsername())
+            Qrz.SetPassword(pref.GetQrzPassword())
 
-            If ConfigSource.Login() Then
+            If Qrz.Login() Then
                 StatusLabel.Text = "QRZ XML login success!"
             Else
                 StatusLabel.Text = "QRZ XML login failed!"
@@ -945,8 +945,8 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub ShowMacroSettings(ByVal sender As Object, ByVal e As System.EventArgs)
-        ThumbnailCache.ShowDialog()
-        LayoutCalculator.Reload()
+        BandPlanDialog.ShowDialog()
+        BandPlan.Reload()
 
         Dim ritmodel As New RigSettings
         ' With no rig COM port configured, the frequency selection is applied here instead of
@@ -957,7 +957,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub ShowTxOffsetDialog(ByVal sender As Object, ByVal e As System.EventArgs)
-        MeasureHelper.ShowDialog()
+        TxOffsetDialog.ShowDialog()
 
         ' The new offset is read back from the saved settings, so the dialog must have saved it
         ' before closing.
@@ -966,26 +966,26 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub ShowRigControl(ByVal sender As Object, ByVal e As System.EventArgs)
-        HistoryStack.ShowDialog()
+        RigControlDialog.ShowDialog()
         InitRadioControl()
     End Sub
 
     Private Sub ShowSerialPortSetup(ByVal sender As Object, ByVal e As System.EventArgs)
-        ImageDecoder.ShowDialog()
+        SerialPttDialog.ShowDialog()
         ApplyPttSettings()
     End Sub
 
     Private Sub ShowFskPortSettings(ByVal sender As Object, ByVal e As System.EventArgs)
-        CanvasRenderer.ShowDialog()
+        FskPortDialog.ShowDialog()
         ApplyPortSettings()
     End Sub
 
     Private Sub ShowSampleFrequency(ByVal sender As Object, ByVal e As System.EventArgs)
-        NodeIndex.ShowDialog()
+        SampleFrequencyDialog.ShowDialog()
     End Sub
 
     Private Sub ShowAudioSetup(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim audioSetup As New AudioSetupForm(BlobStore)
+        Dim audioSetup As New AudioSetupForm(AudioDevices)
         audioSetup.ShowDialog()
         LoadSoundSettings()
     End Sub
@@ -995,8 +995,8 @@ Partial Public NotInheritable Class MainForm
     End Sub
 
     Private Sub ShowPrefixImport(ByVal sender As Object, ByVal e As System.EventArgs)
-        CommandDispatcher = New PrefixImportForm
-        CommandDispatcher.ShowDialog()
+        PrefixImportDialog = New PrefixImportForm
+        PrefixImportDialog.ShowDialog()
     End Sub
 
     Private Sub ShowSearchText(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -1043,10 +1043,10 @@ Partial Public NotInheritable Class MainForm
         'if in RTTY mode, toggle, else, engage carrier
         If IsDragging And StatusFrameLabel.Text.Contains("RTTY") And IsLoaded = False Then
             ' IsRunning means receiving. It drives the RX/TX indicator below.
-            If PixelSurface.IsKeyed() Then 'currently transmitting
-                PixelSurface.SetKeyed(False)
+            If FskPort.IsKeyed() Then 'currently transmitting
+                FskPort.SetKeyed(False)
                 IsRunning = True
-                RenderSettings.EndPolling()
+                CatControl.EndPolling()
             Else
                 ' RunWorkerAsync throws if the worker is still busy, so a second click during a
                 ' running transmission does nothing.
@@ -1054,7 +1054,7 @@ Partial Public NotInheritable Class MainForm
                     IsCancelled = False
                     LoadWorker.RunWorkerAsync()
                     IsRunning = False
-                    RenderSettings.BeginPolling()
+                    CatControl.BeginPolling()
                 End If
             End If
             If IsRunning Then 'currently receiving
@@ -1073,7 +1073,7 @@ Partial Public NotInheritable Class MainForm
                 ' When IsDirty is set, PTT is keyed before the tone starts. On stop, it is
                 ' released before SetTX(0).
                 If IsDirty Then
-                    HitTester.SetOutputState(True)
+                    LptPort.SetOutputState(True)
                 End If
                 ActiveRadio.SendTone()
                 'turn light red
@@ -1083,7 +1083,7 @@ Partial Public NotInheritable Class MainForm
                 NewToolButton.ForeColor = Color.Red
             Else 'was transmitting
                 If IsDirty Then
-                    HitTester.SetOutputState(False)
+                    LptPort.SetOutputState(False)
                 End If
                 ActiveRadio.SetTX(0)
                 'turn light green

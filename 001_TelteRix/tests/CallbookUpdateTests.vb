@@ -64,10 +64,10 @@ Public Class CallbookUpdateTests
                                 End Sub
         closer.Start()
         Dim until As Date = Now.AddSeconds(20)
-        Dim check As Threading.Thread = MainFormTests.Part(Of Threading.Thread)(MainFormTests.Part(Of Object)(main, "ViewHost"), "updateThread")
+        Dim check As Threading.Thread = MainFormTests.Part(Of Threading.Thread)(MainFormTests.Part(Of Object)(main, "UpdateCheck"), "updateThread")
         While (seen.Count < answers.Length OrElse check.IsAlive) AndAlso Now < until
             Application.DoEvents()
-            If MainFormTests.Part(Of Form)(main, "Theme") IsNot Nothing Then Progress = Ctl(Of ProgressBar)(MainFormTests.Part(Of Form)(main, "Theme"), "pbDownloadUpdate")
+            If MainFormTests.Part(Of Form)(main, "DownloadProgress") IsNot Nothing Then Progress = Ctl(Of ProgressBar)(MainFormTests.Part(Of Form)(main, "DownloadProgress"), "pbDownloadUpdate")
             Threading.Thread.Sleep(10)
         End While
         closer.Stop()

@@ -163,7 +163,7 @@ Public Class MainFormTests
         Run(main, "ProcessDialogKey", Keys.F1)
         Assert.Equal("DL1ABC de N0TST", main.OutputBox.Text)
 
-        Dim editor As MacroEditorForm = Part(Of MacroEditorForm)(main, "IndexHelper")
+        Dim editor As MacroEditorForm = Part(Of MacroEditorForm)(main, "MacroEditor")
         Assert.Contains("MacroEditorForm", CloseOpened(Sub() Click(main.StopButton, MouseButtons.Right, 5)))
         Assert.Equal(1, editor.GetMacroId())
         CloseMain(main)

@@ -115,7 +115,7 @@ Public Class MainWindowJobsTests
             GetType(MainForm).GetField("ReceiveForm", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(receiver, rx)
             rx.StartReception()
             Dim tx As New TransmitFileForm(sender) With {.FileName = source, .FileTitle = "RX0ONE"}
-            GetType(MainForm).GetField("ClipboardHelper", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(sender, tx)
+            GetType(MainForm).GetField("TransmitFileDialog", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(sender, tx)
             tx.BeginTransfer()
             Dim received As String = Path.Combine(folder, Path.GetFileName(source))
             Dim toReceiver As String = "", toSender As String = "", seen As Integer = 0
