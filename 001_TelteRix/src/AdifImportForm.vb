@@ -247,7 +247,7 @@ Public NotInheritable Class AdifImportForm
 
 								' ";" separates fields in the temp file, so it cannot appear
 								' inside a value.
-								dFreqValues(kwIndex, 1) = Value.Replace(CType(";", Char), CType(",", Char))
+								dFreqValues(kwIndex, 1) = Value.Replace(";"c, ","c)
 								If token.ToUpper() = "FREQ" Then
 									' Band is derived only if BAND has not been seen yet in this
 									' record. A BAND field later in the record overwrites it.

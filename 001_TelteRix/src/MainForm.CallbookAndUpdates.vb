@@ -22,16 +22,16 @@ Partial Public Class MainForm
             If Qrz.GetCountry().ToLower = "usa" Or Qrz.GetCountry().ToLower = "canada" Then
                 ' USA and Canada
                 If Qrz.GetAddress2() <> "" Then
-                    tmpCountry = Qrz.GetAddress2().Split(CChar(","))
+                    tmpCountry = Qrz.GetAddress2().Split(","c)
                     If tmpCountry.Length > 1 Then
-                        DepthInput.Text = tmpCountry(0) & ", " & tmpCountry(1).Split(CChar(" "))(1)
+                        DepthInput.Text = tmpCountry(0) & ", " & tmpCountry(1).Split(" "c)(1)
                     Else
                         DepthInput.Text = tmpCountry(0)
                     End If
                 ElseIf Qrz.GetAddress1() <> "" Then
-                    tmpCountry = Qrz.GetAddress1().Split(CChar(","))
+                    tmpCountry = Qrz.GetAddress1().Split(","c)
                     If tmpCountry.Length > 1 Then
-                        DepthInput.Text = tmpCountry(0) & ", " & tmpCountry(1).Split(CChar(" "))(1)
+                        DepthInput.Text = tmpCountry(0) & ", " & tmpCountry(1).Split(" "c)(1)
                     Else
                         DepthInput.Text = tmpCountry(0)
                     End If
@@ -381,7 +381,7 @@ Partial Public Class MainForm
 
         If (strCallsign.Length = 2 And regexList.IsMatch(strCallsign)) Or (strCallsign.Length = 3 And regexCall.IsMatch(strCallsign)) Then
             If strCallsign.IndexOf("/") > 0 Then
-                Dim tmpCall() As String = strCallsign.Split(CChar("/"))
+                Dim tmpCall() As String = strCallsign.Split("/"c)
                 strCallsign = tmpCall(0)
             End If
             arrCallDetails = PrefixFinder.FindPrefix(strCallsign)
@@ -631,7 +631,7 @@ Partial Public Class MainForm
         Dim arrFundInfo() As String = CalculateGridDistance(dlgCurrentStation.GetGrid(), remoteGrid)
         Dim num As String = ""
 
-        Dim lbl() As String = HintLabel.Text.Split(CChar("-"))
+        Dim lbl() As String = HintLabel.Text.Split("-"c)
         If lbl.Length = 4 Then
             num = lbl(0) & "-" & lbl(1) & "- "
         End If

@@ -97,8 +97,8 @@ Public NotInheritable Class PrefixImportForm
                         Dim pfx As String = ""
                         ' Get the proper Prefix without ITZ / nwm.....ect
 
-                        Dim InAcsii() As Char = {CType("[", Char), CType("(", Char), _
-                            CType("<", Char), CType("{", Char), CType("~", Char)}
+                        Dim InAcsii() As Char = {"["c, "("c, _
+                            "<"c, "{"c, "~"c}
 
                         ' The prefix is the text before the first bracket. For example, "AB(5)[8]"
                         ' gives "AB", ituz "5" and nwm "8".

@@ -101,7 +101,7 @@ Partial Public NotInheritable Class SerialPortController
     ''' </summary>
     Private PendingByte As Integer = -1
     Private ExtraByte As Integer = -1
-    Private KeyLine As Integer = 1
+    Private KeyLine As Integer = LineKind.Rts
     Private OutputBit As Integer = 1
     Private LastOutputBit As Integer = -1
     Private LastKeyingState As Integer = -1

@@ -30,8 +30,7 @@ Public NotInheritable Class TransmitFileForm
     End Sub
 
     Private Sub file_tx_state_changed(ByVal xState As Integer)
-        Dim xCase As Integer = xState
-        Select Case xCase
+        Select Case xState
             Case 20
                 Me.lblTransmitStatus.Text = "initializing file transfer..."
             Case 21
