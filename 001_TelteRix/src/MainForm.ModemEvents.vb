@@ -125,7 +125,7 @@ Partial Public NotInheritable Class MainForm
         ' went through; otherwise only the carrier moves.
         If AdvancedLabelTwo.Text.IndexOf("RTTY") = -1 Then
             If TrySetCarrier(rigSettings.GetRttyFilter) Then
-                CatControl.SendControl("RTTY")
+                CatControl.SetMode("RTTY")
             End If
         Else
             TrySetCarrier(rigSettings.GetRttyFilter)
@@ -184,14 +184,14 @@ Partial Public NotInheritable Class MainForm
             ' frequency and center above are kept anyway, so the next call still restores them.
             If Not target <= 0 Then
 
-                CatControl.SendCommand(target.ToString)
+                CatControl.SetFrequency(target.ToString)
 
                 ActiveRadio.set_wRxCarrier(0, Short.Parse(carrier))
             End If
         Else
             ' Restore branch: sends the saved dial frequency and puts the carrier back on the
             ' saved center.
-            CatControl.SendCommand(RowHeight.ToString)
+            CatControl.SetFrequency(RowHeight.ToString)
             ActiveRadio.set_wRxCarrier(0, CShort(ColumnWidth))
             RowHeight = 0
             ColumnWidth = 0
@@ -234,7 +234,7 @@ Partial Public NotInheritable Class MainForm
 
         If target > 0 Then
 
-            CatControl.SendCommand(target.ToString)
+            CatControl.SetFrequency(target.ToString)
 
             ActiveRadio.set_wRxCarrier(0, Short.Parse(carrier))
 
@@ -258,7 +258,7 @@ Partial Public NotInheritable Class MainForm
         If CType(FrequencyTimer.Tag, String) = "f" Then
             FrequencyTimer.Tag = "m"
 
-            If CatControl.ReadResponse(frequencyText) Then
+            If CatControl.GetFrequency(frequencyText) Then
                 Dim frequency As Integer = 0
 
                 ' Leading zeros are dropped before parsing. A value that fails to parse leaves
@@ -328,14 +328,14 @@ Partial Public NotInheritable Class MainForm
                 FrequencyLabel.Text = formatted
 
             End If
-            CatControl.ReadLevel(levelText)
+            CatControl.GetBand(levelText)
 
             AdvancedLabelThree.Text = levelText
             If BandComboBox.Items.Contains(levelText) Then BandComboBox.SelectedItem = levelText
         Else
             FrequencyTimer.Tag = "f"
 
-            CatControl.ReadSetting(modeText)
+            CatControl.GetMode(modeText)
             AdvancedLabelTwo.Text = modeText
         End If
     End Sub
@@ -470,11 +470,11 @@ Partial Public NotInheritable Class MainForm
                 If Not LoadWorker.IsBusy Then
                     IsCancelled = False
                     LoadWorker.RunWorkerAsync()
-                    CatControl.BeginPolling()
+                    CatControl.PttOn()
                 End If
             Else
                 FskPort.SetKeyed(False)
-                CatControl.EndPolling()
+                CatControl.PttOff()
 
             End If
         Else
@@ -482,7 +482,7 @@ Partial Public NotInheritable Class MainForm
                 If IsDirty Then
                     LptPort.SetOutputState(True)
                 End If
-                CatControl.BeginPolling()
+                CatControl.PttOn()
             Else
                 If IsDirty Then
                     LptPort.SetOutputState(False)
@@ -566,7 +566,7 @@ Partial Public NotInheritable Class MainForm
     End Sub
     Private Sub OnRttyTransmitDone(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
         IsRunning = True
-        CatControl.EndPolling()
+        CatControl.PttOff()
         StatusLabelTwo.BackColor = Color.LimeGreen
         StatusLabelTwo.Text = "RX"
         NewToolButton.Text = "Tune"
@@ -767,7 +767,7 @@ Partial Public NotInheritable Class MainForm
         ' states 2 and 4 are ignored.
         Select Case e.wState
             Case 0
-                CatControl.EndPolling()
+                CatControl.PttOff()
                 StatusLabelTwo.BackColor = Color.LimeGreen
                 StatusLabelTwo.Text = "RX"
                 OpenToolButton.Text = "TX"
@@ -1042,7 +1042,7 @@ Partial Public NotInheritable Class MainForm
                 IsCancelled = False
                 LoadWorker.RunWorkerAsync()
                 IsRunning = False
-                CatControl.BeginPolling()
+                CatControl.PttOn()
                 StatusLabelTwo.BackColor = Color.Red
                 StatusLabelTwo.Text = "TX"
                 NewToolButton.Text = "Stop"
@@ -1060,7 +1060,7 @@ Partial Public NotInheritable Class MainForm
 
                 FskPort.SetKeyed(False)
                 IsRunning = True
-                CatControl.EndPolling()
+                CatControl.PttOff()
                 StatusLabelTwo.BackColor = Color.LimeGreen
                 StatusLabelTwo.Text = "RX"
                 OutputBox.AppendText("¥")

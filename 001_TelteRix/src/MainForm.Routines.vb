@@ -355,7 +355,7 @@ Partial Public NotInheritable Class MainForm
             If (FskPort.IsOpen()) Then
                 FskPort.SetKeyed(False)
                 FskPort.Disconnect()
-                CatControl.EndPolling()
+                CatControl.PttOff()
             End If
             Dim objRXDialog As New ComportSettings
             ActiveRadio.bPTTLock = False
@@ -403,7 +403,7 @@ Partial Public NotInheritable Class MainForm
             CfgRadio.SetPollingInterval("600")
         End If
 
-        If CatControl.OpenRig() = False Then
+        If CatControl.LoadSettings() = False Then
             If CfgRadio.GetComPort() <> "None" Then
                 MessageBox.Show("The CAT com port is unavailable for radio control at this time.", _
              "Initializing Radio Control", _
@@ -412,13 +412,13 @@ Partial Public NotInheritable Class MainForm
                 FrequencyTimer.Enabled = False
             End If
         Else
-            If CatControl.QueryRigStatus() = False Then
+            If CatControl.OpenPort() = False Then
                 MessageBox.Show("Unable to start CAT! Perhaps the com port is used by a different application.", _
              "Initializing Radio Control", _
              MessageBoxButtons.OK, _
              MessageBoxIcon.Exclamation)
                 FrequencyTimer.Enabled = False
-                CatControl.ResetRig()
+                CatControl.ClosePort()
                 Exit Sub
             Else
                 ' This reads the interval after the adjustment above, so slow links poll no faster
@@ -507,7 +507,7 @@ Partial Public NotInheritable Class MainForm
         If (FskPort.IsOpen()) Then
             FskPort.SetKeyed(False)
             FskPort.Disconnect()
-            CatControl.EndPolling()
+            CatControl.PttOff()
         End If
         Dim objPortDialog As New FskPortSettings
         IsDragging = objPortDialog.GetPortName().ToLower() <> "none"

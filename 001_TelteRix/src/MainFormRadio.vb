@@ -23,7 +23,7 @@ Partial Public NotInheritable Class MainForm
         ' closed.
         If FskPort.IsKeyed() Then
             FskPort.SetKeyed(False)
-            CatControl.EndPolling()
+            CatControl.PttOff()
         End If
 
         ' This only requests cancellation and does not wait for the worker to stop.
@@ -151,7 +151,7 @@ Partial Public NotInheritable Class MainForm
 
         sett.SavePreferences()
 
-        CatControl.ResetRig()
+        CatControl.ClosePort()
 
         ' Transmit and PTT are released before each port is closed, so the rig is not left keyed
         ' on exit.
@@ -748,7 +748,7 @@ Partial Public NotInheritable Class MainForm
                         FskPort.SetKeyed(False)
                         IsRunning = True
                     End If
-                    CatControl.EndPolling()
+                    CatControl.PttOff()
                     StatusLabelTwo.BackColor = Color.LimeGreen
                     StatusLabelTwo.Text = "RX"
                     NewToolButton.Text = "Tune"
@@ -1046,7 +1046,7 @@ Partial Public NotInheritable Class MainForm
             If FskPort.IsKeyed() Then 'currently transmitting
                 FskPort.SetKeyed(False)
                 IsRunning = True
-                CatControl.EndPolling()
+                CatControl.PttOff()
             Else
                 ' RunWorkerAsync throws if the worker is still busy, so a second click during a
                 ' running transmission does nothing.
@@ -1054,7 +1054,7 @@ Partial Public NotInheritable Class MainForm
                     IsCancelled = False
                     LoadWorker.RunWorkerAsync()
                     IsRunning = False
-                    CatControl.BeginPolling()
+                    CatControl.PttOn()
                 End If
             End If
             If IsRunning Then 'currently receiving

@@ -2,19 +2,19 @@
 ''' Routes each rig request to one driver chosen by the configured radio type, which must equal one
 ''' of the literal strings below or start with "IC-". One instance of every driver lives for the
 ''' life of this object. A new model needs a branch in every method, and its driver must also be
-''' closed in OpenRig.
+''' closed in LoadSettings.
 ''' </summary>
 Public NotInheritable Class RigController2
 
     ''' <summary>
-    ''' True between a successful keying call in BeginPolling and EndPolling or OpenRig. While it is
+    ''' True between a successful keying call in PttOn and PttOff or LoadSettings. While it is
     ''' set, frequency and mode reads and writes return early, so no CAT traffic is sent during
     ''' transmit. Band reads are not blocked.
     ''' </summary>
     Private pttActive As Boolean
     ''' <summary>
-    ''' Only OpenRig calls ReloadSettings. Every other method works from the values loaded by the
-    ''' last OpenRig call.
+    ''' Only LoadSettings calls ReloadSettings. Every other method works from the values loaded by the
+    ''' last LoadSettings call.
     ''' </summary>
     Private settings As New RigSettings
     Private icomRig As New RigController3
@@ -41,9 +41,9 @@ Public NotInheritable Class RigController2
     ''' <summary>
     ''' Closes every driver, reloads the settings, then hands them to the driver for the selected
     ''' model. Returns that driver's result. Returns False when the port is "None" or no branch
-    ''' matches the type. The port is opened later, by QueryRigStatus.
+    ''' matches the type. The port is opened later, by OpenPort.
     ''' </summary>
-    Public Function OpenRig() As Boolean
+    Public Function LoadSettings() As Boolean
         ' Clears any keyed state left from before the reload. Otherwise reads and writes could
         ' stay blocked after the radio is reconfigured.
         pttActive = False
@@ -129,11 +129,11 @@ Public NotInheritable Class RigController2
     End Function
 
     ''' <summary>
-    ''' Opens the link on the driver chosen in OpenRig, so call OpenRig first to load that driver's
+    ''' Opens the link on the driver chosen in LoadSettings, so call LoadSettings first to load that driver's
     ''' settings. Returns the driver's result, or False for "None" or an unknown type. It does not
     ''' check pttActive.
     ''' </summary>
-    Public Function QueryRigStatus() As Boolean
+    Public Function OpenPort() As Boolean
         If settings.GetComPort() = "None" Then Return False
         If settings.GetRadioType() = "Icom" OrElse settings.GetRadioType.Substring(0, 3) = "IC-" Then
             Return icomRig.Open()
@@ -188,10 +188,10 @@ Public NotInheritable Class RigController2
     End Function
 
     ''' <summary>
-    ''' Closes only the selected driver's port, unlike OpenRig, which closes all of them. Returns
+    ''' Closes only the selected driver's port, unlike LoadSettings, which closes all of them. Returns
     ''' False for "None" or an unknown type.
     ''' </summary>
-    Public Function ResetRig() As Boolean
+    Public Function ClosePort() As Boolean
         If settings.GetComPort() = "None" Then Return False
         If settings.GetRadioType() = "Icom" OrElse settings.GetRadioType.Substring(0, 3) = "IC-" Then
             Return icomRig.Close()
@@ -248,7 +248,7 @@ Public NotInheritable Class RigController2
     ''' the port is "None" or the transmitter is keyed, the argument is left exactly as the caller
     ''' passed it.
     ''' </summary>
-    Public Function ReadResponse(ByRef frequency As String) As Boolean
+    Public Function GetFrequency(ByRef frequency As String) As Boolean
         ' Skipped while keyed, so that polling does not send CAT queries during transmit.
         If settings.GetComPort() = "None" OrElse pttActive Then Return False
         If settings.GetRadioType() = "Icom" OrElse settings.GetRadioType.Substring(0, 3) = "IC-" Then
@@ -305,7 +305,7 @@ Public NotInheritable Class RigController2
     ''' Sends a frequency to the selected driver. There is no return value, so the caller cannot
     ''' tell whether the send was skipped or failed.
     ''' </summary>
-    Public Sub SendCommand(frequency As String)
+    Public Sub SetFrequency(frequency As String)
         ' A frequency change sent while keyed would retune during transmit, so it is dropped
         ' silently instead of queued.
         If settings.GetComPort() = "None" OrElse pttActive Then Return
@@ -358,10 +358,10 @@ Public NotInheritable Class RigController2
     End Sub
 
     ''' <summary>
-    ''' Sends a mode to the selected driver. As with SendCommand, the request is dropped without
+    ''' Sends a mode to the selected driver. As with SetFrequency, the request is dropped without
     ''' notice when the port is "None" or the transmitter is keyed.
     ''' </summary>
-    Public Sub SendControl(mode As String)
+    Public Sub SetMode(mode As String)
         If settings.GetComPort() = "None" OrElse pttActive Then Return
         If settings.GetRadioType() = "Icom" OrElse settings.GetRadioType.Substring(0, 3) = "IC-" Then
             icomRig.SetMode(mode)
@@ -416,7 +416,7 @@ Public NotInheritable Class RigController2
     ''' Reads the current mode into the ByRef argument. On an early False return the argument is
     ''' unchanged.
     ''' </summary>
-    Public Function ReadSetting(ByRef mode As String) As Boolean
+    Public Function GetMode(ByRef mode As String) As Boolean
         If settings.GetComPort() = "None" OrElse pttActive Then Return False
         If settings.GetRadioType() = "Icom" OrElse settings.GetRadioType.Substring(0, 3) = "IC-" Then
             Return icomRig.ReadMode(mode)
@@ -471,7 +471,7 @@ Public NotInheritable Class RigController2
     ''' <summary>
     ''' Reads the band into the ByRef argument. Returns False for "None" or an unknown type.
     ''' </summary>
-    Public Function ReadLevel(ByRef band As String) As Boolean
+    Public Function GetBand(ByRef band As String) As Boolean
         ' Unlike the frequency and mode calls, this has no pttActive check, so band queries still
         ' reach the driver while transmitting.
         If settings.GetComPort() = "None" Then Return False
@@ -530,7 +530,7 @@ Public NotInheritable Class RigController2
     ''' settings. Returns the driver's result, or False when the port is "None", no PTT method is
     ''' enabled, or the model has no keying branch.
     ''' </summary>
-    Public Function BeginPolling() As Boolean
+    Public Function PttOn() As Boolean
         If settings.GetComPort() = "None" Then
             pttActive = False
             Return False
@@ -539,7 +539,7 @@ Public NotInheritable Class RigController2
         ' Or, not OrElse, so all three settings getters are always called.
         If settings.GetPttCat() Or settings.GetPttOnDtr() Or settings.GetPttOnRts() Then
             ' Set before the driver call, and it stays True whatever the driver returns. Reads and
-            ' writes therefore stay blocked until EndPolling or OpenRig runs, even if keying
+            ' writes therefore stay blocked until PttOff or LoadSettings runs, even if keying
             ' failed.
             pttActive = True
             If settings.GetRadioType() = "Elecraft K3" OrElse settings.GetRadioType() = "Elecraft K2" OrElse settings.GetRadioType() = "Elecraft KX3" Then
@@ -595,10 +595,10 @@ Public NotInheritable Class RigController2
     End Function
 
     ''' <summary>
-    ''' Unkeys the transmitter through the same PTT method and driver that BeginPolling used.
+    ''' Unkeys the transmitter through the same PTT method and driver that PttOn used.
     ''' Returns the driver's result. Returns False only when the port is "None".
     ''' </summary>
-    Public Function EndPolling() As Boolean
+    Public Function PttOff() As Boolean
         If settings.GetComPort() = "None" Then
             pttActive = False
             Return False
@@ -655,7 +655,7 @@ Public NotInheritable Class RigController2
 
         End If
         ' Reached when no PTT method is enabled or the type has no unkey branch. Nothing needs
-        ' releasing, so this reports success, whereas BeginPolling returns False in the same case.
+        ' releasing, so this reports success, whereas PttOn returns False in the same case.
         pttActive = False
         Return True
     End Function

@@ -55,7 +55,7 @@ Public NotInheritable Class RigLine
         s.SetPttCat(pttCat) : s.SetPttOnRts(pttRts) : s.SetPttOnDtr(False)
         s.SaveSettings()
         Control = New RigController2
-        Opened = Control.OpenRig() AndAlso Control.QueryRigStatus()
+        Opened = Control.LoadSettings() AndAlso Control.OpenPort()
     End Sub
 
     ''' <summary>
@@ -83,12 +83,12 @@ Public NotInheritable Class RigLine
     ''' </summary>
     Public Function Poll() As String
         Dim f As String = "", m As String = "", b As String = ""
-        Control.ReadResponse(f) : Control.ReadLevel(b) : Control.ReadSetting(m)
+        Control.GetFrequency(f) : Control.GetBand(b) : Control.GetMode(m)
         Return f & " " & m & " " & b
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If Control IsNot Nothing Then Control.ResetRig()
+        If Control IsNot Nothing Then Control.ClosePort()
         socat.Kill()
         socat.WaitForExit()
         rig.Dispose()
@@ -127,19 +127,19 @@ Public Class RigControlTests
         Using rig As New RigLine(type)
             Assert.True(rig.Opened)
             Dim value As String = ""
-            rig.Control.ReadResponse(value)
+            rig.Control.GetFrequency(value)
             Assert.EndsWith(request, rig.Heard(Not hex))
             rig.Say(If(reply = "747", Ft747Status, reply), hex)
             If modeReply <> "" Then
-                rig.Control.ReadSetting(value)
+                rig.Control.GetMode(value)
                 rig.Say(modeReply, hex)
             End If
             Assert.Equal(shown, rig.Poll())
             rig.Heard()
-            rig.Control.SendCommand("14070000")
-            rig.Control.SendControl("USB")
-            Assert.True(rig.Control.BeginPolling())
-            Assert.True(rig.Control.EndPolling())
+            rig.Control.SetFrequency("14070000")
+            rig.Control.SetMode("USB")
+            Assert.True(rig.Control.PttOn())
+            Assert.True(rig.Control.PttOff())
             Assert.Equal(sets, rig.Heard(Not hex))
         End Using
     End Sub
@@ -153,8 +153,8 @@ Public Class RigControlTests
         Environment.SetEnvironmentVariable("PTYSHIM_LOG", log)
         Using rig As New RigLine("TS-590", pttCat:=False, pttRts:=True)
             File.WriteAllText(log, "")
-            Assert.True(rig.Control.BeginPolling())
-            Assert.True(rig.Control.EndPolling())
+            Assert.True(rig.Control.PttOn())
+            Assert.True(rig.Control.PttOff())
             Assert.Equal("", rig.Heard(True))
             Assert.Equal({"RTS 1", "RTS 0"}, File.ReadAllLines(log).Select(Function(l) l.Substring(l.IndexOf(" "c) + 1)))
         End Using
@@ -299,10 +299,10 @@ Public Class RigControlTests
         s.SaveSettings()
         Dim control As New RigController2
         Dim frequency As String = "unread"
-        Assert.False(control.OpenRig())
-        Assert.False(control.QueryRigStatus())
-        Assert.False(control.ReadResponse(frequency))
-        Assert.False(control.BeginPolling())
+        Assert.False(control.LoadSettings())
+        Assert.False(control.OpenPort())
+        Assert.False(control.GetFrequency(frequency))
+        Assert.False(control.PttOn())
         Assert.Equal("unread", frequency)
     End Sub
 
@@ -312,7 +312,7 @@ Public Class RigControlTests
         Using rig As New RigLine("IC-7300")
             control = rig.Control
         End Using
-        Assert.False(control.QueryRigStatus())
+        Assert.False(control.OpenPort())
     End Sub
 
     ''' <summary>
