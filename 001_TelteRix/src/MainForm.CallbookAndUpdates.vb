@@ -253,7 +253,7 @@ Partial Public Class MainForm
     End Sub
 
     Public Function CheckForUpdates(ByVal sender As UpdateInfo) As Boolean
-        If ((sender.modVersionChanged = True) OrElse (sender.mstrFileURL.Length = 0) OrElse sender.modVersion Is Nothing) Then
+        If ((sender.modCheckFailed = True) OrElse (sender.mstrFileURL.Length = 0) OrElse sender.modVersion Is Nothing) Then
             MessageBox.Show(Me, "Error while looking for the latest version", _
                                   "Check for Updates", _
                                   MessageBoxButtons.OK, _
@@ -301,7 +301,7 @@ Partial Public Class MainForm
             DownloadProgress = Nothing
         End If
 
-        If (sender.modDownloadPassed = True) Then
+        If (sender.modDownloadFailed = True) Then
             MessageBox.Show(Me, "Error while downloading the installer", _
                             "Check for Updates", _
                             MessageBoxButtons.OK, _

@@ -4,7 +4,7 @@ Imports System.IO
 Imports System.Xml
 
 Friend NotInheritable Class UpdateChecker
-    Private Shared xml_path As String = "http://www.updates.example/downloads/LatestVersion.xml"
+    Private Shared versionFileUrl As String = "http://www.updates.example/downloads/LatestVersion.xml"
     Private ReadOnly parent As MainForm
     Private updateThread As Thread
     Private ReadOnly threadStopEvent As ManualResetEvent
@@ -20,12 +20,12 @@ Friend NotInheritable Class UpdateChecker
         End If
         updateThread = New Thread(New ThreadStart(Sub()
                                                       Dim rv As New UpdateInfo
-                                                      rv.modVersionChanged = True
+                                                      rv.modCheckFailed = True
                                                       rv.mstrFileURL = ""
                                                       rv.mstrWebURL = ""
                                                       ' read version  
                                                       Try
-                                                          Using reader As New XmlTextReader(xml_path)
+                                                          Using reader As New XmlTextReader(versionFileUrl)
                                                           reader.DtdProcessing = DtdProcessing.Ignore
                                                           reader.MoveToContent()
                                                           Dim elementName As String = ""
@@ -55,7 +55,7 @@ Friend NotInheritable Class UpdateChecker
                                                               End While
                                                           End If
                                                           reader.Close()
-                                                          rv.modVersionChanged = False  ' OK 
+                                                          rv.modCheckFailed = False  ' OK 
                                                           rv.modVersion = ver
                                                           rv.mstrWebURL = str_web_page
                                                           rv.mstrFileURL = file_setup
@@ -71,18 +71,18 @@ Friend NotInheritable Class UpdateChecker
                                                       End If
                                                       ' download fail    
                                                       Dim tmp As New DownloadState
-                                                      tmp.modDownloadPassed = True
+                                                      tmp.modDownloadFailed = True
                                                       ' read file size and so on 
                                                       Dim str_dl As String = ""
                                                       Try
-                                                          Dim reqFTP As WebRequest = WebRequest.Create(rv.mstrFileURL)
-                                                          Using resFTP As WebResponse = reqFTP.GetResponse()
+                                                          Dim request As WebRequest = WebRequest.Create(rv.mstrFileURL)
+                                                          Using response As WebResponse = request.GetResponse()
                                                           Dim fname As String = ""
                                                           Dim length As Integer = 0
-                                                          For i As Integer = 0 To resFTP.Headers.Count - 1
+                                                          For i As Integer = 0 To response.Headers.Count - 1
                                                               Try
-                                                                  Dim val As String = resFTP.Headers.[Get](i)
-                                                                  Select Case resFTP.Headers.GetKey(i).ToLower()
+                                                                  Dim val As String = response.Headers.[Get](i)
+                                                                  Select Case response.Headers.GetKey(i).ToLower()
                                                                       Case "content-length"
                                                                           length = Convert.ToInt32(val)
                                                                       Case "content-disposition"
@@ -117,7 +117,7 @@ Friend NotInheritable Class UpdateChecker
                                                               End If
                                                           End If
                                                           ' download file 
-                                                          Using resStream As Stream = resFTP.GetResponseStream()
+                                                          Using resStream As Stream = response.GetResponseStream()
                                                           Dim total As Integer = 0
                                                           Dim buf As [Byte]() = New [Byte](8191) {}
                                                           Using fs As New FileStream(str_dl, FileMode.CreateNew)
@@ -145,7 +145,7 @@ Friend NotInheritable Class UpdateChecker
                                                           End Using
                                                           resStream.Close()
                                                           End Using
-                                                          tmp.modDownloadPassed = False
+                                                          tmp.modDownloadFailed = False
                                                           tmp.modDownloadLocalFilePath = str_dl
                                                           End Using
                                                       Catch

@@ -6,7 +6,7 @@ Public NotInheritable Class UpdateInfo
     ''' <summary>
     ''' True until the version file has been read; the check's error flag.
     ''' </summary>
-    Public modVersionChanged As Boolean
+    Public modCheckFailed As Boolean
     ''' <summary>
     ''' The installer's address; empty when the file names none.
     ''' </summary>
@@ -22,7 +22,7 @@ Public NotInheritable Class DownloadState
     ''' <summary>
     ''' True until the whole file has been saved; the download's error flag.
     ''' </summary>
-    Public modDownloadPassed As Boolean
+    Public modDownloadFailed As Boolean
     Public modDownloadLocalFilePath As String = ""
 End Class
 
