@@ -10,16 +10,15 @@ Public NotInheritable Class RadioController4
     Private iCom As RigSettings = New RigSettings()
 
     ''' <summary>
-    ''' After LoadConfig, iComThreadPort holds the baud rate, iComThreadBaud the data bits and
-    ''' iComThreadDatabits the stop-bits name. OpenPort reads them in that same order.
+    ''' The port settings LoadConfig reads and OpenPort applies.
     ''' </summary>
-    Private iComThreadName As String = ""
-    Private iComThreadPort As String = ""
-    Private iComThreadBaud As String = ""
-    Private iComThreadDatabits As String = ""
-    Private iComThreadParity As String = ""
-    Private iComThreadDtr As Boolean = True
-    Private iComThreadRts As Boolean = True
+    Private portName As String = ""
+    Private portBaudRate As String = ""
+    Private portDataBits As String = ""
+    Private portStopBits As String = ""
+    Private portParity As String = ""
+    Private portDtr As Boolean = True
+    Private portRts As Boolean = True
 
     ''' <summary>
     ''' ReadOffset is the next slot to decode and WriteOffset the slot being filled. ReadFullCount
@@ -67,34 +66,34 @@ Public NotInheritable Class RadioController4
         ' unchanged.
         If iCom.GetComPort() <> "None" Then
             'There is a valid COM port, now get the rest of the values
-            iComThreadName = iCom.GetComPort()
-            iComThreadPort = iCom.GetBaudRate()
-            iComThreadBaud = iCom.GetDataBits()
-            iComThreadDatabits = iCom.GetStopBits()
+            portName = iCom.GetComPort()
+            portBaudRate = iCom.GetBaudRate()
+            portDataBits = iCom.GetDataBits()
+            portStopBits = iCom.GetStopBits()
             ' Only "1" and "2" are mapped to enum names. Any other value keeps the raw text, which
             ' OpenPort matches case-insensitively.
             Select Case iCom.GetStopBits()
                 Case "1"
-                    iComThreadDatabits = StopBits.One.ToString
+                    portStopBits = StopBits.One.ToString
                 Case "2"
-                    iComThreadDatabits = StopBits.Two.ToString
+                    portStopBits = StopBits.Two.ToString
             End Select
             ' An unlisted parity keeps the value from the previous load, which is empty before the
             ' first. OpenPort then leaves the port's parity as it was.
             Select Case iCom.GetParity()
                 Case "None"
-                    iComThreadParity = Parity.None.ToString
+                    portParity = Parity.None.ToString
                 Case "Even"
-                    iComThreadParity = Parity.Even.ToString
+                    portParity = Parity.Even.ToString
                 Case "Mark"
-                    iComThreadParity = Parity.Mark.ToString
+                    portParity = Parity.Mark.ToString
                 Case "Odd"
-                    iComThreadParity = Parity.Odd.ToString
+                    portParity = Parity.Odd.ToString
                 Case "Space"
-                    iComThreadParity = Parity.Space.ToString
+                    portParity = Parity.Space.ToString
             End Select
-            iComThreadDtr = iCom.GetDtrHigh()
-            iComThreadRts = iCom.GetRtsHigh()
+            portDtr = iCom.GetDtrHigh()
+            portRts = iCom.GetRtsHigh()
             Return True
         Else
             Return False
@@ -109,35 +108,35 @@ Public NotInheritable Class RadioController4
             If mySerialPort.IsOpen Then
                 mySerialPort.Close()
             End If
-            mySerialPort.PortName = iComThreadName
+            mySerialPort.PortName = portName
             ' Integer.Parse throws on non-numeric settings. The Catch turns that, and any failure
             ' to open, into False.
-            mySerialPort.BaudRate = Integer.Parse(iComThreadPort)
-            mySerialPort.DataBits = Integer.Parse(iComThreadBaud)
-            If iComThreadDatabits.ToLower = "none" Then
+            mySerialPort.BaudRate = Integer.Parse(portBaudRate)
+            mySerialPort.DataBits = Integer.Parse(portDataBits)
+            If portStopBits.ToLower = "none" Then
                 mySerialPort.StopBits = StopBits.None
-            ElseIf iComThreadDatabits.ToLower = "one" Then
+            ElseIf portStopBits.ToLower = "one" Then
                 mySerialPort.StopBits = StopBits.One
-            ElseIf iComThreadDatabits.ToLower = "onepointfive" Then
+            ElseIf portStopBits.ToLower = "onepointfive" Then
                 mySerialPort.StopBits = StopBits.OnePointFive
-            ElseIf iComThreadDatabits.ToLower = "two" Then
+            ElseIf portStopBits.ToLower = "two" Then
                 mySerialPort.StopBits = StopBits.Two
             End If
 
-            If iComThreadParity.ToLower = "none" Then
+            If portParity.ToLower = "none" Then
                 mySerialPort.Parity = Parity.None
-            ElseIf iComThreadParity.ToLower = "even" Then
+            ElseIf portParity.ToLower = "even" Then
                 mySerialPort.Parity = Parity.Even
-            ElseIf iComThreadParity.ToLower = "odd" Then
+            ElseIf portParity.ToLower = "odd" Then
                 mySerialPort.Parity = Parity.Odd
-            ElseIf iComThreadParity.ToLower = "mark" Then
+            ElseIf portParity.ToLower = "mark" Then
                 mySerialPort.Parity = Parity.Mark
-            ElseIf iComThreadParity.ToLower = "space" Then
+            ElseIf portParity.ToLower = "space" Then
                 mySerialPort.Parity = Parity.Space
             End If
 
-            mySerialPort.DtrEnable = iComThreadDtr
-            mySerialPort.RtsEnable = iComThreadRts
+            mySerialPort.DtrEnable = portDtr
+            mySerialPort.RtsEnable = portRts
 
             mySerialPort.Open()
 
