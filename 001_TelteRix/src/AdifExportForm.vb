@@ -4,7 +4,7 @@ Imports System.IO
 ''' Meant to be shown as a single instance obtained through GetInstance.
 ''' </summary>
 Public NotInheritable Class AdifExportForm
-    Private Shared boxadi As AdifExportForm = Nothing
+    Private Shared CurrentInstance As AdifExportForm = Nothing
 
 
     ' Maintain single reference
@@ -12,24 +12,24 @@ Public NotInheritable Class AdifExportForm
         InitializeComponent()
         ' A form made with New becomes the shared instance only if none exists. The handler that
         ' clears it on close is attached only in GetInstance.
-        If (boxadi Is Nothing) Then
-            boxadi = Me
+        If (CurrentInstance Is Nothing) Then
+            CurrentInstance = Me
         End If
 
     End Sub
 
     Public Shared Function GetInstance() As AdifExportForm
-        If (boxadi Is Nothing) Then
+        If (CurrentInstance Is Nothing) Then
             'instantiate 
-            boxadi = New AdifExportForm()
-            AddHandler boxadi.FormClosed, AddressOf frmADIFHexExportClosed
+            CurrentInstance = New AdifExportForm()
+            AddHandler CurrentInstance.FormClosed, AddressOf frmADIFHexExportClosed
         End If
         ' always return the instance.
-        GetInstance = boxadi
+        GetInstance = CurrentInstance
     End Function
     Private Shared Sub frmADIFHexExportClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
         ' Resets the instance to nothing when the export box is closed.
-        boxadi = Nothing
+        CurrentInstance = Nothing
     End Sub
     Private Sub AdifExportForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
 

@@ -13,15 +13,15 @@ Public NotInheritable Class AdifImportForm
     '   SINGLETON
     '
     '---------------------------------------------------------------------------
-    Private Shared LuckyInstance As AdifImportForm
+    Private Shared CurrentInstance As AdifImportForm
 
     Public Sub New()
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        If (LuckyInstance Is Nothing) Then
-            LuckyInstance = Me
+        If (CurrentInstance Is Nothing) Then
+            CurrentInstance = Me
         End If
     End Sub
 
@@ -30,15 +30,15 @@ Public NotInheritable Class AdifImportForm
     ''' still kept as the instance if none exists yet.
     ''' </summary>
     Public Shared Function GetInstance() As AdifImportForm
-        If (LuckyInstance Is Nothing) Then
-            LuckyInstance = New AdifImportForm
-            AddHandler LuckyInstance.FormClosed, AddressOf AdifImportForm_FormClosed
+        If (CurrentInstance Is Nothing) Then
+            CurrentInstance = New AdifImportForm
+            AddHandler CurrentInstance.FormClosed, AddressOf AdifImportForm_FormClosed
         End If
-        Return LuckyInstance
+        Return CurrentInstance
     End Function
 
     Private Shared Sub AdifImportForm_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
-        LuckyInstance = Nothing
+        CurrentInstance = Nothing
     End Sub
 
     Private Sub AdifImportForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -230,11 +230,11 @@ Public NotInheritable Class AudioMixerConfig
     Private Sub LoadRECWaveInMixStringList()
         Dim i As Integer
         i = 0
-        Dim xx As New WaveLib.AudioMixer.MixerDetail
-        xx.DeviceId = -1
-        xx.MixerName = "Default"
-        xx.SupportWaveIn = True
-        sWaveInString(i) = xx.MixerName
+        Dim defaultRecorder As New WaveLib.AudioMixer.MixerDetail
+        defaultRecorder.DeviceId = -1
+        defaultRecorder.MixerName = "Default"
+        defaultRecorder.SupportWaveIn = True
+        sWaveInString(i) = defaultRecorder.MixerName
         i = i + 1
 
         For ix As Integer = 0 To mixers.Recording.Devices.Count - 1
@@ -247,13 +247,13 @@ Public NotInheritable Class AudioMixerConfig
     End Sub
 
     Private Sub LoadPlayWaveOutMixStringList()
-        Dim xxxx As New WaveLib.AudioMixer.MixerDetail
+        Dim defaultPlayer As New WaveLib.AudioMixer.MixerDetail
         Dim i As Integer
         i = 0
-        xxxx.DeviceId = -1
-        xxxx.MixerName = "Default"
-        xxxx.SupportWaveOut = True
-        sWaveOutString(i) = xxxx.MixerName
+        defaultPlayer.DeviceId = -1
+        defaultPlayer.MixerName = "Default"
+        defaultPlayer.SupportWaveOut = True
+        sWaveOutString(i) = defaultPlayer.MixerName
         i = i + 1
 
         For ix As Integer = 0 To mixers.Playback.Devices.Count - 1

@@ -2,7 +2,7 @@ Public Class DownloadProgressForm
 
 #Region "Private Member Variables"
 
-    Private ctlTNC As MainForm
+    Private mainWindow As MainForm
 
 #End Region
 
@@ -11,7 +11,7 @@ Public Class DownloadProgressForm
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        ctlTNC = p
+        mainWindow = p
     End Sub
 
     Public Sub SetProgress(ByVal percent As Int32)
@@ -20,15 +20,15 @@ Public Class DownloadProgressForm
 
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        ctlTNC.CancelDownload()
+        mainWindow.CancelDownload()
 
         Me.Close()
     End Sub
 
     Private Sub frmDownloadUpdate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Center the form over the main window
-        Dim ownerLocation As Point = ctlTNC.Location
-        Me.Location = New Point(ownerLocation.X + ctlTNC.Size.Width \ 2 - Me.Size.Width \ 2, _
-                                ctlTNC.Location.Y + ctlTNC.Size.Height \ 2 - Me.Size.Height \ 2)
+        Dim ownerLocation As Point = mainWindow.Location
+        Me.Location = New Point(ownerLocation.X + mainWindow.Size.Width \ 2 - Me.Size.Width \ 2, _
+                                mainWindow.Location.Y + mainWindow.Size.Height \ 2 - Me.Size.Height \ 2)
     End Sub
 End Class

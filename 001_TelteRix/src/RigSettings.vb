@@ -22,7 +22,7 @@ Public NotInheritable Class RigSettings
     ''' <summary>
     ''' Held as text, like the other numeric settings here.
     ''' </summary>
-    Private intPollingInterval As String = "500"
+    Private strPollingInterval As String = "500"
     ''' <summary>
     ''' These defaults last only until the file is read. The default file writes "Icom", so after
     ''' loading the file's spelling wins.
@@ -55,7 +55,7 @@ Public NotInheritable Class RigSettings
             blnSetDTRHigh = Convert.ToBoolean(drRigControlsettings.Item("setdtrhigh"))
             blnSetRTSHigh = Convert.ToBoolean(drRigControlsettings.Item("setrtshigh"))
             blnSetRTSHand = Convert.ToBoolean(drRigControlsettings.Item("setrtshand"))
-            intPollingInterval = drRigControlsettings.Item("pollinginterval").ToString
+            strPollingInterval = drRigControlsettings.Item("pollinginterval").ToString
             strRadioType = drRigControlsettings.Item("radiotype").ToString
             strIcomAddress = drRigControlsettings.Item("icomaddress").ToString
             strUltraNarrow = drRigControlsettings.Item("ultranarrow").ToString
@@ -122,7 +122,7 @@ Public NotInheritable Class RigSettings
             blnSetDTRHigh = Convert.ToBoolean(drRigControlsettings.Item("setdtrhigh"))
             blnSetRTSHigh = Convert.ToBoolean(drRigControlsettings.Item("setrtshigh"))
             blnSetRTSHand = Convert.ToBoolean(drRigControlsettings.Item("setrtshand"))
-            intPollingInterval = drRigControlsettings.Item("pollinginterval").ToString
+            strPollingInterval = drRigControlsettings.Item("pollinginterval").ToString
             strRadioType = drRigControlsettings.Item("radiotype").ToString
             strIcomAddress = drRigControlsettings.Item("icomaddress").ToString
             strUltraNarrow = drRigControlsettings.Item("ultranarrow").ToString
@@ -195,10 +195,10 @@ Public NotInheritable Class RigSettings
         blnSetRTSHand = mysetrtshand
     End Sub
     Public Function GetPollingInterval() As String
-        Return intPollingInterval
+        Return strPollingInterval
     End Function
     Public Sub SetPollingInterval(ByVal mypollinginterval As String)
-        intPollingInterval = mypollinginterval
+        strPollingInterval = mypollinginterval
     End Sub
     Public Function GetRadioType() As String
         Return strRadioType
@@ -267,7 +267,7 @@ Public NotInheritable Class RigSettings
         dSrigControlsettings.Tables(0).Rows(0).Item("setdtrhigh") = blnSetDTRHigh.ToString
         dSrigControlsettings.Tables(0).Rows(0).Item("setrtshigh") = blnSetRTSHigh.ToString
         dSrigControlsettings.Tables(0).Rows(0).Item("setrtshand") = blnSetRTSHand.ToString
-        dSrigControlsettings.Tables(0).Rows(0).Item("pollinginterval") = intPollingInterval.ToString
+        dSrigControlsettings.Tables(0).Rows(0).Item("pollinginterval") = strPollingInterval.ToString
         dSrigControlsettings.Tables(0).Rows(0).Item("radiotype") = strRadioType
         dSrigControlsettings.Tables(0).Rows(0).Item("icomaddress") = strIcomAddress
         dSrigControlsettings.Tables(0).Rows(0).Item("ultranarrow") = strUltraNarrow
@@ -297,7 +297,7 @@ Public NotInheritable Class RigSettings
         blnSetDTRHigh = Convert.ToBoolean(drRigControlsettings.Item("setdtrhigh"))
         blnSetRTSHigh = Convert.ToBoolean(drRigControlsettings.Item("setrtshigh"))
         blnSetRTSHand = Convert.ToBoolean(drRigControlsettings.Item("setrtshand"))
-        intPollingInterval = drRigControlsettings.Item("pollinginterval").ToString
+        strPollingInterval = drRigControlsettings.Item("pollinginterval").ToString
         strRadioType = drRigControlsettings.Item("radiotype").ToString
         strIcomAddress = drRigControlsettings.Item("icomaddress").ToString
         strUltraNarrow = drRigControlsettings.Item("ultranarrow").ToString

@@ -197,7 +197,7 @@ Public Class MainFormTests
     Sub EachSettingsOpenerOpensItsForm()
         Dim main As MainForm = OpenMain()
         ' Another test may leave the import window's shared instance closed.
-        GetType(AdifImportForm).GetField("LuckyInstance", Members).SetValue(Nothing, Nothing)
+        GetType(AdifImportForm).GetField("CurrentInstance", Members).SetValue(Nothing, Nothing)
         For Each opener As String() In {New String() {"EffectMenuItem", "RigControlForm"}, New String() {"TransformMenuItem", "SerialPortSetupForm"},
                                         New String() {"BrushMenuItem", "FskPortSettingsForm"}, New String() {"SizeMenuItem", "SampleFrequencyForm"},
                                         New String() {"ColorMenuItem", "AudioSetupForm"}, New String() {"ImportMenuItem", "AdifImportForm"},

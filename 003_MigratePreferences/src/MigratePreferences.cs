@@ -23,17 +23,17 @@ namespace MigratePreferences
             string CommonFilePath = splitPath[0];
             string CurrentUserPath = splitPath[1];
 
-            DirectoryInfo dir1 = new DirectoryInfo(CommonFilePath);
+            DirectoryInfo profilesRoot = new DirectoryInfo(CommonFilePath);
 
             // Process all the user profile directories
             string preferences_XMLPath;
             // Every folder under the profiles root is treated as a user profile, including ones
             // with no preferences folder.
-            foreach (DirectoryInfo dir2 in dir1.GetDirectories())
+            foreach (DirectoryInfo profile in profilesRoot.GetDirectories())
             {
                 // Rebuilds the same relative path inside each profile, so the current user's
                 // layout is assumed for every user.
-                preferences_XMLPath = CommonFilePath + dir2.Name + CurrentUserPath + "\\TelteRix";
+                preferences_XMLPath = CommonFilePath + profile.Name + CurrentUserPath + "\\TelteRix";
                 // Any failure for one profile, such as denied access or a missing or malformed XML
                 // file, is swallowed so the remaining profiles are still processed.
                 try
@@ -41,7 +41,7 @@ namespace MigratePreferences
 
                     // Matching is by substring, so any profile folder whose name contains the
                     // callsign takes this branch.
-                    if (dir2.Name.Contains(MyCallsign)) //This is the current user preferences
+                    if (profile.Name.Contains(MyCallsign)) //This is the current user preferences
                     {
                         // No backup is made here, so an existing Old\Preferences.xml from an
                         // earlier run is what gets carried over.
