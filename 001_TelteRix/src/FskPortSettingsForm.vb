@@ -31,8 +31,8 @@ Public Class FskPortSettingsForm
         SoftFskCheckBox.Checked = objFskConfig.GetSoftFsk()
         FskAvFeedbackCheckBox.Checked = objFskConfig.GetFskAvFeedback()
         TinyFskCheckBox.Checked = objFskConfig.GetTinyFsk()
-        ' A file rebuilt with defaults leaves the polarity empty until the first save; "Low" is
-        ' shown then, as the default file writes.
+        ' A polarity that is not in the list shows "Low", the first item, as the default file
+        ' writes.
         TinyFskPolarityComboBox.SelectedItem = objFskConfig.GetTinyFskPolarity()
         If TinyFskPolarityComboBox.SelectedIndex = -1 Then
             TinyFskPolarityComboBox.SelectedIndex = 0
