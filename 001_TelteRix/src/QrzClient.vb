@@ -113,7 +113,7 @@ Friend Class QrzClient
 
         ' Use the URL for the Session Request and Validate the URL
         webReq = Net.WebRequest.Create(strUrl &
-           strVersion & "/?username=" & strLoginCallsign & ";password=" & strPassword)
+           strVersion & "/?username=" & strLoginCallsign & ";password=" & Uri.EscapeDataString(strPassword))
         ' Read the Response
         Try
             ' A failed request returns False without touching strErrorString or strSessionKey, so
@@ -201,9 +201,9 @@ Friend Class QrzClient
             Dim nsmgr As New Xml.XmlNamespaceManager(objData.NameTable)
             nsmgr.AddNamespace("ns", strnamespace)
             Dim nodes As System.Xml.XmlNode = objData.DocumentElement.SelectSingleNode("/ns:QRZDatabase/ns:Session", nsmgr)
-            ' Every reply carries the key for the next request. If the Key element is missing,
-            ' this throws to the outer Catch.
-            strSessionKey = nodes.SelectSingleNode("/ns:QRZDatabase/ns:Session/ns:Key", nsmgr).InnerText
+            ' Every reply carries the key for the next request. A reply without one (an expired
+            ' session) leaves Nothing, which the login below replaces.
+            strSessionKey = nodes.SelectSingleNode("/ns:QRZDatabase/ns:Session/ns:Key", nsmgr)?.InnerText
 
             ' If the session key is Null, Let's login and try to get a valid session key
             If strSessionKey Is Nothing Then

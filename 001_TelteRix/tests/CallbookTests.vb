@@ -16,13 +16,17 @@ Public Class CallbookTests
         ReplyWebRequest.Serve(Base, Reply("<Key>k1</Key><SubExp>Thu Jan 1 2027</SubExp>"), Reply("<Key>k2</Key>", W1aw))
         Dim client As New QrzClient()
         client.SetUsername("pa3xyz")
-        client.SetPassword("pw")
+        client.SetPassword("p&w+1")
         Assert.True(client.Login())
         Assert.True(client.Lookup("W1AW"))
-        Assert.Equal({Base & "xml/1.31/?username=pa3xyz;password=pw", Base & "xml/1.31/?s=k1;callsign=W1AW"}, ReplyWebRequest.Asked)
+        Assert.Equal({Base & "xml/1.31/?username=pa3xyz;password=p%26w%2B1", Base & "xml/1.31/?s=k1;callsign=W1AW"}, ReplyWebRequest.Asked)
         Assert.Equal({"Hiram", "225 Main St", "Newington, CT 06111", "USA", "Hartford", "FN31pr", "5", "8", "k2"},
                      {client.GetFirstName(), client.GetAddress1(), client.GetAddress2(), client.GetCountry(), client.GetCounty(), client.GetGrid(), client.GetCqZone(), client.GetItuZone(), client.GetSessionKey()})
         Assert.Equal("Connecticut", New NameLookup().ResolveName(client.GetState()))
+        ' A reply without a key (the session expired) logs in again and asks once more.
+        ReplyWebRequest.Serve(Base, Reply("<Error>Session Timeout</Error>"), Reply("<Key>k3</Key><SubExp>Thu Jan 1 2027</SubExp>"), Reply("<Key>k3</Key>", W1aw))
+        Assert.True(client.Lookup("W1AW"))
+        Assert.Equal({"Hiram", "k3"}, {client.GetFirstName(), client.GetSessionKey()})
     End Sub
 
     <Fact>
