@@ -43,7 +43,9 @@ Public NotInheritable Class RadioPort
     Public Function LoadSettings() As Boolean
         ' Drains frames left from the previous configuration so they cannot overwrite the reset
         ' frequency and mode below.
-        ProcessFrames()
+        SyncLock portLock
+            ProcessFrames()
+        End SyncLock
         currentFrequency = "0000000000"
         currentMode = "None"
 
@@ -137,18 +139,18 @@ Public NotInheritable Class RadioPort
     Public Function ReadFrequency(ByRef frequency As String) As Boolean
         SyncLock portLock
             RequestFrequency()
+            ' This does not wait for the reply; it only consumes frames already in the ring, so the
+            ' value may come from an earlier reply. True is returned even when no frame was parsed.
+            ProcessFrames()
         End SyncLock
-        ' This does not wait for the reply; it only consumes frames already in the ring, so the
-        ' value may come from an earlier reply. True is returned even when no frame was parsed.
-        ProcessFrames()
         frequency = currentFrequency
         Return True
     End Function
     Public Function ReadMode(ByRef mode As String) As Boolean
         SyncLock portLock
             RequestMode()
+            ProcessFrames()
         End SyncLock
-        ProcessFrames()
         mode = currentMode
         Return True
     End Function
