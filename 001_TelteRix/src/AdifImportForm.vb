@@ -79,7 +79,7 @@ Public NotInheritable Class AdifImportForm
 
 		If (dFrequency <> "") And (dFrequency.Length < 11) Then
 			Try
-				inFrequency = Decimal.ToInt32(Decimal.Parse(dFrequency) * New Decimal(1000000))
+				inFrequency = Decimal.ToInt32(Decimal.Parse(dFrequency, Globalization.CultureInfo.InvariantCulture) * New Decimal(1000000))
 			Catch
 				inFrequency = 0
 			End Try
@@ -143,7 +143,7 @@ Public NotInheritable Class AdifImportForm
 		_openFileDialog.Filter = "ADIF Files|*.adi"
 		_openFileDialog.InitialDirectory = ".\"
 		_openFileDialog.FileName = "*.adi"
-		_openFileDialog.CheckFileExists = False
+		_openFileDialog.CheckFileExists = True
 
 		If _openFileDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then
 			_completeLabel.Text = "Nothing imported!"

@@ -16,22 +16,10 @@ Public NotInheritable Class PrefixImportForm
         openFileDialog1.Filter = "DAT Files|*.dat"
         openFileDialog1.InitialDirectory = ".\"
         openFileDialog1.FileName = "*.dat"
-        openFileDialog1.CheckFileExists = False
+        openFileDialog1.CheckFileExists = True
 
         If openFileDialog1.ShowDialog() = DialogResult.OK Then
-            _closeButton.Enabled = False
-            Me.UseWaitCursor = True
-
             Dim connString As String
-            connString = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Program.DataDirectory & "\logbook.mdb;Jet OLEDB:Global Partial Bulk Ops=1"
-
-            Dim conn As New Mono.Data.Sqlite.SqliteConnection(connString)
-            ' The table is emptied before the file is read, so a later failure leaves it empty.
-            Dim iCommand As String = "DELETE FROM Prefixes"
-            Dim dbdelcommand As New Mono.Data.Sqlite.SqliteCommand(iCommand, conn)
-            conn.Open()
-            dbdelcommand.ExecuteNonQuery()
-            conn.Close()
 
 
             Dim tempfile As New System.IO.StreamWriter(Program.DataDirectory & "\tempprefixfile.txt")
@@ -161,6 +149,19 @@ Public NotInheritable Class PrefixImportForm
 
             sr.Close()
             tempfile.Close()
+            _closeButton.Enabled = False
+            Me.UseWaitCursor = True
+
+            connString = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Program.DataDirectory & "\logbook.mdb;Jet OLEDB:Global Partial Bulk Ops=1"
+
+            Dim conn As New Mono.Data.Sqlite.SqliteConnection(connString)
+            ' The table is emptied only once the whole file has been read, so a file that fails to
+            ' read leaves it as it was.
+            Dim iCommand As String = "DELETE FROM Prefixes"
+            Dim dbdelcommand As New Mono.Data.Sqlite.SqliteCommand(iCommand, conn)
+            conn.Open()
+            dbdelcommand.ExecuteNonQuery()
+            conn.Close()
 
 
             'Import entire TEMP Text datafile into the PREFIX Data table.

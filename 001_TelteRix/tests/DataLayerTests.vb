@@ -140,7 +140,14 @@ Public Class DataLayerTests
 
     <Fact>
     Public Sub AdifImportAddsTheRecordsOfTheFile()
-        Assert.Equal("2 log entries imported!", ImportAdif(TwoQsos))
+        ' Under a culture with a decimal comma, the FREQ 14.080 still gives 20m.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Equal("2 log entries imported!", ImportAdif(TwoQsos))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
         Dim rows As Data.DataRow() = LogRows()
         Assert.Equal("DL1ABC 20m RTTY|G4XYZ 20m PSK31", String.Join("|", rows.Select(Function(r) r("CALL") & " " & r("BAND") & " " & r("MODE"))))
         ' An empty field is stored as NULL.
@@ -158,6 +165,20 @@ Public Class DataLayerTests
     Public Sub AdifImportOfAFileWithoutRecordsReportsIt()
         Assert.Equal("Empty ADIF file, nothing to import!", ImportAdif("header only <EOH>" & vbCrLf))
         Assert.Empty(LogRows())
+        ' A file name that does not exist is refused by the dialog, which the user then cancels.
+        Dim f As New AdifImportForm()
+        AnswerFileDialog(f._openFileDialog, Path.Combine(dataDir, "missing.adi"))
+        Dim cancel As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler cancel.Tick, Sub()
+                                    For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(o) o.GetType().Name = "MessageBoxForm").ToList()
+                                        cancel.Stop()
+                                        box.Close()
+                                        GetType(FileDialog).GetMethod("OnClickCancelButton", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f._openFileDialog, {Nothing, EventArgs.Empty})
+                                    Next
+                                End Sub
+        cancel.Start()
+        Assert.Equal("Nothing imported!", ShowUntil(f, f._completeLabel))
+        cancel.Stop()
     End Sub
 
     <Fact>
@@ -173,6 +194,14 @@ Public Class DataLayerTests
         Assert.Equal("England", lookup.FindPrefix("M0XYZ")(2))
         ' A callsign no prefix matches gives an array of Nothing.
         Assert.True(lookup.FindPrefix("ZZ9").All(Function(v) v Is Nothing))
+        ' A file with a damaged record fails, and the prefixes already there stay.
+        File.WriteAllText(dat, "Germany:14:28:EU;" & vbCrLf)
+        f = New PrefixImportForm()
+        AnswerFileDialog(CType(Field(f, "openFileDialog1"), FileDialog), dat)
+        Assert.Throws(Of Reflection.TargetInvocationException)(Sub() f.GetType().GetMethod("frmImpotPrefixFile_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty}))
+        Assert.True(f._closeButton.Enabled)
+        f.Dispose()
+        Assert.Equal("Germany", lookup.FindPrefix("DL1ABC")(2))
     End Sub
 
     <Fact>
