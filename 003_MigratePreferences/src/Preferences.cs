@@ -259,11 +259,21 @@ namespace MigratePreferences
         { get { return m_RXLock; } set { m_RXLock = value; } }
 #endregion Properties
         /// <summary>
-        /// Writes every field into the first row and then replaces the whole file. Each column
-        /// written, but for the three added last, must already exist in the table, or the indexer throws and nothing is saved.
+        /// Writes every field into the first row and then replaces the whole file. A column that
+        /// an older file lacks is added first, so the file is written in the current format.
         /// </summary>
         public void Save()
         {
+            foreach (string added in new[] { "WindowLocationX", "WindowLocationY", "WindowSizeWidth", "WindowSizeHeight",
+                "RxWindowBackgroundColor", "TxWindowBackgroundColor", "MCDEvenBackgroundColor", "MCDUnEvenBackgroundColor",
+                "MCDColorString1", "MCDSearchString1", "RxWindowTextColor", "TxWindowTextColor", "MCDTextColor",
+                "TransmittedTextColor", "RxWindowTextFont", "TxWindowTextFont", "MCDTextFont", "SlidersRigControlSelectedIndex",
+                "GrabCallsigns", "CallbookLookup", "DisplayToneFrequency", "LogWindowLocationX", "LogWindowLocationY",
+                "LogWindowSizeWidth", "LogWindowSizeHeight", "ShowLogWindowOnSearch", "OpenLogOnStartup", "LogBookColumns",
+                "TxRxSplitterDistance", "WfSvSplitterDistance", "ShowWaterfallSpectrum", "MCDSplitterDistance",
+                "MainWindowMaximized", "MultiChannelDisplay", "PSKReporter", "CheckForUpdates", "OptionalLogFields",
+                "AutoIncrementSerial", "TXSerialNumber", "RXLock" })
+                if (!preferences_ds.Tables[0].Columns.Contains(added)) preferences_ds.Tables[0].Columns.Add(added);
             //Write to preferences DataSet.
             preferences_ds.Tables[0].Rows[0]["WindowLocationX"] = m_WindowLocation.X.ToString();
             preferences_ds.Tables[0].Rows[0]["WindowLocationY"] = m_WindowLocation.Y.ToString();
@@ -315,9 +325,6 @@ namespace MigratePreferences
             preferences_ds.Tables[0].Rows[0]["PSKReporter"] = m_PSKReporter.ToString();
             preferences_ds.Tables[0].Rows[0]["CheckForUpdates"] = m_CheckForUpdates.ToString();
             preferences_ds.Tables[0].Rows[0]["OptionalLogFields"] = m_OptionalLogFields.ToString();
-            // These three may be missing from an older file, so their columns are added first.
-            foreach (string added in new[] { "AutoIncrementSerial", "TXSerialNumber", "RXLock" })
-                if (!preferences_ds.Tables[0].Columns.Contains(added)) preferences_ds.Tables[0].Columns.Add(added);
             preferences_ds.Tables[0].Rows[0]["AutoIncrementSerial"] = m_AutoIncrementSerial.ToString();
             preferences_ds.Tables[0].Rows[0]["TXSerialNumber"] = m_TXSerialNumber;
             preferences_ds.Tables[0].Rows[0]["RXLock"] = m_RXLock.ToString();

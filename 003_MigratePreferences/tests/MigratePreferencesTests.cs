@@ -85,9 +85,15 @@ namespace MigratePreferences.Tests
         public void OtherProfilesAreBackedUpAndGetTheProgramsDefaultsForNewFields()
         {
             WritePrefs(PrefsDir("alice"), "WindowLocationX=250");
+            // An older file that lacks OptionalLogFields as well.
+            var older = new DataSet();
+            older.ReadXml(Path.Combine(PrefsDir("alice"), "Preferences.xml"));
+            older.Tables[0].Columns.Remove("OptionalLogFields");
+            older.WriteXml(Path.Combine(PrefsDir("alice"), "Preferences.xml"), XmlWriteMode.WriteSchema);
             RunTool("K1ABC");
             DataRow migrated = ReadPrefs(PrefsDir("alice"));
             Assert.Equal("250", migrated["WindowLocationX"]);
+            Assert.Equal("False", migrated["OptionalLogFields"]);
             Assert.Equal("False", migrated["AutoIncrementSerial"]);
             Assert.Equal("001", migrated["TXSerialNumber"]);
             Assert.Equal("False", migrated["RXLock"]);
