@@ -1041,7 +1041,7 @@ Partial Public NotInheritable Class MainForm
                 ' BandComboBox must have a selected item. The band is inserted in lower case.
                 sText = sText.Replace("<BAND>", BandComboBox.SelectedItem.ToString().ToLower())
             ElseIf sText.IndexOf("<COUNTRY>") > -1 Then
-                sText = sText.Replace("<COUNTRY>", BandComboBox.SelectedItem.ToString().ToLower())
+                sText = sText.Replace("<COUNTRY>", LookupCountry(CallsignTextBox.Text))
             ElseIf sText.IndexOf("<SN>") > -1 Then
                 ' This drops the first four characters of the status label, so the label must be
                 ' at least four long. A 7-character label yields its last 3 characters.
