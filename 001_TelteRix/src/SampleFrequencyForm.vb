@@ -34,9 +34,10 @@ Public NotInheritable Class SampleFrequencyForm
     End Function
     ''' <summary>
     ''' nudFreq ranges from 0 to 1, so after a click its value shows which arrow was used: 1 adds
-    ''' one hertz and 0 subtracts one. Non-numeric text makes Decimal.Parse throw.
+    ''' one hertz and 0 subtracts one. Text that is not a number is left as it is.
     ''' </summary>
     Private Sub nudFreq_Click(sender As Object, e As EventArgs) Handles nudFreq.Click
+        If Not IsNum(cmbSampleFrequency.Text) Then Return
         If nudFreq.Value = 1 Then
             cmbSampleFrequency.Text = (Decimal.Parse(cmbSampleFrequency.Text) + 1).ToString
         Else

@@ -41,7 +41,13 @@ Public Class SettingsFormsTests
         UseNewDataFolder()
         Using f As New SampleFrequencyForm()
             ShowForm(f)
-            Ctl(Of ComboBox)(f, "cmbSampleFrequency").Text = "11030"
+            ' A spinner click on an empty box leaves it; on a number it steps by one.
+            Dim spinner As NumericUpDown = Ctl(Of NumericUpDown)(f, "nudFreq")
+            Ctl(Of ComboBox)(f, "cmbSampleFrequency").Text = ""
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(spinner, {EventArgs.Empty})
+            Ctl(Of ComboBox)(f, "cmbSampleFrequency").Text = "11029"
+            spinner.Value = 1
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(spinner, {EventArgs.Empty})
             Ctl(Of Button)(f, "lblSave").PerformClick()
         End Using
         Assert.Equal(11030, New AppSettings().GetSampleFrequency())
