@@ -563,12 +563,14 @@ Public NotInheritable Class RadioController4
                     I = I + 1
                 End While
 
-                ' A frame with no data bytes leaves hexString empty, and Integer.Parse throws out
-                ' of this method.
-                Dim iFreq As Integer = Integer.Parse(hexString, Globalization.NumberStyles.HexNumber)
-                iComValue = iFreq.ToString
+                ' A frame with no data bytes, or a value beyond Integer, is taken as matching
+                ' neither pattern.
+                Dim iFreq As Integer
+                If Integer.TryParse(hexString, Globalization.NumberStyles.HexNumber, Nothing, iFreq) Then
+                    iComValue = iFreq.ToString
 
-                iComSymbol = "f"c  'Put in flag as f to indicate the result is a frequency
+                    iComSymbol = "f"c  'Put in flag as f to indicate the result is a frequency
+                End If
             ElseIf iComFrame(0) = Asc("@") And iComFrame(1) = Asc("R") And iComFrame(2) = Asc("M") And iComFrame(3) = Asc("M") Then
 
                 'Selects the Mode Answer

@@ -333,13 +333,14 @@ Public Class RigControlTests
 
     ''' <summary>
     ''' Text drivers: two replies in one read are both queued, the later one wins, and the rig's
-    ''' error reply "?;" after them leaves the reading as it is.
+    ''' error reply ("?;", or the Orion's frequency reply without its bytes) leaves the reading as it is.
     ''' </summary>
     <Theory>
     <InlineData("TS-2000", "IF00014074000     +00000000002" & "0000000;IF00007074000     +00000000001" & "0000000;?;", "00007074000 LSB 40m")>
     <InlineData("Kenwood", "IF00014074000     +00000000002" & "0000000;IF00007074000     +00000000001" & "0000000;?;", "00007074000 LSB 40m")>
     <InlineData("TS-590", "IF00014074000     +00000000002" & "0000000;IF00007074000     +00000000001" & "0000000;?;", "00007074000 LSB 40m")>
     <InlineData("Elecraft K3", "FA00007074000;MD1;?;", "00007074000 LSB 40m")>
+    <InlineData("TenTec Orion", "@RMM1" & vbCr & "@A" & vbCr, "0000000000 LSB None")>
     Public Sub RepliesInOneReadAreAllTakenAndAnErrorReplyLeavesThem(type As String, replies As String, shown As String)
         Using rig As New RigLine(type)
             rig.Poll()
