@@ -194,7 +194,8 @@ Public Class DataLayerTests
         Assert.Equal("England", lookup.FindPrefix("M0XYZ")(2))
         ' A callsign no prefix matches gives an array of Nothing.
         Assert.True(lookup.FindPrefix("ZZ9").All(Function(v) v Is Nothing))
-        ' A file with a damaged record fails, and the prefixes already there stay.
+        ' A file with a damaged record fails: the prefixes already there stay, and Close stays
+        ' enabled. The Load handler is run directly, as the program's menu does through ShowDialog.
         File.WriteAllText(dat, "Germany:14:28:EU;" & vbCrLf)
         f = New PrefixImportForm()
         AnswerFileDialog(CType(Field(f, "openFileDialog1"), FileDialog), dat)
