@@ -152,8 +152,9 @@ Public NotInheritable Class PrefixImportForm
             _closeButton.Enabled = False
             Me.UseWaitCursor = True
 
-            connString = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Program.DataDirectory & "\logbook.mdb;Jet OLEDB:Global Partial Bulk Ops=1"
 
+            'Import entire TEMP Text datafile into the PREFIX Data table.
+            connString = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Program.DataDirectory & "\logbook.mdb;Jet OLEDB:Global Partial Bulk Ops=1"
             Dim conn As New Mono.Data.Sqlite.SqliteConnection(connString)
             ' The table is emptied only once the whole file has been read, so a file that fails to
             ' read leaves it as it was.
@@ -162,10 +163,6 @@ Public NotInheritable Class PrefixImportForm
             conn.Open()
             dbdelcommand.ExecuteNonQuery()
             conn.Close()
-
-
-            'Import entire TEMP Text datafile into the PREFIX Data table.
-            connString = "Provider=Microsoft.JET.OLEDB.4.0;Data Source=" & Program.DataDirectory & "\logbook.mdb;Jet OLEDB:Global Partial Bulk Ops=1"
             Dim con As New Mono.Data.Sqlite.SqliteConnection(connString)
             ' Each line of the temp file is one row of eleven fields; an empty field is stored as NULL.
             Dim iProperty As String = "INSERT INTO Prefixes VALUES (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?);"
