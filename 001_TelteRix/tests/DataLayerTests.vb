@@ -9,12 +9,12 @@ Public Class DataLayerTests
         AppDomain.CurrentDomain.SetData("DataDirectory", dataDir)
     End Sub
 
-    Private Shared Function Field(owner As Object, name As String, Optional declaring As Type = Nothing) As Object
+    Friend Shared Function Field(owner As Object, name As String, Optional declaring As Type = Nothing) As Object
         Return If(declaring, owner.GetType()).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(owner)
     End Function
 
     ' Answers the next file dialog with a path and its OK button, from a timer the modal loop runs.
-    Private Shared Sub AnswerFileDialog(dialog As FileDialog, fileName As String)
+    Friend Shared Sub AnswerFileDialog(dialog As FileDialog, fileName As String)
         Dim t As New System.Windows.Forms.Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim f As Form = CType(Field(dialog, "form", GetType(FileDialog)), Form)

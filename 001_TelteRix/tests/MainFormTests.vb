@@ -229,15 +229,13 @@ Public Class MainFormTests
         Assert.Equal("", CStr(Run(main, "ExpandMacros", "<FILE:" & Path.GetTempPath() & "missing.txt>")))
         ' A tag left open stays as text: the county tag's start, and a file tag's path.
         Assert.Equal("73 <COUNTY x", CStr(Run(main, "ExpandMacros", "73 <COUNTY <FILE:x")))
-        ' The country tag gives the country of the call's prefix.
-        Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(Program.DataDirectory, "logbook.mdb"))
-            conn.Open()
-            Dim insert As New Mono.Data.Sqlite.SqliteCommand("INSERT INTO Prefixes VALUES (?, ?, ?, 14, 28, 'EU', 51, -10, -1, 0, 0)", conn)
-            For Each value As String In {"DL", "DL", "Germany"}
-                insert.Parameters.AddWithValue(Nothing, value)
-            Next
-            insert.ExecuteNonQuery()
-        End Using
+        ' The country tag gives the country of the call's prefix, from a prefix file imported first.
+        Dim dat As String = Path.Combine(Program.DataDirectory, "cty.dat")
+        File.WriteAllText(dat, "Germany:14:28:EU:51.00:-10.00:-1.0:DL:DL;" & vbCrLf)
+        Dim import As New PrefixImportForm()
+        DataLayerTests.AnswerFileDialog(CType(DataLayerTests.Field(import, "openFileDialog1"), FileDialog), dat)
+        import.Show()
+        import.Close()
         Assert.Equal("DL1ABC Germany", CStr(Run(main, "ExpandMacros", "<CALL> <COUNTRY>")))
         CloseMain(main)
     End Sub
